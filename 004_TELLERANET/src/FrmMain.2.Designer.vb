@@ -1,0 +1,63 @@
+Partial Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContactToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NormalSMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxTo As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxFrom As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxMsg As System.Windows.Forms.TextBox
+    Friend WithEvents DesignToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SilverGreyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OriginalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents flowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSplitButtonCreateNew As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents SMSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonFilter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonDetectPhone As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonSettings As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButtonSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripTextBoxSearch As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripComboBoxSearch As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButtonExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ID As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Time As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Mobile As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Units As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Notify As System.Windows.Forms.ColumnHeader
+    Friend WithEvents SenderID As System.Windows.Forms.ColumnHeader
+    Friend WithEvents SmsType As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Message As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ScheduleDate As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ListViewMain As System.Windows.Forms.ListView
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents LabelCountList As System.Windows.Forms.Label
+    Friend WithEvents ImportContactsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExcelFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListViewQuickList As System.Windows.Forms.ListView
+    Friend WithEvents UniCodee As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ToolStripSplitButtonSendSmS As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ToolStripButtonPhonebook As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+
+End Class

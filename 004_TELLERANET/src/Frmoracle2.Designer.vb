@@ -1,0 +1,67 @@
+Partial Class Frmoracle
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+	Friend WithEvents Label7 As System.Windows.Forms.Label
+	Friend WithEvents txtservername As System.Windows.Forms.TextBox
+	Friend WithEvents Label2 As System.Windows.Forms.Label
+	Friend WithEvents Label3 As System.Windows.Forms.Label
+	Friend WithEvents txtusername As System.Windows.Forms.TextBox
+	Friend WithEvents Label4 As System.Windows.Forms.Label
+	Friend WithEvents Txtpassword As System.Windows.Forms.TextBox
+	Friend WithEvents cmdrefresh As System.Windows.Forms.Button
+	Friend WithEvents Label5 As System.Windows.Forms.Label
+	Friend WithEvents cmbDataBase As System.Windows.Forms.ComboBox
+	Friend WithEvents Label8 As System.Windows.Forms.Label
+	Friend WithEvents Label9 As System.Windows.Forms.Label
+	Friend WithEvents ListViewVarcol As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents ButtonBackward2 As System.Windows.Forms.Button
+	Friend WithEvents ButtonForward As System.Windows.Forms.Button
+	Friend WithEvents ListViewVariables As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents Label10 As System.Windows.Forms.Label
+	Friend WithEvents ListViewColumns As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+	Friend WithEvents Label11 As System.Windows.Forms.Label
+	Friend WithEvents cmdtest As System.Windows.Forms.Button
+	Friend WithEvents txtquery As System.Windows.Forms.TextBox
+	Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+	Friend WithEvents ComboBox5 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox6 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox7 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox8 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+	Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+	Friend WithEvents LabelGrp8 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp7 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp6 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp5 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp4 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp3 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp2 As System.Windows.Forms.Label
+	Friend WithEvents LabelGrp1 As System.Windows.Forms.Label
+	Friend WithEvents ButtonExit As System.Windows.Forms.Button
+	Friend WithEvents ButtonImport As System.Windows.Forms.Button
+	Friend WithEvents Label12 As System.Windows.Forms.Label
+	Friend WithEvents Label14 As System.Windows.Forms.Label
+	Friend WithEvents ButtonExit2 As System.Windows.Forms.Button
+	Friend WithEvents ButtonOK As System.Windows.Forms.Button
+	Friend WithEvents ButtonRules As System.Windows.Forms.Button
+	Friend WithEvents pbOracle As System.Windows.Forms.ProgressBar
+	Friend WithEvents GroupBoxrules As System.Windows.Forms.GroupBox
+	Friend WithEvents ButtonOkRules As System.Windows.Forms.Button
+	Friend WithEvents TextBoxInter1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxLength1 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBoxstarting1 As System.Windows.Forms.TextBox
+	Friend WithEvents Label13 As System.Windows.Forms.Label
+	Friend WithEvents Label15 As System.Windows.Forms.Label
+	Friend WithEvents Label16 As System.Windows.Forms.Label
+	Friend WithEvents btnaddrules As System.Windows.Forms.Button
+	Friend WithEvents btndeleterules As System.Windows.Forms.Button
+	Friend WithEvents lstvieworacle As System.Windows.Forms.ListView
+	Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+#End Region 
+End Class
