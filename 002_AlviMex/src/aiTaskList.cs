@@ -755,8 +755,8 @@ namespace AlviMex
             // The gradient runs from _ToColor at the top-left to _FromColor at the bottom-right.
             LinearGradientBrush b = new LinearGradientBrush(new Rectangle(0, 0, w, h), _ToColor, _FromColor, System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal);
 
-            float[] f1 = { 2.0f };
-            float[] f2 = { 5.0f, 11.0f };
+            float[] f1 = { 0.0f, 1.0f };
+            float[] f2 = { 0.0f, 1.0f };
             Blend bl = new Blend();
             bl.Factors = f1;
             bl.Positions = f2;
@@ -1168,7 +1168,7 @@ namespace AlviMex
                 {
                     RemoveTaskItem(GetSelectedItem());
                 }
-                if (TaskListAfterItemDelete != null)
+                if (allow && TaskListAfterItemDelete != null)
                 {
                     TaskListAfterItemDelete(this, new AITaskListEventArgs(item));
                 }
