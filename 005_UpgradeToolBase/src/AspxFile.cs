@@ -189,6 +189,10 @@ namespace UpgradeToolBase
 				if(f.Name.ToLower() == "web.config")
 				{
 					string webdotconfigpath = f.FullName;
+					// The web.config is backed up before this instance first loads and saves it,
+					// so the backup keeps the old text even when several pages share it.
+					if(wc.filename != webdotconfigpath)
+						Utility.Backup(f.FullName, backup, _logger);
 					wc.LoadWebConfig(f.FullName);
 					wc.UpdateConfig();
 					wc.AddRegTag = AddToConfig;
@@ -200,8 +204,6 @@ namespace UpgradeToolBase
 						}
 					}
 					wc.SaveWebConfig(f.FullName);
-					// The web.config is backed up only after SaveWebConfig has written it.
-					Utility.Backup(f.FullName, backup, _logger);
 				}
 			}
 			string pattern2;

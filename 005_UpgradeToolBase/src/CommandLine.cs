@@ -73,8 +73,9 @@ namespace UpgradeToolBase
 		{
 		}
 		/// <summary>
-		/// The log directory is kept only if the combined log file path exists as a directory.
-		/// Otherwise logFileDirectory stays empty.
+		/// The log directory is kept, and the log written there as ProjectUpgradeLog.txt, only if
+		/// the directory exists. Otherwise logFileDirectory stays empty and the log goes to the
+		/// settings folder as log.txt.
 		/// </summary>
 		public CommandLine(bool shouldCatchExceptions, string logFileDirectory)
 		{
@@ -84,9 +85,9 @@ namespace UpgradeToolBase
 			// For example, directory "C:\logs" gives "C:\logs\ProjectUpgradeLog.txt".
 			string proposedLogFilePathName = logFileDirectory == string.Empty ? logFileName : string.Format("{0}\\{1}", logFileDirectory, logFileName);
 
- 			_logger = Utility.GetLogger( Utility.getSettingsPath() + "\\log.txt");
+ 			_logger = Utility.GetLogger(System.IO.Directory.Exists(logFileDirectory) ? proposedLogFilePathName : Utility.getSettingsPath() + "\\log.txt");
 			this.shouldCatchExceptions = shouldCatchExceptions;
-			if(System.IO.Directory.Exists(proposedLogFilePathName))
+			if(System.IO.Directory.Exists(logFileDirectory))
 			{
 				this.logFileDirectory = logFileDirectory;
 			}

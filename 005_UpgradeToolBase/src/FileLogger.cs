@@ -43,14 +43,14 @@ namespace UpgradeToolBase
 			{
                 string SettingsPath = Utility.getSettingsPath();
 
-                if (!Directory.Exists(SettingsPath))
+                if (!System.IO.Directory.Exists(SettingsPath))
                 {
-                    Directory.CreateDirectory(SettingsPath);
+                    System.IO.Directory.CreateDirectory(SettingsPath);
                 }
 
                 // Both branches append to an existing file, and a missing file starts empty. The
                 // header line marks where each session's entries begin.
-                if (File.Exists(filename))
+                if (System.IO.File.Exists(filename))
                 {
                     loggerFile = new FileStream(filename, FileMode.Append, FileAccess.Write);
                 }

@@ -51,7 +51,7 @@ namespace UpgradeToolBase
 		{	
 			ReportGenerator.QAReport report = Utility.GetReportObject();
 
-			if(File.Exists(this.FileName) == false)
+			if(System.IO.File.Exists(this.FileName) == false)
 			{
 				report.AddReportData(this.ProjID, this.FileName, "File does not exists", false, ReportDataType.Aspx);
 				return;
@@ -80,7 +80,7 @@ namespace UpgradeToolBase
 
 				if(Utility.IsFileReadOnly(this.FileName) == true)
 				{
-					FileAttributes fileattributes = File.GetAttributes(FileName);
+					FileAttributes fileattributes = System.IO.File.GetAttributes(FileName);
 					// The dialog appears only until the user picks a to-all answer. After that the
 					// stored choice decides for every later file.
 					if(Utility.OverwriteReadOnly == OverwriteReadOnly.None)
@@ -94,11 +94,11 @@ namespace UpgradeToolBase
 								writeFile = true;
 								// Subtracting the flag clears only the read-only bit, when that
 								// bit is set, and keeps the other attributes.
-								File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
+								System.IO.File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
 								break;
 							case DialogResult.Yes :
 								writeFile = true;
-								File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
+								System.IO.File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
 								Utility.OverwriteReadOnly = OverwriteReadOnly.YesToAll;
 								break;
 							case DialogResult.No :
@@ -113,7 +113,7 @@ namespace UpgradeToolBase
 					}
 					else
 					{
-						File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
+						System.IO.File.SetAttributes(this.FileName, fileattributes - (int)FileAttributes.ReadOnly);
 					}
 				}
 				else

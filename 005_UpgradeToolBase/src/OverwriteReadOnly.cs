@@ -7,6 +7,8 @@ namespace UpgradeToolBase
 	{
 		NotSet,
 		YesToAll,
-		NoToAll
+		NoToAll,
+		Ignore = NotSet,
+		None = NotSet
 	}
 }

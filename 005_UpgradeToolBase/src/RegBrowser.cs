@@ -378,7 +378,7 @@ namespace UpgradeToolBase
         /// <param name="searchPattern">Pattern to be looking for</param>
         public void FindInDirectory(string targetDirectory, string searchPattern, bool pre20042)
         {
-            if (!Directory.Exists(targetDirectory))
+            if (!System.IO.Directory.Exists(targetDirectory))
             {
                 MessageBox.Show(null, "Directory does not exist: \n" + targetDirectory, "Error", MessageBoxButtons.OK);
                 return;
@@ -391,7 +391,7 @@ namespace UpgradeToolBase
                 if (pre20042)
                 {
                     // Old code for locating assemblies
-                    string[] fileEntries = Directory.GetFiles(targetDirectory, searchPattern);
+                    string[] fileEntries = System.IO.Directory.GetFiles(targetDirectory, searchPattern);
                     foreach (string sAssembly in fileEntries)
                     {
                         AddAssemblyNode(sAssembly, UpgradeVersion.WinHklm, latestVersion);

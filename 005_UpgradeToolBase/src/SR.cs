@@ -461,10 +461,10 @@ namespace UpgradeToolBase {
 				}
 				try
 				{
-					File.Copy(filename, newFilename, true); //overwrite contents if file exist
+					System.IO.File.Copy(filename, newFilename, true); //overwrite contents if file exist
 					// The copy keeps a read-only attribute. Resetting it lets a later backup
 					// overwrite this file, since File.Copy refuses a read-only target.
-					File.SetAttributes(newFilename, FileAttributes.Normal);
+					System.IO.File.SetAttributes(newFilename, FileAttributes.Normal);
 				}
 				catch(Exception e)
 				{

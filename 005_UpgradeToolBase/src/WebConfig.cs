@@ -495,7 +495,6 @@ namespace UpgradeToolBase
 					{
 						// An "infragistics2" name is expected to contain ".v"; without it, IndexOf
 						// returns -1 and Substring throws.
-						assembly_in_config = assembly_in_config.Substring(0,assembly_in_config.IndexOf(".v"));
 						// Thirteen characters is the length of "infragistics2"; the name is
 						// assumed to be at least that long.
 						string suffix = assemblyname.Substring(13);
