@@ -45,7 +45,7 @@ Module DB
     Public strSysFilePath As String = System.Windows.Forms.Application.StartupPath & "\SysFile.xml"
     Public strDBparam = System.Windows.Forms.Application.StartupPath.ToString & "\Files\DBType.xml"
     Public strErrFilePathhistory As String = System.Windows.Forms.Application.StartupPath & "\ErrdeliveryCheckerFile.tellera"
-    Public strDomainDelivery As String = "https://www.smsgateway.example/Soap/service/gateway"
+    Public strDomainDelivery As String = My.Settings.TELLERA_NET_ValsanorefUpdate_ValsanoService
     Public strHttp As String = System.Windows.Forms.Application.StartupPath & "\SystemIPsProtocol.xml"
     Public strXMLAccountPath As String = System.Windows.Forms.Application.StartupPath.ToString & "\Files\Account.xml"
     Public strXMLMessagePath As String = System.Windows.Forms.Application.StartupPath.ToString & "\Files\SmsHistory.xml"
@@ -163,6 +163,20 @@ Module DB
     End Function
     Public Function OpenMYSQL()
 
+        Dim Constring As String
+
+        Constring = Replace(Replace(Replace(Replace(strMySQLconnectionString, "<myDataBase>", Trim(strMySQLdb)), "<myServerAddress>", Trim(strMySQLIP)), "<myUsername>", Trim(strMySQLun)), "<myPassword>", Trim(strMySQLpwd))
+
+        Try
+            DBcnn = New MySqlConnector.MySqlConnection
+            DBcnn.ConnectionString = Constring
+            DBcnn.Open()
+        Catch ex As Exception
+            FrmDeliveryChecker.LogError("openDBMYSQL : ", Err.Description.ToString)
+        Finally
+            OpenMYSQL = DBcnn
+        End Try
+
     End Function
     Public Function OpenORA()
 
@@ -265,7 +279,28 @@ Module DB
 
     End Function
     Public Function GetdrMYSQL(ByVal strQuery As String)
+        Try
+            DBcmd = New MySqlConnector.MySqlCommand
+            DBcmd.CommandTimeout = 200
 
+            If DBcnn.state Is Nothing OrElse DBcnn.State = ConnectionState.Closed Then
+                DBcnn = OpenMYSQL()
+            End If
+            DBcmd.Connection = DBcnn
+            DBcmd.CommandText = strQuery
+
+            'close data reader object if executing previous query
+            If DBdr IsNot Nothing AndAlso DBdr.IsClosed = False Then
+                DBdr.close()
+            End If
+
+            Return DBcmd.ExecuteReader
+
+        Catch ex As Exception
+            FrmDeliveryChecker.StoreError("GetdrMYSQL : While executing Query:" & strQuery & " : " & Err.Description.ToString())
+            DBcnn.Close()
+            Return Nothing
+        End Try
     End Function
     Public Function GetdrORA(ByVal strQuery As String)
         Try
@@ -414,7 +449,40 @@ Module DB
         End Try
     End Function
     Public Function setMYSQL(ByVal strQuery As String) As Integer
+        Dim myTrans As MySqlConnector.MySqlTransaction = Nothing
 
+        Try
+            DBcmd = New MySqlConnector.MySqlCommand
+            DBcmd.CommandTimeout = 200
+
+            If DBcnn.state Is Nothing OrElse DBcnn.State = ConnectionState.Closed Then
+                DBcnn = OpenMYSQL()
+            End If
+
+            If DBdr IsNot Nothing AndAlso DBdr.IsClosed = False Then
+                DBdr.close()
+            End If
+
+            myTrans = DBcnn.BeginTransaction
+            DBcmd.Transaction = myTrans
+            DBcmd.Connection = DBcnn
+            DBcmd.CommandText = strQuery
+
+            'Execute
+            setMYSQL = DBcmd.ExecuteNonQuery
+            myTrans.Commit()
+
+        Catch ex As Exception
+            ' Logged to the file as setORA does: StoreError would insert into the table that just failed.
+            FrmDeliveryChecker.LogError("SetMYSQL : While executing Query:" & strQuery, Err.Description.ToString())
+            setMYSQL = -1
+
+            If myTrans IsNot Nothing Then
+                myTrans.Rollback()
+            End If
+
+            DBcnn.close()
+        End Try
     End Function
     Public Function setORA(ByVal strQuery As String) As Integer
 
@@ -500,8 +568,9 @@ Module DB
             End If
 
             odTrans = DBcnn.BeginTransaction
-            DBcmd.Transaction = odTrans
+            ' The connection is set first: setting it clears the command's transaction.
             DBcmd.Connection = DBcnn
+            DBcmd.Transaction = odTrans
             DBcmd.CommandText = strQuery
 
             'Execute
@@ -509,7 +578,8 @@ Module DB
             odTrans.Commit()
 
         Catch ex As Exception
-            FrmDeliveryChecker.StoreError("SetODBC : While executing Query:" & strQuery & " : " & Err.Description.ToString())
+            ' Logged to the file as setORA does: StoreError would insert into the table that just failed.
+            FrmDeliveryChecker.LogError("SetODBC : While executing Query:" & strQuery, Err.Description.ToString())
             setODBC = -1
 
             If odTrans IsNot Nothing Then
@@ -595,7 +665,7 @@ Module DB
                         strORApwd = ValsanoDecrypt(XmlEl.GetAttribute("Password"))
                         blnDBRead = True
                     ElseIf XmlEl.GetAttribute("Source").ToUpper = "MYSQL" Then
-                        strDBtype = "MySQL"
+                        strDBtype = "MySql"
                         strMySQLIP = XmlEl.GetAttribute("Server")
                         strMySQLun = XmlEl.GetAttribute("Username")
                         strMySQLpwd = ValsanoDecrypt(XmlEl.GetAttribute("Password"))
@@ -613,7 +683,7 @@ Module DB
                         strAccessPwd = ValsanoDecrypt(XmlEl.GetAttribute("Password"))
                         blnDBRead = True
                     ElseIf XmlEl.GetAttribute("Source").ToUpper = "ODBC" Then
-                        strDBtype = "ODBC"
+                        strDBtype = "Odbc"
                         strODBCdsn = XmlEl.GetAttribute("DSN")
                         strODBCun = XmlEl.GetAttribute("Username")
                         strODBCpwd = ValsanoDecrypt(XmlEl.GetAttribute("Password"))

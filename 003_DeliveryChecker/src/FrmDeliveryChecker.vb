@@ -8,8 +8,8 @@ Public Class FrmDeliveryChecker
     Dim strdomain As String
     Dim arrDomains As New ArrayList
 
-    Dim elb As ValsanoRefHttps.AuthHeader = New ValsanoRefHttps.AuthHeader
-    Dim cl As ValsanoRefHttps.ValsanoService = New ValsanoRefHttps.ValsanoService
+    Dim elb As ValsanorefUpdate.AuthHeader = New ValsanorefUpdate.AuthHeader
+    Dim cl As ValsanorefUpdate.ValsanoService = New ValsanorefUpdate.ValsanoService
 
 
     Private Sub cmdClose_Click()
@@ -60,7 +60,7 @@ Public Class FrmDeliveryChecker
                 End If
             End If
 
-            Dim dlrs As ValsanoRefHttps.BulkDeliveryReport = cl.collectDlrs
+            Dim dlrs As ValsanorefUpdate.BulkDeliveryReport = cl.collectDlrs
             ' Each field holds one value per report joined by "#!#"; position j in every array
             ' refers to the same report.
             Dim arrCombinations() As String = Split(dlrs.deliveredAt, "#!#")
@@ -455,8 +455,8 @@ Public Class FrmDeliveryChecker
     End Sub
 
     ''' <summary>
-    ''' Writes the error to SMS_LogErrors and writes to the text file only when an error is
-    ''' raised or SetDB returns -1.
+    ''' Writes the error to SMS_LogErrors; it goes to the text file instead when no row was
+    ''' inserted there (XML mode has no database, or the connection or insert failed).
     ''' </summary>
     Public Sub StoreError(ByVal strError As String)
         Dim retInsert As Integer
@@ -479,13 +479,12 @@ Public Class FrmDeliveryChecker
                 End If
             End If
         End If
-        ' Any result other than -1, including 0 when no insert was attempted, ends here
-        ' without writing to the file.
-        If retInsert <> -1 Then
+        ' Only an inserted row ends here; 0 (no insert attempted) and -1 go to the file.
+        If retInsert > 0 Then
             Exit Sub
         End If
 L0:
-        LogError("<StoreError> ", "Error in connection with SMS_logerrors table 'Insert Query'")
+        LogError("<StoreError> ", ErrorToSave)
     End Sub
 
     Public Sub LogError(ByVal strFunction As String, ByVal strError As String)

@@ -40,6 +40,11 @@ Public Class SoapService
         Dim auth As XmlElement = Resolve(Child(header, "AuthHeader"))
         Dim acct As Account = Nothing
         Dim login As Integer = gw.Login(Text(Child(auth, "username")), Text(Child(auth, "password")), acct)
+        If login <> 0 AndAlso (op = "collectDlrs" OrElse op = "submitDeliveryReceived") Then
+            ' These two replies have no error field: a refused login is a fault.
+            reply = Fault("Client", "Login Failed")
+            Return 500
+        End If
         Dim w As New Reply(op)
         Select Case op
             Case "checkAppDetails"
