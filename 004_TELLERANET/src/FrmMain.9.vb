@@ -174,7 +174,7 @@ Partial Public Class FrmMain
                                         My.Computer.FileSystem.DeleteFile(StrDestination)
                                     End If
 
-                                    Dim webClientUpdateMajor As New Net.WebClient()
+                                    Dim webClientUpdateMajor As New System.Net.WebClient()
                                     webClientUpdateMajor.DownloadFile(StrUpdateUrl, StrDestination)
 
                                     Kill(Application.StartupPath.ToString & "\Files\SystemIPsProtocol.xml")
@@ -204,7 +204,7 @@ Partial Public Class FrmMain
                                             My.Computer.FileSystem.DeleteFile(StrDestination)
                                         End If
 
-                                        Dim webClientUpdateMinor As New Net.WebClient()
+                                        Dim webClientUpdateMinor As New System.Net.WebClient()
                                         webClientUpdateMinor.DownloadFile(StrUpdateUrl, StrDestination)
 
                                         Kill(Application.StartupPath.ToString & "\Files\SystemIPsProtocol.xml")
@@ -305,7 +305,7 @@ Partial Public Class FrmMain
                                             My.Computer.FileSystem.DeleteFile(StrDestination)
                                         End If
 
-                                        Dim webClientUpdateMajor As New Net.WebClient()
+                                        Dim webClientUpdateMajor As New System.Net.WebClient()
                                         webClientUpdateMajor.DownloadFile(StrUpdateUrl, StrDestination)
 
                                         Kill(Application.StartupPath.ToString & "\Files\SystemIPsProtocol.xml")
@@ -335,7 +335,7 @@ Partial Public Class FrmMain
                                                 My.Computer.FileSystem.DeleteFile(StrDestination)
                                             End If
 
-                                            Dim webClientUpdateMinor As New Net.WebClient()
+                                            Dim webClientUpdateMinor As New System.Net.WebClient()
                                             webClientUpdateMinor.DownloadFile(StrUpdateUrl, StrDestination)
 
                                             Kill(Application.StartupPath.ToString & "\Files\SystemIPsProtocol.xml")
@@ -552,7 +552,7 @@ Partial Public Class FrmMain
 
                             rest_json.requireAuthorization = True
 
-                            rest_json.URL = "https://sms-api.example/api/sendSMS"
+                            rest_json.URL = My.Settings.RestApiBase & "sendSMS"
 
                             rest_json.methodType = "POST"
 
@@ -573,7 +573,7 @@ Partial Public Class FrmMain
 
                                 rest_json.requireAuthorization = True
 
-                                rest_json.URL = "https://sms-api.example/api/getSMSStatus"
+                                rest_json.URL = My.Settings.RestApiBase & "getSMSStatus"
 
                                 rest_json.methodType = "POST"
 
@@ -1411,7 +1411,7 @@ Partial Public Class FrmMain
 
                         rest_json.requireAuthorization = True
 
-                        rest_json.URL = "https://sms-api.example/api/sendSMS"
+                        rest_json.URL = My.Settings.RestApiBase & "sendSMS"
 
                         rest_json.methodType = "POST"
 
@@ -1432,7 +1432,7 @@ Partial Public Class FrmMain
 
                             rest_json.requireAuthorization = True
 
-                            rest_json.URL = "https://sms-api.example/api/getSMSStatus"
+                            rest_json.URL = My.Settings.RestApiBase & "getSMSStatus"
 
                             rest_json.methodType = "POST"
 

@@ -72,6 +72,7 @@ Partial Public Class FrmODBC
 
     Private boolRulesODBC As Boolean
     Public strGroupSub As String
+    Private pos As Integer
 
     ''' <summary>
     ''' InitializeComponent has to run before any control field is touched, because it is what

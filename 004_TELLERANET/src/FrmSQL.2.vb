@@ -16,6 +16,15 @@ Partial Public Class FrmSQL
     ''' ButtonForward2 and lowered in ButtonBackward2.
     ''' </summary>
     Dim h As Integer
+    Dim SQLStr As String
+    Dim SQLCmd As SqlCommand
+    Dim SQLdr As SqlDataReader
+    Dim strGroupSub As String
+    Dim boolrulessql As Boolean
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
 
     Private Sub ButtonBackward1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBackward1.Click
         On Error GoTo 3

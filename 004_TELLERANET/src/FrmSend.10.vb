@@ -251,11 +251,11 @@ Partial Public Class FrmSend
                     data.Add("campaignId", campaignId)
                     data.Add("message", maSTR(7))
                     data.Add("numbers", "[" & maSTR(2) & "]")
-                    Dim theRestAPIRequest As New RestAPIRequest
+                    Dim theRestAPIRequest As New FrmCampaign.RestAPIRequest
                     With theRestAPIRequest
                         .headers = Nothing
                         .requireAuthorization = True
-                        .URL = "https://sms-gateway.example/api/sendSMS"
+                        .URL = My.Settings.RestApiBase & "sendSMS"
                         .methodType = "POST"
                         .contentType = "application/x-www-form-urlencoded"
                         Dim body As New StringBuilder()
@@ -265,7 +265,7 @@ Partial Public Class FrmSend
                         body.Length -= 1
                         .Body = body.ToString
                     End With
-                    If callWebService(theRestAPIRequest) = True Then
+                    If FrmMain.callWebService(theRestAPIRequest) = True Then
                         Dim status As New Specialized.NameValueCollection()
                         status.Add("username", strUname)
                         status.Add("password", strPassW)
@@ -273,7 +273,7 @@ Partial Public Class FrmSend
                         With theRestAPIRequest
                             .headers = Nothing
                             .requireAuthorization = True
-                            .URL = "https://sms-gateway.example/api/getSMSStatus"
+                            .URL = My.Settings.RestApiBase & "getSMSStatus"
                             .methodType = "POST"
                             .contentType = "application/x-www-form-urlencoded"
                             Dim body As New StringBuilder()
@@ -282,7 +282,7 @@ Partial Public Class FrmSend
                             Next
                             body.Length -= 1
                         End With
-                        If callWebServiceStatus(theRestAPIRequest) = True Then
+                        If FrmMain.callWebServiceStatus(theRestAPIRequest) = True Then
                             Dim countEnvoi As Long = CountWordInString(maSTR(2), ",")
                             FrmProgressBar.ListBoxProgressbar.Items.Add("Message Sent Successully with " & countEnvoi + 1 & " mobile number(s)!")
                             FrmProgressBar.LabelRemainingUnits.Text = "Calculation..."

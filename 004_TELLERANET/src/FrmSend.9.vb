@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.OleDb
 Imports VB = Microsoft.VisualBasic
-Imports Nnnm = TELLERA.NET.ValsanoRefRef
+Imports Nnnm = TELLERA.NET.ValsanorefUpdate
 Partial Public Class FrmSend
     Inherits System.Windows.Forms.Form
 

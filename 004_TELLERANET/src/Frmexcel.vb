@@ -297,7 +297,7 @@ L0:
         ' The compare argument 1 makes the test case-insensitive, and it matches "xlsx" anywhere
         ' in the path: "C:\in\list.XLSX" uses ACE and "C:\in\list.xls" uses Jet. HDR=Yes takes the
         ' first row as column names, and IMEX=1 reads mixed-type columns as text.
-        If InStr(TextBoxFullPath.Text, "xlsx", 1) > 0 Then
+        If InStr(TextBoxFullPath.Text, "xlsx", CompareMethod.Text) > 0 Then
             ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & PATH & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"""
         Else
             ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & PATH & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"";"
@@ -497,7 +497,7 @@ L0:
             If Not sheetName.EndsWith("$") Then sheetName = sheetName + "$"
 
             Dim ConnectionString As String
-            If InStr(TextBoxFullPath.Text, "xlsx", 1) > 0 Then
+            If InStr(TextBoxFullPath.Text, "xlsx", CompareMethod.Text) > 0 Then
                 ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & path & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"""
             Else
                 ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"";"
@@ -1230,7 +1230,7 @@ SubGroupCopied:
         Dim sheetName As String = comboexcelsheet.Text
         If Not sheetName.EndsWith("$") Then sheetName = sheetName + "$"
         Dim ConnectionString As String
-        If InStr(TextBoxFullPath.Text, "xlsx", 1) > 0 Then
+        If InStr(TextBoxFullPath.Text, "xlsx", CompareMethod.Text) > 0 Then
             ConnectionString = "provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & path & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"""
         Else
             ConnectionString = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path & ";Extended Properties=""Excel 8.0;HDR=Yes;IMEX=1"";"

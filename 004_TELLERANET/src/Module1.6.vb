@@ -59,8 +59,8 @@ Partial Module Module1
         FrmSend.ToolStrip2.BackColor = Color.FromArgb(224, 225, 245)
         FrmSend.Panel1.BackColor = Color.FromArgb(200, 210, 240)
         ' The task list takes a named style instead of a colour. Its look follows the control's
-        ' own Blue preset rather than the values used elsewhere here.
-        FrmSend.AiTaskList1.StyleType = AlviMex.aiTaskList.AIStyleTypes.Blue
+        ' own blue preset (_VISTA) rather than the values used elsewhere here.
+        FrmSend.AiTaskList1.StyleType = AlviMex.aiTaskList.AIStyleTypes._VISTA
 
         FrmSend.BackColor = Color.FromArgb(239, 236, 255)
         If FrmMain.TreeView1.Visible = True Then

@@ -56,7 +56,7 @@ Module Module1
         FrmSend.Panel1.BackColor = Color.FromArgb(230, 230, 230)
         ' The task list takes a style preset instead of individual colours like the other
         ' controls.
-        FrmSend.AiTaskList1.StyleType = AlviMex.aiTaskList.AIStyleTypes.Office2003style
+        FrmSend.AiTaskList1.StyleType = AlviMex.aiTaskList.AIStyleTypes._XP
 
         ' The checks only skip the assignment when the control is already hidden. Either way the
         ' quick list and its label end up hidden in this design.

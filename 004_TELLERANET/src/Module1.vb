@@ -175,8 +175,8 @@ Module Module1
     Public intDomain As Short = 1
     'Declare the Folders containing Destination Webservices
     Public StrDestination As String = ""
-    Public StrServerReference As String = "https://www.smsgateway-test.example/Soap/service/gateway"
-    Public StrServerProduction As String = "https://www.smsgateway.example/Soap/service/gateway"
+    Public StrServerReference As String = My.Settings.TELLERA_NET_ValsanorefUpdate_ValsanoService
+    Public StrServerProduction As String = My.Settings.TELLERA_NET_ValsanorefUpdate_ValsanoService
 
     'Declare the Xml pathes
     Public strRules = System.Windows.Forms.Application.StartupPath.ToString & "\Files\Rules.xml"
