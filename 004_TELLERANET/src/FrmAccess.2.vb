@@ -50,6 +50,7 @@ Err_testconnection_Click:
         ListViewAccess.Items.Clear()
         Dim Mdbvarfullpath As String
         Mdbvarfullpath = TextBoxFullPath.Text
+        connection = New OleDbConnection()
         ' The provider is picked by finding "accdb" anywhere in the path, ignoring case. Every
         ' other file, such as .mdb or .mde, opens through the Jet 4.0 provider.
         If InStr(TextBoxFullPath.Text, "accdb", CompareMethod.Text) Then

@@ -21,10 +21,10 @@ Partial Public Class FrmAccess
     Friend WithEvents ChkDupEntry As System.Windows.Forms.CheckBox
 
     ''' <summary>
-    ''' Created once with the form and not opened here; a connection string must be assigned before
+    ''' Created by testConnection for the chosen file; a connection string must be assigned before
     ''' Open, and it can only change while the connection is closed.
     ''' </summary>
-    Dim connection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection()
+    Dim connection As System.Data.OleDb.OleDbConnection
     ''' <summary>
     ''' While a data reader is open, its connection is busy and cannot run another command until the
     ''' reader is closed.
@@ -49,7 +49,7 @@ Partial Public Class FrmAccess
     ''' A second connection, separate from the one above; opening or closing one has no effect on
     ''' the other.
     ''' </summary>
-    Dim con As New OleDbConnection
+    Dim con As OleDbConnection
 
     ''' <summary>
     ''' InitializeComponent must run before any control is touched; the WithEvents fields are

@@ -17,7 +17,7 @@ Partial Public Class Frmoracle
     ''' These three live for the whole form and are not added to components, so the Dispose override
     ''' below never releases them.
     ''' </summary>
-    Dim myConnection As New OleDbConnection
+    Dim myConnection As OleDbConnection
     Dim myCommand As New OleDbCommand
     ''' <summary>
     ''' Stays Nothing until a command is executed. An OleDbConnection allows only one open reader at
