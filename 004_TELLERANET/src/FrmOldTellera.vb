@@ -52,7 +52,7 @@ error_handler:
     End Sub
    
     ''' <summary>
-    ''' Expects the chosen folder to hold Files\phonebook.xml and Files\groups.xml. Both are
+    ''' Expects the chosen folder to hold Files\PhoneBook.xml and Files\groups.xml. Both are
     ''' replaced in this installation, phonebook first. An error jumps to error_handler, which skips
     ''' every remaining step.
     ''' </summary>
@@ -68,12 +68,12 @@ error_handler:
             Application.DoEvents()
             Dim strDest2, strDest5, strPathOld2, strOldFile As String
             strOldFile = TextBoxFullPath.Text & "\Files" & "\" & "groups.xml"
-            strPathOld2 = TextBoxFullPath.Text & "\Files" & "\" & "phonebook.xml"
+            strPathOld2 = TextBoxFullPath.Text & "\Files" & "\" & "PhoneBook.xml"
             strDest2 = TextBoxFullPath.Text & "\Files"
             ' GetDirectoryName of "...\Files" gives its parent. For "C:\Old\Files" that is
             ' "C:\Old", the chosen folder itself.
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
-                strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "phonebook.xml"
+                strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "PhoneBook.xml"
                 ' File.Delete does not throw when the file is absent. Deleting first is needed
                 ' because CopyFile without the overwrite flag throws if the destination exists.
                 If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
@@ -81,7 +81,7 @@ error_handler:
                 End If
                 ' Throws when the source file is missing, and error_handler then shows and logs
                 ' Err.Description.
-                My.Computer.FileSystem.CopyFile(strPathOld2, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "phonebook.xml")
+                My.Computer.FileSystem.CopyFile(strPathOld2, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "PhoneBook.xml")
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "groups.xml"
                 If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
                     System.IO.File.Delete(strDest5)

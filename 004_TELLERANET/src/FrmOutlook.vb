@@ -737,7 +737,6 @@ err_Renamed:
             If MsgBox("Do You Want to export duplicated numbers to text file?", MsgBoxStyle.YesNo, "Import Rules") = MsgBoxResult.Yes Then
 
                 Dim strFilename As String = "Duplicate Numbers" & FormatDateTime(DateTime.Now, DateFormat.LongDate)
-                Dim strDuplicatenumbers As New StreamWriter("Duplicate Numbers" & FormatDateTime(DateTime.Now, DateFormat.LongDate), True)
                 SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
                 SaveFileDialog1.FilterIndex = 1
                 SaveFileDialog1.FileName = strFilename

@@ -581,7 +581,6 @@ jump:
             MsgBox(cnt - PhoneBookCount & " contacts have been imported successfully!" & vbCrLf & SQLrows - (cnt - PhoneBookCount) & " duplicated contacts skipped!", MsgBoxStyle.Information, "MS SQL DB...")
             If MsgBox("Do You Want to export duplicated numbers to text file?", MsgBoxStyle.YesNo, "Import Rules") = MsgBoxResult.Yes Then
                 Dim FileName As String = "Duplicate Numbers" & FormatDateTime(Date.Now, DateFormat.LongDate)
-                Dim MyWriter As New StreamWriter("Duplicate Numbers" & FormatDateTime(Date.Now, DateFormat.LongDate), True)
                 SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
                 SaveFileDialog1.FilterIndex = 1
                 SaveFileDialog1.FileName = FileName
@@ -605,7 +604,7 @@ jump:
             cnt = 0
             Me.Cursor = Cursors.Arrow
         Catch ex As Exception
-            SQLdr.Close()
+            If SQLdr IsNot Nothing Then SQLdr.Close()
             conn.Close()
             Me.Cursor = Cursors.Arrow
             MessageBox.Show(Err.Description)

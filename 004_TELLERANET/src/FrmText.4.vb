@@ -512,7 +512,6 @@ Partial Public Class FrmText
             MsgBox(mintTotal - mintCnt & " contacts have been imported successfully!" & vbNewLine & h - (mintTotal - mintCnt) & " duplicated contacts skipped!", MsgBoxStyle.Information, "Text File...")
             If MsgBox("Do You Want to export duplicated numbers to text file?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton1, "Import Rules") = MsgBoxResult.Yes Then
                 Dim strFileSaveName As String = "Duplicate Numbers" & FormatDateTime(Date.Now, DateFormat.LongDate)
-                Dim strmStream As StreamWriter = New StreamWriter("Duplicate Numbers " & FormatDateTime(Date.Now, DateFormat.LongDate), True)
                 SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
                 SaveFileDialog1.FilterIndex = 1
                 SaveFileDialog1.FileName = strFileSaveName

@@ -235,11 +235,10 @@ ERR_ROUT:
     End Sub
 #End Region
     ''' <summary>
-    ''' Not wired by a Handles clause, so it only runs if attached elsewhere. Opens the rules panel
-    ''' and, when no rules file exists yet, creates one holding an empty Rules root so the add and
+    ''' Opens the rules panel and, when no rules file exists yet, creates one holding an empty Rules root so the add and
     ''' delete handlers can always Load it.
     ''' </summary>
-    Private Sub ButtonRules_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ButtonRules_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonRules.Click
         boolrulesText = True
         ' Missing file: write the bare document; the list is left as it was.
         If (My.Computer.FileSystem.FileExists(strRulesTextFile) = False) Then

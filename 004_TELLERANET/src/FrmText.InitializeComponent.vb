@@ -61,6 +61,7 @@ Partial Class FrmText
         Me.ComboBox8 = New System.Windows.Forms.ComboBox()
         Me.ButtonImport = New System.Windows.Forms.Button()
         Me.ButtonExit = New System.Windows.Forms.Button()
+        Me.ButtonRules = New System.Windows.Forms.Button()
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.SaveFileDialog1 = New System.Windows.Forms.SaveFileDialog()
         Me.GroupBoxrules.SuspendLayout()
@@ -383,6 +384,11 @@ Partial Class FrmText
         Me.ButtonExit.Size = New System.Drawing.Size(77, 33)
         Me.ButtonExit.TabIndex = 15
         Me.ButtonExit.Text = "Exit"
+        Me.ButtonRules.Location = New System.Drawing.Point(97, 613)
+        Me.ButtonRules.Name = "ButtonRules"
+        Me.ButtonRules.Size = New System.Drawing.Size(89, 33)
+        Me.ButtonRules.TabIndex = 16
+        Me.ButtonRules.Text = "Rules"
         Me.OpenFileDialog1.FileName = "OpenFileDialog1"
         '
         'FrmText
@@ -412,6 +418,7 @@ Partial Class FrmText
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.ButtonImport)
         Me.Controls.Add(Me.ButtonExit)
+        Me.Controls.Add(Me.ButtonRules)
         Me.MaximizeBox = False
         Me.Name = "FrmText"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -423,5 +430,7 @@ Partial Class FrmText
         Me.PerformLayout()
 
     End Sub
+
+    Friend WithEvents ButtonRules As System.Windows.Forms.Button
 
 End Class

@@ -1074,7 +1074,6 @@ SubGroupCopied:
             Dim Key As String
             If MsgBox("Do You Want to export duplicated numbers to text file?", vbYesNo, "Import Rules") = vbYes Then
                 Key = "Duplicate Numbers" & FormatDateTime(Now, DateFormat.LongDate)
-                Dim objwriter As New System.IO.StreamWriter("Duplicate Numbers" & FormatDateTime(Now, DateFormat.LongDate), True)
 
                 SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
                 SaveFileDialog1.FilterIndex = 1
