@@ -235,8 +235,8 @@ ERR_ROUT:
     End Sub
 #End Region
     ''' <summary>
-    ''' Opens the rules panel and, when no rules file exists yet, creates one holding an empty Rules root so the add and
-    ''' delete handlers can always Load it.
+    ''' Opens the rules panel and, when no rules file exists yet, creates one holding an empty
+    ''' Rules root so the add and delete handlers can always Load it.
     ''' </summary>
     Private Sub ButtonRules_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonRules.Click
         boolrulesText = True

@@ -191,6 +191,7 @@ Public Class ImportTests
                               listed.AddRange(Part(Of ComboBox)(form, "ComboBox11").Items.Cast(Of String)())
                               Click(form, "ButtonImport")
                           End Sub)
+        Environment.SetEnvironmentVariable("OUTLOOK_CONTACTS", Nothing)
         Assert.Equal({"Ivy Moss", "Kim Bad"}, listed)
         Assert.Contains("1 contacts have been imported successfully!", boxes)
         Assert.Equal({"Ivy:96170222333", "Old:96170999999"}, Mobiles("FreeContacts"))
