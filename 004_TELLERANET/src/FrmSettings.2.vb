@@ -84,6 +84,10 @@ err_ButtonDeleteSignature_Click:
             Kill(strPhoneBookPath)
             Rename(strPhoneBookPathTemp, strPhoneBookPath)
         End If
+        If My.Computer.FileSystem.FileExists(strgroupsnametemp) Then
+            Kill(strgroupsname)
+            Rename(strgroupsnametemp, strgroupsname)
+        End If
 
         If My.Computer.FileSystem.FileExists(strXMLAccountPath) Then
             Call CLSEVENT3.GetXMLAccount(strXMLAccountPath)
@@ -230,11 +234,11 @@ err_ButtonCancelandExit_Click:
         strSenderIdFromSiteList = ""
         For x = 0 To ComboBoxDefaultSenderID.Items.Count - 1
             If ComboBoxDefaultSenderID.Items(x).ToString <> "" Then
-                strSenderIdFromSiteList = ComboBoxDefaultSenderID.Items(x).ToString & globalSeparator & strSenderIdFromSiteList
+                strSenderIdFromSiteList = ComboBoxDefaultSenderID.Items(x).ToString & "!|!" & strSenderIdFromSiteList
             End If
 
         Next
-        If strSenderIdFromSiteList.Substring(strSenderIdFromSiteList.Length - 3, 3) = globalSeparator Then
+        If strSenderIdFromSiteList.Substring(strSenderIdFromSiteList.Length - 3, 3) = "!|!" Then
             strSenderIdFromSiteList = strSenderIdFromSiteList.Substring(0, strSenderIdFromSiteList.Length - 3)
         End If
 

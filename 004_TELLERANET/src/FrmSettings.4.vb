@@ -440,7 +440,7 @@ errorHandler:
         Dim strsendername As String = Nothing
         Dim xmlloadsms As New Xml.XmlDocument
         xmlloadsms.XmlResolver = Nothing
-        CmbSendID.Items.Clear()
+        CmbSenderID.Items.Clear()
         If My.Computer.FileSystem.FileExists(strXMLAccountPath) Then
             xmlloadsms.Load(strXMLAccountPath)
             ' Both tests are the same in VB, since comparing a String with Nothing compares it
@@ -451,10 +451,10 @@ xmlloadsms.DocumentElement.Item("SenderIDs").InnerText <> "" Then
                 ' Sender IDs are stored as one text separated by !|!; All is listed before them.
                 arrstring = Split(strsendername, "!|!")
 
-                CmbSendID.Items.Add("All")
+                CmbSenderID.Items.Add("All")
 
                 For intcount As Integer = 0 To UBound(arrstring)
-                    CmbSendID.Items.Add(arrstring(intcount))
+                    CmbSenderID.Items.Add(arrstring(intcount))
                 Next
             End If
         End If

@@ -221,7 +221,7 @@ L0:
         StoreError("<ButtonFinish_Click/frmtemplate> " & Err.Description)
     End Sub
 
-    Private Sub FrmTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FrmTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If boolGreyDesign = True Then
             SilverGrey()
         End If
