@@ -257,12 +257,12 @@ Partial Class FrmText
         'Template mode: OK links the variables to the file (FrmText_Load hides these when importing)
         '
         Me.ButtonOK.Enabled = False
-        Me.ButtonOK.Location = New System.Drawing.Point(245, 415)
+        Me.ButtonOK.Location = New System.Drawing.Point(245, 365)
         Me.ButtonOK.Name = "ButtonOK"
         Me.ButtonOK.Size = New System.Drawing.Size(80, 33)
         Me.ButtonOK.TabIndex = 11
         Me.ButtonOK.Text = "OK"
-        Me.ButtonExit2.Location = New System.Drawing.Point(337, 415)
+        Me.ButtonExit2.Location = New System.Drawing.Point(337, 365)
         Me.ButtonExit2.Name = "ButtonExit2"
         Me.ButtonExit2.Size = New System.Drawing.Size(87, 33)
         Me.ButtonExit2.TabIndex = 12
