@@ -56,7 +56,7 @@ Public Class Rules
     Private Sub ButtonAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdd.Click
         Try
             ' As the import forms' rule panels: "+" and leading zeros are dropped from the codes.
-            TextBoxInter1.Text = Replace(TextBoxInter1.Text, "+", "").Trim.TrimStart("0"c)
+            TextBoxInter1.Text = TextBoxInter1.Text.Replace("+", "").Trim.TrimStart("0"c)
             TextBoxstarting1.Text = TextBoxstarting1.Text.Trim.TrimStart("0"c)
             If TextBoxstarting1.Text = "" Or Not IsNumeric(TextBoxLength1.Text) Or TextBoxInter1.Text = "" Then
                 MsgBox("Kindly fill the area code, the length and the international code.", MsgBoxStyle.Exclamation)
