@@ -30,6 +30,7 @@ Public Class SettingsTests
         probe.Stop()
         Dim gateway As Process = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} ""{2}""", Path.Combine(gw, "bin", "Debug", "net48", "SmsGateway.exe"), port, Path.Combine(gw, "accounts.txt"))) With {.UseShellExecute = False})
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() gateway.Kill()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() gateway.Kill()
 
         Dim ui As New Thread(Sub() GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
         ui.IsBackground = True
