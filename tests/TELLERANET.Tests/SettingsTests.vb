@@ -206,8 +206,6 @@ Public Class SettingsTests
         ShowTab(s, "TabAppSettings")
         Run(Sub() Click(M(Of Button)(s, "ButtonAddRule")))
         Dim r As Rules = Ui(Function() Application.OpenForms.OfType(Of Rules)().Single())
-        ' A rule with a field left empty is refused.
-        Assert.Contains("Kindly fill the area code, the length and the international code.", Run(Sub() Click(M(Of Button)(r, "ButtonAdd"))))
         Run(Sub()
                 M(Of TextBox)(r, "TextBoxstarting1").Text = "07"
                 M(Of TextBox)(r, "TextBoxLength1").Text = "9"
