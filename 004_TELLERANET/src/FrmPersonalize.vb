@@ -81,8 +81,20 @@ L0:
     End Sub
 
 
+    ''' <summary>
+    ''' Counts the personal part in FrmSend's message (the longer title and each ticked part at the
+    ''' length set on FrmSend, each with its space) and hands editing back; the recipients are the
+    ''' listed contacts, so the mobile box stays off until Clear.
+    ''' </summary>
     Private Sub cmdok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdok.Click
-
+        Dim intLength As Integer = Math.Max(Len(Trim(texttitlemale.Text)), Len(Trim(texttitlefemale.Text))) + 1
+        If Chkprefix.Checked Then intLength += Val(FrmSend.Txtprefixe.Text) + 1
+        If Chekfirstname.Checked Then intLength += Val(FrmSend.Txtfstname.Text) + 1
+        If Chklastname.Checked Then intLength += Val(FrmSend.Txtlstname.Text) + 1
+        Txtlenghtpersonnalise.Text = intLength
+        strpersonalize = Mid(Label3.Text, Len("Example : ") + 1)
+        FrmSend.TextBoxMobile.Enabled = False
+        FrmSend.TextBoxMsg.Enabled = True
     End Sub
 
 

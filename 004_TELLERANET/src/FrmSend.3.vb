@@ -128,7 +128,7 @@ Partial Public Class FrmSend
                         ' each load replaces that sender's opt-out list rather than growing it.
                         ' Entries saved with sender "All" are left alone unless a sender ID is
                         ' literally "All".
-                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.<SenderId>.Value = strOptoutNumbers.SenderId(L).ToString
+                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.@SenderID = strOptoutNumbers.SenderId(L).ToString
                         qCheck.Remove()
                         ' The file is saved with this sender's old entries removed before its new
                         ' numbers are added below.

@@ -11,7 +11,7 @@ Partial Public Class FrmSend
 #Region " Web Service "
     Function getUserId() As String
         Dim urlstr As String
-        urlstr = "https://sms.example/Soap/service/valsano"
+        urlstr = My.Settings.TELLERA_NET_ValsanorefUpdate_ValsanoService
         Dim recID As String = ""
         Dim originatorID As String = ""
         Dim res As String = ""
