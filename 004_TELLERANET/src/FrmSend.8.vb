@@ -397,7 +397,7 @@ error1:
                 boolCheckNumbers = False
             End If
         Next
-        TextBoxMobile.Text = strclean
+        If TextBoxMobile.Text <> strclean Then TextBoxMobile.Text = strclean
         TextBoxMobile.SelectionStart = TextBoxMobile.TextLength
     End Sub
 

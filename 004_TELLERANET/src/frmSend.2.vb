@@ -301,7 +301,7 @@ ErrorHandler:
             TextBoxMsg.RightToLeft = Windows.Forms.RightToLeft.No
         End If
 
-        If strUnicode > 0 And ListViewSendToMobiles.Items.Count > 0 And ComboBoxSenderID.Text <> "" Then
+        If TextBoxMsg.TextLength > 0 And ListViewSendToMobiles.Items.Count > 0 And ComboBoxSenderID.Text <> "" Then
 
             ToolStripButtonSend.Enabled = True
             ToolStripButtonOutbox.Enabled = True
