@@ -1,0 +1,280 @@
+Imports System.IO
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports System.Xml.Linq
+Imports Xunit
+Imports TELLERA.NET
+
+' StartTests and these tests each start the program in this process and share its Files folder.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The Send SMS window as the program opens it (FrmMain, Send > Normal SMS), on the UI thread, against
+' the gateway stand-in on a port of its own: account test/test123 (1000 units) and poor/poor123 (1 unit).
+Public Class SendTests
+    Implements IClassFixture(Of SendTests.GatewayStop)
+
+    ''' <summary>Stops the gateway stand-in after the last test of the class.</summary>
+    Public Class GatewayStop
+        Implements IDisposable
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If gateway IsNot Nothing AndAlso Not gateway.HasExited Then gateway.Kill()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly Files As String = Path.Combine(Application.StartupPath, "Files")
+    Private Shared main As FrmMain
+    Private Shared gateway As Process
+    Private Shared ReadOnly Boxes As New List(Of String)
+
+    Private Shared Sub Start()
+        If main IsNot Nothing Then Return
+        Dim port As Integer
+        Dim l As New TcpListener(Net.IPAddress.Loopback, 0) : l.Start() : port = CType(l.LocalEndpoint, Net.IPEndPoint).Port : l.Stop()
+        Dim data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "send-gateway.txt")
+        File.WriteAllText(data, "account|test|test123|1000|TESTSENDER,INFO" & vbLf & "account|poor|poor123|1|TESTSENDER" & vbLf & "optout|test|TESTSENDER|96170000001,96170000002" & vbLf)
+        gateway = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SmsGateway.exe") & """ " & port & " """ & data & """") With {.UseShellExecute = False})
+        For i As Integer = 1 To 100
+            Try
+                Using c As New TcpClient("127.0.0.1", port)
+                End Using
+                Exit For
+            Catch ex As SocketException
+                Thread.Sleep(200)
+            End Try
+        Next
+        Dim url As String = "http://127.0.0.1:" & port & "/Soap/service/gateway"
+        Global.TELLERA.NET.My.MySettings.Default("TELLERA_NET_ValsanorefUpdate_ValsanoService") = url
+        Global.TELLERA.NET.My.MySettings.Default("RestApiBase") = "http://127.0.0.1:" & port & "/api/"
+        If Directory.Exists(Files) Then Directory.Delete(Files, True)
+        Directory.CreateDirectory(Files)
+        File.WriteAllText(Path.Combine(Files, "SystemIPsProtocol.xml"), "<IPs><IP1>" & url & "</IP1><IP2>" & url & "</IP2></IPs>")
+        Account("test", "test123")
+        Dim ui As New Thread(Sub() GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+        ui.IsBackground = True
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        ' Message boxes are answered (OK / Yes) and kept, whatever thread shows them.
+        Dim closer As New Thread(Sub()
+                                     Do
+                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                             If f.GetType().Name.Contains("MessageBox") Then
+                                                 Dim t As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                 SyncLock Boxes : Boxes.Add(CStr(t.GetValue(f))) : End SyncLock
+                                                 f.BeginInvoke(New MethodInvoker(Sub() CType(f.AcceptButton, Button).PerformClick()))
+                                             End If
+                                         Next
+                                         Thread.Sleep(150)
+                                     Loop
+                                 End Sub)
+        closer.IsBackground = True
+        closer.Start()
+        Dim deadline As Date = Date.Now.AddSeconds(60)
+        Do While main Is Nothing And Date.Now < deadline
+            main = Application.OpenForms.OfType(Of FrmMain)().FirstOrDefault()
+            Thread.Sleep(200)
+        Loop
+        Thread.Sleep(3000)
+    End Sub
+
+    ''' <summary>Account.xml as Settings writes it, the password encrypted.</summary>
+    Private Shared Sub Account(user As String, pwd As String)
+        Dim sep As String = "#?#"
+        Dim f As String() = {user, New ClassEncryption(1290700).EncryptData(pwd), "TESTSENDER", "1", "TESTSENDER!|!INFO", "Lebanon", "", "Numbers", "0", "", "", "0", "", "", "", "", "", "Qwerty", "1", "1"}
+        Dim path As String = IO.Path.Combine(Files, "Account.xml")
+        File.WriteAllText(path, "x")
+        Call New ClassEvents().SaveXMLAccount(String.Join(sep, f), path)
+    End Sub
+
+    ''' <summary>Runs on the program's UI thread, where its default form instances live.</summary>
+    Private Shared Function OnUi(Of T)(f As Func(Of T)) As T
+        Return CType(main.Invoke(f), T)
+    End Function
+
+    Private Shared Function Messages(name As String) As List(Of XElement)
+        Return XDocument.Load(Path.Combine(Files, name)).Descendants("Message").ToList()
+    End Function
+
+    ''' <summary>Opens Send > Normal SMS afresh and returns the window.</summary>
+    Private Shared Function OpenSend() As FrmSend
+        Start()
+        SyncLock Boxes : Boxes.Clear() : End SyncLock
+        Return OnUi(Function()
+                        If Global.TELLERA.NET.My.MyProject.Forms.FrmSend.Visible Then Global.TELLERA.NET.My.MyProject.Forms.FrmSend.Close()
+                        main.NormalSMSToolStripMenuItem.PerformClick()
+                        Return Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                    End Function)
+    End Function
+
+    Private Shared Sub TypeNumbers(s As FrmSend, numbers As String)
+        s.TextBoxMobile.Text = numbers
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s.TextBoxMobile, {New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
+    Private Shared Function Mobiles(s As FrmSend) As String()
+        Return s.ListViewSendToMobiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Numbers_ByHandFollowTheRulesAndFromTheGroupMenus()
+        Dim s As FrmSend = OpenSend()
+        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""1""/><FreeContacts/><Groups><Friends><Family><Contact FN=""Ann"" LN=""Lee"" Mobile=""71222333"" Gender=""female"" Title=""Mrs""/></Family></Friends></Groups></Phonebook>")
+        Dim got = OnUi(Function()
+                           TypeNumbers(s, "70123456,03123456,123,96170000001")
+                           Dim typed = Mobiles(s)
+                           Dim left As String = s.TextBoxMobile.Text
+                           Dim grp As ToolStripMenuItem = s.Group1ToolStripMenuItem
+                           grp.Text = "Friends" : grp.DropDownItems.Clear()
+                           grp.DropDownItems.Add("Family").PerformClick()
+                           Return Tuple.Create(typed, left, Mobiles(s), s.ListViewSendToMobiles.Items(2).SubItems(4).Text)
+                       End Function)
+        ' 8-digit numbers get 961; 123 breaks the rules and stays in the box; 96170000001 opted out of TESTSENDER.
+        Assert.Equal({"96170123456", "9613123456"}, got.Item1)
+        Assert.Equal("123", got.Item2)
+        Assert.Equal({"96170123456", "9613123456", "96171222333"}, got.Item3)
+        Assert.Equal("Mrs", got.Item4)
+        Assert.Contains(Boxes, Function(b) b.Contains("Invalid mobile number(s): 123"))
+    End Sub
+
+    <Fact>
+    Public Sub Message_CountsLatinArabicAndFlash()
+        Dim s As FrmSend = OpenSend()
+        Dim got = OnUi(Function()
+                           Dim r As New List(Of String)
+                           IntMaxNoOfSeq = 4
+                           s.TextBoxMsg.Text = New String("a"c, 200)
+                           r.Add(s.Label5.Text & "|" & s.Label12.Text & "|" & smstype)
+                           s.TextBoxMsg.Text = "مرحبا"
+                           r.Add(s.Label5.Text & "|" & smstype)
+                           s.CheckBoxFlash.Checked = True
+                           r.Add(smstype)
+                           s.TextBoxMsg.Text = "Hi"
+                           s.CheckBoxFlash.Checked = False : s.CheckBoxFlash.Checked = True
+                           r.Add(smstype)
+                           Return r
+                       End Function)
+        Assert.Equal({"200  Characters of 612|2 Units|Long", "5  Characters of 70|Arabic", "ArabicFlash", "NormalFlash"}, got)
+    End Sub
+
+    <Fact>
+    Public Sub SendNow_OneBySplitAndScheduled_LandInHistoryAndTakeUnits()
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsHistory.xml").Count
+        Dim units = OnUi(Function()
+                             Dim r As New List(Of String)
+                             TypeNumbers(s, "70123456")
+                             s.TextBoxMsg.Text = "One"
+                             s.ToolStripButtonSend.PerformClick()
+                             r.Add(Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.LabelRemainingUnits.Text)
+                             main.NormalSMSToolStripMenuItem.PerformClick()
+                             s = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                             TypeNumbers(s, "70111111,70222222,70333333")
+                             s.TextBoxMsg.Text = "Split"
+                             s.CheckBoxSplitMessagePerMobiles.Checked = True
+                             s.ComboBoxNbMobilesPerMessage.Text = "2"
+                             s.ToolStripButtonSend.PerformClick()
+                             r.Add(Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.LabelRemainingUnits.Text)
+                             main.NormalSMSToolStripMenuItem.PerformClick()
+                             s = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                             TypeNumbers(s, "70444444")
+                             s.TextBoxMsg.Text = "Later"
+                             s.OptionSendLater.Checked = True
+                             s.DTPicker.Value = Today.AddDays(1) : s.ComboHours.Text = "10" : s.ComboMinutes.Text = "30"
+                             s.ToolStripButtonSend.PerformClick()
+                             r.Add(Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.LabelRemainingUnits.Text)
+                             Return r
+                         End Function)
+        Assert.Equal({"999", "996", "995"}, units)
+        Dim sent = Messages("SmsHistory.xml").Skip(before).ToList()
+        Assert.Equal({"96170123456", "96170222222,96170111111", "96170333333", "96170444444"}, sent.Select(Function(m) m.@Mobile))
+        Assert.Equal(Today.AddDays(1).ToString("yyyy-MM-dd") & " 10:30", sent(3).@ScheduleDate)
+    End Sub
+
+    <Fact>
+    Public Sub Outbox_AddThenEditHandedOverByTheMainWindow()
+        Dim s As FrmSend = OpenSend()
+        OnUi(Function()
+                 TypeNumbers(s, "70555555")
+                 s.TextBoxMsg.Text = "Queued"
+                 s.ToolStripButtonOutbox.PerformClick()
+                 Return 0
+             End Function)
+        Dim queued As XElement = Messages("SmsOutbox.xml").Last()
+        Assert.Equal("Queued", queued.@Message)
+        Dim got = OnUi(Function()
+                           main.txtoutorsent.Text = "o"
+                           main.clickoutbox()
+                           main.ListViewMain.Items(main.ListViewMain.Items.Count - 1).Selected = True
+                           GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(main.ListViewMain, {EventArgs.Empty})
+                           Dim f As FrmSend = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                           Return Tuple.Create(Mobiles(f), f.TextBoxMsg.Text, f.txtoutboxid.Text)
+                       End Function)
+        Assert.Equal({"96170555555"}, got.Item1)
+        Assert.Equal("Queued", got.Item2)
+        Assert.Equal(queued.@MessageID, got.Item3)
+    End Sub
+
+    <Fact>
+    Public Sub OptOut_LoadKeepsOneCopyExcludeAddsClearAndCloseEmpty()
+        OpenSend()
+        Dim s As FrmSend = OpenSend()
+        Dim excluded = XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Descendants("ExcludeList").Elements("Contact")
+        Assert.Equal(2, excluded.Count(Function(c) c.@SenderID = "TESTSENDER"))
+        Dim got = OnUi(Function()
+                           TypeNumbers(s, "70666666")
+                           s.ListViewSendToMobiles.Items(0).Selected = True
+                           s.ToolStripButtonExclude.PerformClick()
+                           s.ToolStripButtonClear.PerformClick()
+                           TypeNumbers(s, "70666666")
+                           Dim r = Tuple.Create(s.ListViewSendToMobiles.Items.Count, s.TextBoxMsg.Text)
+                           s.ToolStripButtonClose.PerformClick()
+                           Return Tuple.Create(r.Item1, r.Item2, s.IsDisposed)
+                       End Function)
+        Assert.Equal(Tuple.Create(0, "", True), got)
+    End Sub
+
+    <Theory>
+    <InlineData("poor", "poor123", "70777777,70777778", "You don't have enough units for this Transaction!")>
+    <InlineData("test", "wrong", "70777777", "Wrong Password")>
+    Public Sub Errors_StopBeforeSending(user As String, pwd As String, number As String, shown As String)
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsHistory.xml").Count + Messages("SmsOutbox.xml").Count
+        OnUi(Function()
+                 TypeNumbers(s, number)
+                 s.TextBoxMsg.Text = "Nope"
+                 Module1.strUname = user : Module1.strPassW = pwd
+                 s.ToolStripButtonSend.PerformClick()
+                 Module1.strUname = "test" : Module1.strPassW = "test123"
+                 Return 0
+             End Function)
+        Assert.Contains(Boxes, Function(b) b.Contains(shown))
+        Assert.Equal(before, Messages("SmsHistory.xml").Count + Messages("SmsOutbox.xml").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Errors_InvalidMobileAndStoppedGateway_KeepTheMessageInTheOutbox()
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsOutbox.xml").Count
+        Dim label = OnUi(Function()
+                             TypeNumbers(s, "1234567890123456")
+                             s.TextBoxMsg.Text = "Bad number"
+                             s.ToolStripButtonSend.PerformClick()
+                             Return Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.LabelProgressBar.Text
+                         End Function)
+        Assert.Equal("Connection Problem! Switching Domains...", label)
+        Assert.Equal("1234567890123456", Messages("SmsOutbox.xml").Last().@Mobile)
+        ' A stopped gateway: both servers on a port nothing listens on.
+        s = OpenSend()
+        OnUi(Function()
+                 Dim servers As String() = {StrServerReference, StrServerProduction}
+                 StrServerReference = "http://127.0.0.1:9/Soap/service/gateway" : StrServerProduction = StrServerReference
+                 TypeNumbers(s, "70888888")
+                 s.TextBoxMsg.Text = "Nobody home"
+                 s.ToolStripButtonSend.PerformClick()
+                 StrServerReference = servers(0) : StrServerProduction = servers(1)
+                 Return 0
+             End Function)
+        Assert.Contains(Boxes, Function(b) b.Contains("Unable to connect to the remote server"))
+    End Sub
+End Class
