@@ -277,4 +277,36 @@ Public Class SendTests
              End Function)
         Assert.Contains(Boxes, Function(b) b.Contains("Unable to connect to the remote server"))
     End Sub
+    <Fact>
+    Public Sub Records_FillMessageAndMultiSchedule()
+        Dim s As FrmSend = OpenSend()
+        Dim arabic As String = String.Concat(Enumerable.Repeat("مرحبا ", 15))
+        Dim row As String() = OnUi(Function()
+                                       TypeNumbers(s, "70111111,70222222")
+                                       IntMaxNoOfSeq = 4
+                                       s.TextBoxMsg.Text = arabic
+                                       Fill_Message(strXMLMessagePath)
+                                       Return Split(s.ListViewStrAll.Items(0).Text, globalSeparator)
+                                   End Function)
+        ' 90 characters: 2 parts of 67 for each of 2 numbers; UDH-headed UCS-2 parts.
+        Assert.Equal({"96170222222,96170111111", "4", "0", "TESTSENDER", "LongArabic", arabic, "none"}, row.Skip(2).Take(7))
+        Assert.StartsWith("000040050003C80201", row(9))
+        Assert.Equal("2", row(14))
+        ' Multi: one message a day for each 2 numbers, into the outbox.
+        Dim before As Integer = Messages("SmsOutbox.xml").Count
+        OnUi(Function()
+                 TypeNumbers(s, "70333333")
+                 s.TextBoxMsg.Text = "Daily"
+                 s.OptionSendLater.Checked = True
+                 s.ComboBoxChoseSchedType.Text = "Multi"
+                 s.DTPickerMulti.Value = Today.AddDays(1)
+                 s.ComboBoxMultiSend.Text = "Daily" : s.ComboBoxMobperMess.Text = "2"
+                 s.ComboBoxMultiHours.Text = "10" : s.ComboBoxMultiMinutes.Text = "30"
+                 s.ToolStripButtonOutbox.PerformClick()
+                 Return 0
+             End Function)
+        Dim queued = Messages("SmsOutbox.xml").Skip(before).ToList()
+        Assert.Equal({"96170222222,96170111111", "96170333333"}, queued.Select(Function(m) m.@Mobile))
+        Assert.Equal({Today.AddDays(1).ToString("yyyy-MM-dd") & " 10:30", Today.AddDays(2).ToString("yyyy-MM-dd") & " 10:30"}, queued.Select(Function(m) m.@ScheduleDate))
+    End Sub
 End Class
