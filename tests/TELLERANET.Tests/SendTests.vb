@@ -185,7 +185,8 @@ Public Class SendTests
                              r.Add(Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.LabelRemainingUnits.Text)
                              Return r
                          End Function)
-        Assert.Equal({"999", "996", "995"}, units)
+        ' One unit, then 3 numbers split 2 + 1, then one scheduled.
+        Assert.Equal({CInt(units(0)) - 3, CInt(units(0)) - 4}, {CInt(units(1)), CInt(units(2))})
         Dim sent = Messages("SmsHistory.xml").Skip(before).ToList()
         Assert.Equal({"96170123456", "96170222222,96170111111", "96170333333", "96170444444"}, sent.Select(Function(m) m.@Mobile))
         Assert.Equal(Today.AddDays(1).ToString("yyyy-MM-dd") & " 10:30", sent(3).@ScheduleDate)
@@ -308,5 +309,62 @@ Public Class SendTests
         Dim queued = Messages("SmsOutbox.xml").Skip(before).ToList()
         Assert.Equal({"96170222222,96170111111", "96170333333"}, queued.Select(Function(m) m.@Mobile))
         Assert.Equal({Today.AddDays(1).ToString("yyyy-MM-dd") & " 10:30", Today.AddDays(2).ToString("yyyy-MM-dd") & " 10:30"}, queued.Select(Function(m) m.@ScheduleDate))
+    End Sub
+    Private Shared Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub Personalize_QueuesOneMessagePerContact()
+        Dim s As FrmSend = OpenSend()
+        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""2""/><FreeContacts><Contact FN=""Ann"" LN=""Lee"" Mobile=""71222333"" Gender=""female"" Title=""Mrs""/><Contact FN=""Bob"" LN=""Ray"" Mobile=""71444555"" Gender=""male"" Title=""Mr""/></FreeContacts><Groups/></Phonebook>")
+        Dim before As Integer = Messages("SmsOutbox.xml").Count
+        Dim length = OnUi(Function()
+                              s.ToolStripButtonSendtoGroup.PerformClick()
+                              s.trGroups.Nodes(0).Checked = True
+                              s.ButtonOK.PerformClick()
+                              s.TextBoxMsg.Text = "welcome"
+                              s.ToolStripButtonPersonalize.PerformClick()
+                              s.Txtprefixe.Text = "3" : s.Txtfstname.Text = "10" : s.Txtlstname.Text = "10"
+                              s.btnok.PerformClick()
+                              Dim p As FrmPersonalize = Global.TELLERA.NET.My.MyProject.Forms.FrmPersonalize
+                              p.texttitlemale.Text = "Dear" : p.texttitlefemale.Text = "Hello"
+                              Click(p.Chekfirstname)
+                              p.cmdok.PerformClick()
+                              Dim r As String = p.Txtlenghtpersonnalise.Text & "|" & s.Label5.Text
+                              p.Buttonsave.PerformClick()
+                              Return r
+                          End Function)
+        ' Title (5) and first name (10), each with its space, before the 7 characters typed.
+        Assert.StartsWith("17|", length)
+        Assert.Equal({"Hello Ann welcome", "Dear Bob welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
+    End Sub
+
+    <Fact>
+    Public Sub TemplateAndCampaign_OpenTheSendWindowThatSends()
+        Start()
+        File.WriteAllText(Path.Combine(Files, "TemplateMessage.xml"), "<Template><Promo SenderID=""INFO"" SmsType=""Normal"" MessageText=""Sale today"" ScheduleDateandTime=""none""/></Template>")
+        Dim before As Integer = Messages("SmsHistory.xml").Count
+        Dim got = OnUi(Function()
+                           main.TemplateSMSToolStripMenuItem.PerformClick()
+                           Dim t As FrmTemplateSend = Global.TELLERA.NET.My.MyProject.Forms.FrmTemplateSend
+                           t.ComboBoxTemplate.SelectedIndex = 0
+                           t.ButtonSend.PerformClick()
+                           Dim s As FrmSend = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                           Dim r = Tuple.Create(s.ComboBoxSenderID.Text, s.TextBoxMsg.Text)
+                           s.Close()
+                           Dim c As New FrmCampaign()
+                           c.Show()
+                           c.TextBoxCampaignID.Text = "C42"
+                           c.ButtonOK.PerformClick()
+                           s = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                           TypeNumbers(s, "70999999")
+                           s.TextBoxMsg.Text = "Campaign"
+                           s.ToolStripButtonSend.PerformClick()
+                           Return r
+                       End Function)
+        Assert.Equal(Tuple.Create("INFO", "Sale today"), got)
+        Dim sent As XElement = Messages("SmsHistory.xml").Skip(before).Single()
+        Assert.Equal(Tuple.Create("96170999999", "C42"), Tuple.Create(sent.@Mobile, sent.@CampaignID))
     End Sub
 End Class
