@@ -15,11 +15,14 @@ Imports TELLERA.NET
 Public Class SendTests
     Implements IClassFixture(Of SendTests.GatewayStop)
 
-    ''' <summary>Stops the gateway stand-in after the last test of the class.</summary>
+    ''' <summary>Stops the gateway stand-in after the last test of the class and points the program back at its settings.</summary>
     Public Class GatewayStop
         Implements IDisposable
         Public Sub Dispose() Implements IDisposable.Dispose
             If gateway IsNot Nothing AndAlso Not gateway.HasExited Then gateway.Kill()
+            Global.TELLERA.NET.My.MySettings.Default.Reload()
+            StrServerReference = Global.TELLERA.NET.My.MySettings.Default.TELLERA_NET_ValsanorefUpdate_ValsanoService
+            StrServerProduction = StrServerReference
         End Sub
     End Class
 
@@ -47,14 +50,26 @@ Public Class SendTests
         Dim url As String = "http://127.0.0.1:" & port & "/Soap/service/gateway"
         Global.TELLERA.NET.My.MySettings.Default("TELLERA_NET_ValsanorefUpdate_ValsanoService") = url
         Global.TELLERA.NET.My.MySettings.Default("RestApiBase") = "http://127.0.0.1:" & port & "/api/"
-        If Directory.Exists(Files) Then Directory.Delete(Files, True)
-        Directory.CreateDirectory(Files)
+        ' The program may be running already (StartTests): then it only takes the account and the servers.
+        main = Application.OpenForms.OfType(Of FrmMain)().FirstOrDefault()
+        If main Is Nothing Then
+            If Directory.Exists(Files) Then Directory.Delete(Files, True)
+            Directory.CreateDirectory(Files)
+        End If
         File.WriteAllText(Path.Combine(Files, "SystemIPsProtocol.xml"), "<IPs><IP1>" & url & "</IP1><IP2>" & url & "</IP2></IPs>")
         Account("test", "test123")
-        Dim ui As New Thread(Sub() GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
-        ui.IsBackground = True
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
+        If main IsNot Nothing Then
+            StrServerReference = url : StrServerProduction = url
+            OnUi(Function()
+                     Call New ClassEvents().GetXMLAccount(strXMLAccountPath)
+                     Return 0
+                 End Function)
+        Else
+            Dim ui As New Thread(Sub() GetType(FrmMain).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
+            ui.IsBackground = True
+            ui.SetApartmentState(ApartmentState.STA)
+            ui.Start()
+        End If
         ' Message boxes are answered (OK / Yes) and kept, whatever thread shows them.
         Dim closer As New Thread(Sub()
                                      Do
