@@ -167,7 +167,7 @@ Partial Public Class FrmSend
                         If smstype = "Arabic" Or smstype = "ArabicFlash" Then
                             unit = 1 * (nbMobiles + 1)
                             strNewMessage = TextBoxMsg.Text
-                            strNewUnicode = CLSEVENT.GetUnicode(Message)
+                            strNewUnicode = CLSEVENT.GetUnicode(TextBoxMsg.Text)
                         Else
                             If smstype = "Long" Then
                                 ' Long parts hold 153 characters against 160 for a single message,
@@ -327,7 +327,7 @@ Partial Public Class FrmSend
                         If smstype = "Arabic" Or smstype = "ArabicFlash" Then
                             unit = 1 * (nbMobiles + 1)
                             strNewMessage = TextBoxMsg.Text
-                            strNewUnicode = CLSEVENT.GetUnicode(Message)
+                            strNewUnicode = CLSEVENT.GetUnicode(TextBoxMsg.Text)
                         Else
                             If smstype = "Long" Then
                                 unit = Math.Ceiling(TextBoxMsg.Text.Length / 153)
@@ -469,7 +469,7 @@ Partial Public Class FrmSend
                         If smstype = "Arabic" Or smstype = "ArabicFlash" Then
                             unit = 1 * (nbMobiles + 1)
                             strNewMessage = TextBoxMsg.Text
-                            strNewUnicode = CLSEVENT.GetUnicode(Message)
+                            strNewUnicode = CLSEVENT.GetUnicode(TextBoxMsg.Text)
                         Else
                             If smstype = "Long" Then
                                 unit = Math.Ceiling(TextBoxMsg.Text.Length / 153)

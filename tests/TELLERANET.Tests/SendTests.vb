@@ -212,12 +212,12 @@ Public Class SendTests
         Dim s As FrmSend = OpenSend()
         OnUi(Function()
                  TypeNumbers(s, "70555555")
-                 s.TextBoxMsg.Text = "Queued"
+                 s.TextBoxMsg.Text = "مرحبا"
                  s.ToolStripButtonOutbox.PerformClick()
                  Return 0
              End Function)
         Dim queued As XElement = Messages("SmsOutbox.xml").Last()
-        Assert.Equal("Queued", queued.@Message)
+        Assert.Equal(Tuple.Create("مرحبا", "Arabic", New ClassEvents().GetUnicode("مرحبا")), Tuple.Create(queued.@Message, queued.@SmsType, queued.@UniCodee))
         Dim got = OnUi(Function()
                            main.txtoutorsent.Text = "o"
                            main.clickoutbox()
@@ -227,7 +227,7 @@ Public Class SendTests
                            Return Tuple.Create(Mobiles(f), f.TextBoxMsg.Text, f.txtoutboxid.Text)
                        End Function)
         Assert.Equal({"96170555555"}, got.Item1)
-        Assert.Equal("Queued", got.Item2)
+        Assert.Equal("مرحبا", got.Item2)
         Assert.Equal(queued.@MessageID, got.Item3)
     End Sub
 
