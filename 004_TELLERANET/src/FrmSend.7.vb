@@ -350,9 +350,8 @@ err:
     Private Sub chkGroups_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkGroups.CheckedChanged
         Dim nodeIndex As Integer
 
-        ' Assumes at least nine top-level groups. Each change also cascades to the children
-        ' through AfterCheck.
-        For nodeIndex = 0 To 8
+        ' Each change also cascades to the children through AfterCheck.
+        For nodeIndex = 0 To trGroups.Nodes.Count - 1
             trGroups.Nodes(nodeIndex).Checked = chkGroups.Checked
         Next
 

@@ -336,7 +336,7 @@ Public Class SendTests
         Dim before As Integer = Messages("SmsOutbox.xml").Count
         Dim length = OnUi(Function()
                               s.ToolStripButtonSendtoGroup.PerformClick()
-                              s.trGroups.Nodes(0).Checked = True
+                              s.chkGroups.Checked = True
                               s.ButtonOK.PerformClick()
                               s.TextBoxMsg.Text = "welcome"
                               s.ToolStripButtonPersonalize.PerformClick()
