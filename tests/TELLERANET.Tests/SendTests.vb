@@ -241,13 +241,16 @@ Public Class SendTests
                            TypeNumbers(s, "70666666")
                            s.ListViewSendToMobiles.Items(0).Selected = True
                            s.ToolStripButtonExclude.PerformClick()
+                           s.BtnAddOptOut.PerformClick()
+                           Dim optOut As String = s.TextBoxMsg.Text
                            s.ToolStripButtonClear.PerformClick()
                            TypeNumbers(s, "70666666")
-                           Dim r = Tuple.Create(s.ListViewSendToMobiles.Items.Count, s.TextBoxMsg.Text)
+                           Dim r = Tuple.Create(s.ListViewSendToMobiles.Items.Count, s.TextBoxMsg.Text & optOut)
                            s.ToolStripButtonClose.PerformClick()
                            Return Tuple.Create(r.Item1, r.Item2, s.IsDisposed)
                        End Function)
-        Assert.Equal(Tuple.Create(0, "", True), got)
+        ' The opt-out number of TESTSENDER (its originator id at the gateway) went into the message before Clear.
+        Assert.Equal(Tuple.Create(0, " OptOut:1", True), got)
     End Sub
 
     <Theory>
