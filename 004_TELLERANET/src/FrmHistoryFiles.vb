@@ -108,7 +108,10 @@ Public Class FrmHistoryFiles
                   Message = xe.Attribute("Message").Value, _
                   ScheduleDate = xe.Attribute("ScheduleDate").Value, _
                   Unicodee = xe.Attribute("UniCodee").Value, _
-                  Personalize = xe.Attribute("Personalize").Value
+                  Personalize = xe.Attribute("Personalize").Value, _
+                  CampaignID = xe.Attribute("CampaignID").Value, _
+                  MobileCount = xe.Attribute("MobileCount").Value, _
+                  MobileDelivery = xe.Attribute("MobileDelivery").Value
 
             ' Matches the index of the item just added, because the list was cleared at the start.
             Dim linqCount As Integer = 0
@@ -125,6 +128,9 @@ Public Class FrmHistoryFiles
                 FrmMain.ListViewMain.Items(linqCount).SubItems.Add(Trim(r.ScheduleDate))
                 FrmMain.ListViewMain.Items(linqCount).SubItems.Add(Trim(r.Unicodee))
                 FrmMain.ListViewMain.Items(linqCount).SubItems.Add("Sent")
+                FrmMain.ListViewMain.Items(linqCount).SubItems.Add(Trim(r.CampaignID))
+                FrmMain.ListViewMain.Items(linqCount).SubItems.Add(Trim(r.MobileCount))
+                FrmMain.ListViewMain.Items(linqCount).SubItems.Add(Trim(r.MobileDelivery))
                 linqCount += 1
             Next
 

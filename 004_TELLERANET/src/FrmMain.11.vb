@@ -40,4 +40,36 @@ Partial Public Class FrmMain
             StoreError("<getScheduledMessages/FrmMain> " & ex.Message)
         End Try
     End Sub
+
+    Private Sub CalculateBalanceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalculateBalanceToolStripMenuItem.Click
+        boolUnitsRemaining = True
+        getUnits()
+    End Sub
+
+    Private Sub CampaignSMSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CampaignSMSToolStripMenuItem.Click
+        FrmCampaign.Show()
+    End Sub
+
+    ''' <summary>History Report: the history files, as the explorer bar's History files item lists them.</summary>
+    Private Sub HistoryReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HistoryReportToolStripMenuItem.Click
+        FrmHistoryFiles.Show()
+        FrmHistoryFiles.BringToFront()
+        FrmHistoryFiles.LstviewHistory.Items.Clear()
+        For Each fil As String In System.IO.Directory.GetFiles(Application.StartupPath.ToString & "\Files", "SmsHistory*")
+            FrmHistoryFiles.LstviewHistory.Items.Add(System.IO.Path.GetFileName(fil))
+        Next
+    End Sub
+
+    ''' <summary>Enter on the list opens the selected message as a double-click does.</summary>
+    Private Sub ListViewMain_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ListViewMain.KeyPress
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso ListViewMain.SelectedItems.Count > 0 Then ListViewMain_DoubleClick(sender, e)
+    End Sub
+
+    ''' <summary>Counterpart of UltraExplorerBar1_GroupClick: the bar takes its full size again.</summary>
+    Private Sub UltraExplorerBar2_GroupClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinExplorerBar.GroupEventArgs) Handles UltraExplorerBar2.GroupClick
+        Select Case e.Group.Text
+            Case "Settings", "History"
+                UltraExplorerBar2.Size = New Size(190, 539)
+        End Select
+    End Sub
 End Class

@@ -269,6 +269,9 @@ Err_M:
                     ListViewMain.Items(CStr(i)).SubItems.Add(8).Text = xnode.Attributes("ScheduleDate").Value
                     ListViewMain.Items(CStr(i)).SubItems.Add(9).Text = xnode.Attributes("UniCodee").Value
                     ListViewMain.Items(CStr(i)).SubItems.Add(10).Text = xnode.Attributes("Personalize").Value
+                    ListViewMain.Items(CStr(i)).SubItems.Add(11).Text = xnode.Attributes("CampaignID").Value
+                    ListViewMain.Items(CStr(i)).SubItems.Add(12).Text = xnode.Attributes("MobileCount").Value
+                    ListViewMain.Items(CStr(i)).SubItems.Add(13).Text = xnode.Attributes("MobileDelivery").Value
                 End If
                 ' This runs for matching and non-matching nodes alike, which keeps each key equal
                 ' to the node index.
@@ -303,6 +306,9 @@ Err_M:
                     ListViewMain.Items(CStr(j)).SubItems.Add(8).Text = xnode.Attributes("ScheduleDate").Value
                     ListViewMain.Items(CStr(j)).SubItems.Add(9).Text = xnode.Attributes("UniCodee").Value
                     ListViewMain.Items(CStr(j)).SubItems.Add(10).Text = xnode.Attributes("Personalize").Value
+                    ListViewMain.Items(CStr(j)).SubItems.Add(11).Text = xnode.Attributes("CampaignID").Value
+                    ListViewMain.Items(CStr(j)).SubItems.Add(12).Text = xnode.Attributes("MobileCount").Value
+                    ListViewMain.Items(CStr(j)).SubItems.Add(13).Text = xnode.Attributes("MobileDelivery").Value
 
                 End If
                 j = j + 1

@@ -584,6 +584,7 @@ Partial Public Class FrmMain
                                         HttpUtility.UrlEncode(key), HttpUtility.UrlEncode(NameValueColl_json_status(key)))
                                 Next
                                 jsonString_status.Length -= 1
+                                rest_json.Body = jsonString_status.ToString()
 
                                 FrmProgressBar.ListBoxProgressbar.Items.Add("Request sent succesfully :" & StrErrMessage)
 
@@ -1443,6 +1444,7 @@ Partial Public Class FrmMain
                                     HttpUtility.UrlEncode(key), HttpUtility.UrlEncode(NameValueColl_json_status(key)))
                             Next
                             jsonString_status.Length -= 1
+                            rest_json.Body = jsonString_status.ToString()
 
                             If callWebServiceStatus(rest_json) Then
                                 Dim numberOfMobiles As Long = CountWordInString(strMobile, ",")

@@ -229,12 +229,11 @@ Module Module1
     Public strHttp = System.Windows.Forms.Application.StartupPath.ToString & "\Files\SystemIPsProtocol.xml"
 
     ''' <summary>
-    ''' Writes IP into the CampaignID attribute of each Message whose Tick is listed in strid, then
+    ''' Writes IP into the CampaignID attribute of each Message whose ID is listed in strid, then
     ''' rewrites the whole file at path; Messages not listed keep their values.
     ''' </summary>
     Public Sub FlagIpdown(ByVal strid As String, ByVal path As String, ByVal IP As String)
-        ' Ids arrive joined by "!#!". An empty strid splits into one empty id, which matches
-        ' Messages whose Tick is empty; duplicate ids do no harm because Contains only tests
+        ' Ids arrive joined by "!#!"; duplicate ids do no harm because Contains only tests
         ' membership.
         Dim arrstring() As String = Split(strid, "!#!")
         Dim var As New List(Of String)
@@ -242,10 +241,7 @@ Module Module1
             var.Add(arrstring(i))
         Next
         Dim doc As XDocument = XDocument.Load(path)
-        ' Every Message element needs a Tick child: Element("Tick") returns Nothing when it is
-        ' absent, reading Value then throws before Save, and the file stays as it was; nothing
-        ' here catches the exception.
-        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Element("Tick").Value) Select c
+        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Attribute("ID").Value) Select c
         For Each item In list
             item.SetAttributeValue("CampaignID", IP)
         Next
@@ -264,8 +260,7 @@ Module Module1
             var.Add(arrstring(i))
         Next
         Dim doc As XDocument = XDocument.Load(path)
-        ' Same Tick rule as FlagIpdown: a Message without Tick throws before anything is saved.
-        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Element("Tick").Value) Select c
+        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Attribute("ID").Value) Select c
         For Each item In list
             item.SetAttributeValue("Personalize", "Sent")
         Next

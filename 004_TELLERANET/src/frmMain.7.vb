@@ -118,6 +118,9 @@ Partial Public Class FrmMain
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(8).Text = subnode.Attributes("ScheduleDate").Value
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(9).Text = subnode.Attributes("UniCodee").Value
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(10).Text = subnode.Attributes("Personalize").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(11).Text = subnode.Attributes("CampaignID").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(12).Text = subnode.Attributes("MobileCount").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(13).Text = subnode.Attributes("MobileDelivery").Value
 
                                             intCounteroutbox = intCounteroutbox + 1
                                         End If
@@ -163,6 +166,9 @@ Partial Public Class FrmMain
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(8).Text = subnode.Attributes("ScheduleDate").Value
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(9).Text = subnode.Attributes("UniCodee").Value
                                             Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(10).Text = subnode.Attributes("Personalize").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(11).Text = subnode.Attributes("CampaignID").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(12).Text = subnode.Attributes("MobileCount").Value
+                                            Me.ListViewMain.Items(intCounteroutbox).SubItems.Add(13).Text = subnode.Attributes("MobileDelivery").Value
                                             intCounteroutbox = intCounteroutbox + 1
                                         End If
                                     Next

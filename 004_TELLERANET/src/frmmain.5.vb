@@ -13,7 +13,7 @@ Partial Public Class FrmMain
 
     ''' <summary>
     ''' Deletes the selected rows from the outbox or sent XML file after the user confirms. The
-    ''' schedule view only records the selection in shared flags. Every path then refreshes the
+    ''' schedule view deletes them on the gateway (deleteScheduledTemplate). Every path then refreshes the
     ''' record count and clears the detail boxes.
     ''' </summary>
     Private Sub ToolStripButtonDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonDelete.Click
@@ -32,8 +32,8 @@ Partial Public Class FrmMain
             ' Taken before anything is removed. It decides between rebuilding the whole file and
             ' removing nodes one by one.
             totallistview = ListViewMain.SelectedItems.Count
-            ' Schedule view: no file is touched here. The loop overwrites strSMSIDz on each hit,
-            ' so it ends holding the last selected row's ID.
+            ' Schedule view: no file is touched here; each selected message is deleted on the
+            ' gateway by its MessageID, then the view is fetched again.
             If boolClickSchedule = True Then
                 boolGetSchedule = False
 
@@ -41,8 +41,10 @@ Partial Public Class FrmMain
                 For d As Integer = 0 To ListViewMain.Items.Count - 1
                     If ListViewMain.Items(d).Selected = True Then
                         strSMSIDz = ListViewMain.Items(d).Text
+                        NewAccountService().deleteScheduledTemplate(ListViewMain.Items(d).SubItems(1).Text)
                     End If
                 Next
+                getScheduledMessages()
                 Me.Cursor = Cursors.Arrow
                 Exit Sub
             Else
@@ -75,8 +77,8 @@ Partial Public Class FrmMain
                         ' remaining rows in reverse of their on-screen order.
                         For c = ListViewMain.Items.Count - 1 To 0 Step -1
                             If ListViewMain.Items(c).Selected = False Then
-                                ' Each row must have the item text plus subitems 1 to 11, giving
-                                ' 12 fields in Split indexes 0 to 11.
+                                ' Each row must have the item text plus subitems 1 to 14, giving
+                                ' 15 fields in Split indexes 0 to 14.
                                 output1 = ListViewMain.Items(c).Text & globalSeparator _
                             & ListViewMain.Items(c).SubItems.Item(1).Text & globalSeparator _
                             & ListViewMain.Items(c).SubItems.Item(2).Text & globalSeparator _
@@ -88,7 +90,10 @@ Partial Public Class FrmMain
                             & ListViewMain.Items(c).SubItems.Item(8).Text & globalSeparator _
                             & ListViewMain.Items(c).SubItems.Item(9).Text & globalSeparator _
                             & ListViewMain.Items(c).SubItems.Item(10).Text & globalSeparator _
-                            & ListViewMain.Items(c).SubItems.Item(11).Text
+                            & ListViewMain.Items(c).SubItems.Item(11).Text & globalSeparator _
+                            & ListViewMain.Items(c).SubItems.Item(12).Text & globalSeparator _
+                            & ListViewMain.Items(c).SubItems.Item(13).Text & globalSeparator _
+                            & ListViewMain.Items(c).SubItems.Item(14).Text
                                 sw.WriteLine(output1)
                             End If
                         Next
@@ -117,9 +122,9 @@ Partial Public Class FrmMain
                             node.SetAttribute("ScheduleDate", strMsgDetails(9))
                             node.SetAttribute("UniCodee", strMsgDetails(10))
                             node.SetAttribute("Personalize", strMsgDetails(11))
-                            node.SetAttribute("CampaignID", strMsgDetails(11))
-                            node.SetAttribute("MobileCount", strMsgDetails(11))
-                            node.SetAttribute("MobileDelivery", strMsgDetails(11))
+                            node.SetAttribute("CampaignID", strMsgDetails(12))
+                            node.SetAttribute("MobileCount", strMsgDetails(13))
+                            node.SetAttribute("MobileDelivery", strMsgDetails(14))
 
                             ' This picks the first child element of the root named Messages.
                             oDoc.DocumentElement("Messages").AppendChild(node)
@@ -162,6 +167,9 @@ Partial Public Class FrmMain
                                         ListViewMain.Items.Item(rowCounter).SubItems.Add(8).Text = (Node.Attributes("ScheduleDate").Value)
                                         ListViewMain.Items.Item(rowCounter).SubItems.Add(9).Text = (Node.Attributes("UniCodee").Value)
                                         ListViewMain.Items.Item(rowCounter).SubItems.Add(10).Text = (Node.Attributes("Personalize").Value)
+                                        ListViewMain.Items.Item(rowCounter).SubItems.Add(11).Text = (Node.Attributes("CampaignID").Value)
+                                        ListViewMain.Items.Item(rowCounter).SubItems.Add(12).Text = (Node.Attributes("MobileCount").Value)
+                                        ListViewMain.Items.Item(rowCounter).SubItems.Add(13).Text = (Node.Attributes("MobileDelivery").Value)
                                         rowCounter = rowCounter + 1
                                     End If
                                 Next
@@ -230,7 +238,10 @@ exitif:     Next
                                 & ListViewMain.Items(c).SubItems.Item(8).Text & globalSeparator _
                                 & ListViewMain.Items(c).SubItems.Item(9).Text & globalSeparator _
                                 & ListViewMain.Items(c).SubItems.Item(10).Text & globalSeparator _
-                                & ListViewMain.Items(c).SubItems.Item(11).Text
+                                & ListViewMain.Items(c).SubItems.Item(11).Text & globalSeparator _
+                                & ListViewMain.Items(c).SubItems.Item(12).Text & globalSeparator _
+                                & ListViewMain.Items(c).SubItems.Item(13).Text & globalSeparator _
+                                & ListViewMain.Items(c).SubItems.Item(14).Text
                                     sw.WriteLine(output1)
                                 End If
                             Next
@@ -257,9 +268,9 @@ exitif:     Next
                                 node.SetAttribute("ScheduleDate", strMsgDetails(9))
                                 node.SetAttribute("UniCodee", strMsgDetails(10))
                                 node.SetAttribute("Personalize", strMsgDetails(11))
-                                node.SetAttribute("CampaignID", strMsgDetails(11))
-                                node.SetAttribute("MobileCount", strMsgDetails(11))
-                                node.SetAttribute("MobileDelivery", strMsgDetails(11))
+                                node.SetAttribute("CampaignID", strMsgDetails(12))
+                                node.SetAttribute("MobileCount", strMsgDetails(13))
+                                node.SetAttribute("MobileDelivery", strMsgDetails(14))
 
                                 oDoc.DocumentElement("Messages").AppendChild(node)
                                 oLine1 = readfile.ReadLine()
@@ -295,6 +306,9 @@ exitif:     Next
                                             ListViewMain.Items.Item(rowCounter).SubItems.Add(8).Text = (Node.Attributes("ScheduleDate").Value)
                                             ListViewMain.Items.Item(rowCounter).SubItems.Add(9).Text = (Node.Attributes("UniCodee").Value)
                                             ListViewMain.Items.Item(rowCounter).SubItems.Add(10).Text = (Node.Attributes("Personalize").Value)
+                                            ListViewMain.Items.Item(rowCounter).SubItems.Add(11).Text = (Node.Attributes("CampaignID").Value)
+                                            ListViewMain.Items.Item(rowCounter).SubItems.Add(12).Text = (Node.Attributes("MobileCount").Value)
+                                            ListViewMain.Items.Item(rowCounter).SubItems.Add(13).Text = (Node.Attributes("MobileDelivery").Value)
                                             rowCounter = rowCounter + 1
                                         End If
                                     Next

@@ -160,7 +160,7 @@ Namespace Infragistics.Win.UltraWinExplorerBar
                 ExpandedChanged(open)
             End If
             For Each group As UltraExplorerBarGroup In _groups
-                Dim header As New Button With {.Text = group.Text, .FlatStyle = FlatStyle.Flat, .BackColor = SystemColors.Control,
+                Dim header As New Button With {.Text = group.Text, .FlatStyle = FlatStyle.Flat, .BackColor = SystemColors.Control, .ForeColor = SystemColors.ControlText,
                     .Font = New Font(Font, FontStyle.Bold), .TextAlign = ContentAlignment.MiddleLeft, .Tag = group}
                 header.FlatAppearance.BorderColor = SystemColors.ControlDark
                 AddHandler header.Click, AddressOf HeaderClicked
@@ -181,7 +181,7 @@ Namespace Infragistics.Win.UltraWinExplorerBar
         Private Function MakeItemButton(group As UltraExplorerBarGroup, item As UltraExplorerBarItem) As Button
             Dim large As Boolean = _groupSettings.Style = GroupStyle.LargeImagesWithText
             Dim appearance As Appearance = PickAppearance(item, group, large)
-            Dim button As New Button With {.Text = item.Text, .FlatStyle = FlatStyle.Flat, .Tag = item,
+            Dim button As New Button With {.Text = item.Text, .FlatStyle = FlatStyle.Flat, .Tag = item, .ForeColor = SystemColors.ControlText,
                 .BackColor = If(item.Checked, SystemColors.GradientInactiveCaption, BackColor)}
             button.FlatAppearance.BorderSize = 0
             If appearance IsNot Nothing Then
