@@ -331,6 +331,7 @@ errCategory:
 
             Dim iStream As New IO.StreamReader(Response.GetResponseStream(), System.Text.Encoding.GetEncoding("UTF-8"))
             Dim strResponseValue As String = iStream.ReadToEnd()
+            iStream.Close()
             Dim syc_client = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
             Dim strSuccess = syc_client.Success
             api.response = strResponseValue
@@ -423,6 +424,7 @@ errCategory:
 
             Dim iStream As New IO.StreamReader(Response.GetResponseStream(), System.Text.Encoding.GetEncoding("UTF-8"))
             Dim strResponseValue As String = iStream.ReadToEnd()
+            iStream.Close()
             Dim syc_client = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
             Dim strSuccess = syc_client.Success
             Dim strStatus = syc_client.Status
