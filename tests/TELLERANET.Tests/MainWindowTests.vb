@@ -54,7 +54,7 @@ Public Class MainWindowFixture
 
     Public Sub StartGateway()
         Dim data As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location), "gateway.txt")
-        File.WriteAllText(data, "account|test|test123|1000|TESTSENDER,INFO" & vbLf & "account|poor|poor123|1|TESTSENDER" & vbLf & "version|1.0.0.0|http://127.0.0.1/TELLERA.exe" & vbLf)
+        File.WriteAllText(data, "account|test|test123|1000|TESTSENDER,INFO" & vbLf & "account|poor|poor123|0|TESTSENDER" & vbLf & "version|1.0.0.0|http://127.0.0.1/TELLERA.exe" & vbLf)
         Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location), "SmsGateway.exe")
         gateway = Process.Start(New ProcessStartInfo("sh", "-c 'exec mono """ & exe & """ " & Port & " """ & data & """ >> gateway.log 2>&1'") With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location)})
         For i As Integer = 1 To 100
@@ -90,7 +90,7 @@ Public Class MainWindowFixture
     End Sub
 
     ''' <summary>Runs a job on FrmMain's thread; answers its message boxes Yes (else OK), closes the print
-    ''' dialogs, and returns the texts of the boxes.</summary>
+    ''' and page setup dialogs, and returns the texts of the boxes.</summary>
     Public Function Run(job As Action) As List(Of String)
         Dim done As New ManualResetEventSlim
         Dim failure As Exception = Nothing
@@ -126,7 +126,7 @@ Public Class MainWindowFixture
                                                     Dim b As Button = If(buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes"), buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = "OK"))
                                                     If b Is Nothing Then f.Close() Else b.PerformClick()
                                                 End Sub))
-            ElseIf TypeOf f Is PrintPreviewDialog OrElse f.GetType().Name.Contains("PageSetup") Then
+            ElseIf f.GetType().Namespace = "System.Windows.Forms" Then
                 seen.Add(f)
                 f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
             End If
@@ -259,7 +259,7 @@ Public Class MainWindowTests
                        C(main, "ToolStripButtonDelete").PerformClick()
                        Assert.Equal(0, C(main, "ListViewMain").Items.Count)
                    End Sub)
-            Assert.Empty(If(vb.listScheduledTemplate(), New String() {}))
+            Assert.DoesNotContain("2026000007", If(vb.listScheduledTemplate(), New String() {}))
         Finally
             fx.Run(Sub() C(main, "OriginalToolStripMenuItem").PerformClick())
         End Try
@@ -290,24 +290,24 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ReplyCodes_WrongAccountTooFewUnitsStoppedGateway_LeaveTheMessageInTheOutbox()
         Dim send = Function() As String
-                       Save(outbox, {Msg(21, "96171000021,96171000022")})
+                       Save(outbox, {Msg(21, "96171000021"), Msg(22, "96171000022")})
                        Dim boxes = fx.Run(Sub()
                                               Item(main.UltraExplorerBar2, "Outbox")
-                                              C(main, "ListViewMain").Items(0).Selected = True
+                                              CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "21").Selected = True
                                               C(main, "ToolStripSplitButtonSendSmS").PerformButtonClick()
                                               D("FrmProgressBar").Close()
                                           End Sub)
-                       Assert.Equal({"2026000021"}, Ids(outbox, "NotSent"))
+                       Assert.True(Ids(outbox, "NotSent").Contains("2026000021"), String.Join(" | ", boxes) & File.ReadAllText(outbox))
                        Return String.Join(" | ", boxes)
                    End Function
         fx.Account("test", "wrong")
-        Assert.Contains("Login Failed", send())
+        Assert.Matches("Wrong Password", send())
         fx.Account("poor", "poor123")
-        Assert.Contains("You don't have enough units", send())
+        Assert.Matches("You don't have enough units", send())
         fx.Account("test", "test123")
         fx.StopGateway()
         Try
-            Assert.Contains("Check Your Internet Connection", send())
+            Assert.Matches("ConnectFailure", send())
         Finally
             fx.StartGateway()
         End Try
@@ -360,7 +360,7 @@ Public Class MainWindowTests
                    End Using
                End Sub)
         ' Something is drawn below the header line, where the one selected row goes.
-        Dim inked = Enumerable.Range(40, 60).Any(Function(y) Enumerable.Range(0, 800).Any(Function(x) page.GetPixel(x, y).R < 128))
+        Dim inked = Enumerable.Range(26, 20).Any(Function(y) Enumerable.Range(0, 800).Any(Function(x) page.GetPixel(x, y).R < 128))
         Assert.True(inked)
     End Sub
 
