@@ -53,10 +53,10 @@ Public Class MainWindowFixture
     End Sub
 
     Public Sub StartGateway()
-        Dim data As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location), "gateway.txt")
+        Dim data As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(MainWindowFixture).Assembly.CodeBase).LocalPath), "gateway.txt")
         File.WriteAllText(data, "account|test|test123|1000|TESTSENDER,INFO" & vbLf & "account|poor|poor123|0|TESTSENDER" & vbLf & "version|1.0.0.0|http://127.0.0.1/TELLERA.exe" & vbLf)
-        Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location), "SmsGateway.exe")
-        gateway = Process.Start(New ProcessStartInfo("sh", "-c 'exec mono """ & exe & """ " & Port & " """ & data & """ >> gateway.log 2>&1'") With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(GetType(MainWindowFixture).Assembly.Location)})
+        Dim exe As String = Path.Combine(Path.GetDirectoryName(New Uri(GetType(MainWindowFixture).Assembly.CodeBase).LocalPath), "SmsGateway.exe")
+        gateway = Process.Start(New ProcessStartInfo("sh", "-c 'exec mono """ & exe & """ " & Port & " """ & data & """ >> gateway.log 2>&1'") With {.UseShellExecute = False, .WorkingDirectory = Path.GetDirectoryName(New Uri(GetType(MainWindowFixture).Assembly.CodeBase).LocalPath)})
         For i As Integer = 1 To 100
             Try
                 Using c As New TcpClient("127.0.0.1", Port)
