@@ -22,6 +22,9 @@ Public Class MainWindowFixture
     Public ReadOnly Port As Integer
     Public Main As FrmMain
     Private gateway As Process
+    Private saved As Object()
+    Private ReadOnly Module1 As Type = GetType(FrmMain).Assembly.GetType("TELLERA.NET.Module1")
+    Private ReadOnly Settings As Object = GetType(FrmMain).Assembly.GetType("TELLERA.NET.My.MySettings").GetProperty("Default").GetValue(Nothing)
 
     Public Sub New()
         Dim l As New TcpListener(IPAddress.Loopback, 0)
@@ -46,9 +49,9 @@ Public Class MainWindowFixture
             Thread.Sleep(1000)
         End If
         Account("test", "test123")
+        saved = {Module1.GetField("StrServerReference").GetValue(Nothing), Module1.GetField("StrServerProduction").GetValue(Nothing), Settings("RestApiBase")}
         Servers("http://127.0.0.1:" & Port & "/Soap/service/gateway")
-        Dim settings As Object = GetType(FrmMain).Assembly.GetType("TELLERA.NET.My.MySettings").GetProperty("Default").GetValue(Nothing)
-        settings("RestApiBase") = "http://127.0.0.1:" & Port & "/api/"
+        Settings("RestApiBase") = "http://127.0.0.1:" & Port & "/api/"
         Run(Sub() MainWindowTests.C(Main, "OriginalToolStripMenuItem").PerformClick())
     End Sub
 
@@ -83,9 +86,8 @@ Public Class MainWindowFixture
 
     ''' <summary>Both servers of the program (Module1.StrServerReference/StrServerProduction).</summary>
     Public Sub Servers(url As String)
-        Dim m As Type = GetType(FrmMain).Assembly.GetType("TELLERA.NET.Module1")
-        m.GetField("StrServerReference").SetValue(Nothing, url)
-        m.GetField("StrServerProduction").SetValue(Nothing, url)
+        Module1.GetField("StrServerReference").SetValue(Nothing, url)
+        Module1.GetField("StrServerProduction").SetValue(Nothing, url)
         File.WriteAllText(Path.Combine(Files, "SystemIPsProtocol.xml"), New XElement("IPs", New XElement("IP1", url), New XElement("IP2", url)).ToString())
     End Sub
 
@@ -133,7 +135,11 @@ Public Class MainWindowFixture
         Next
     End Sub
 
+    ''' <summary>The program's servers as they were, for the next start in this process.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        Module1.GetField("StrServerReference").SetValue(Nothing, saved(0))
+        Module1.GetField("StrServerProduction").SetValue(Nothing, saved(1))
+        Settings("RestApiBase") = saved(2)
         StopGateway()
     End Sub
 End Class
