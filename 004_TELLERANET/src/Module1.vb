@@ -260,8 +260,7 @@ Module Module1
             var.Add(arrstring(i))
         Next
         Dim doc As XDocument = XDocument.Load(path)
-        ' Same Tick rule as FlagIpdown: a Message without Tick throws before anything is saved.
-        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Element("Tick").Value) Select c
+        Dim list = From c In doc.Descendants("Message") Where var.Contains(c.Attribute("ID").Value) Select c
         For Each item In list
             item.SetAttributeValue("Personalize", "Sent")
         Next
