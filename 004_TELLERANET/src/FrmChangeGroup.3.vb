@@ -47,11 +47,12 @@ Partial Public Class FrmChangeGroup
     '----------------------------------------------------------------------------------------
     ' NAME:         GridMouseMove
     '
-    ' PURPOSE:      Initiates a drag if the left mouse is down.
-    ' PARAMETERS:   e As MouseEventArgs - event arguments.
+    ' PURPOSE:      Initiates a drag from the grid (sender) if the left mouse is down.
+    ' PARAMETERS:   ByVal sender As Object - the grid the mouse moves over.
+    '               e As MouseEventArgs - event arguments.
     ' RETURNS:      None
 
-    Private Sub GridMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub GridMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
         Select Case e.Button
             Case Windows.Forms.MouseButtons.Left
@@ -60,7 +61,7 @@ Partial Public Class FrmChangeGroup
                 If c_blnGrid1LeftMouseDown Then
                     ' The CSV is built from the current selection at the moment of the move.
                     ' DoDragDrop runs a modal loop and returns when the drag ends.
-                    UltraGrid1.DoDragDrop(GetSelectedData(UltraGrid1), Windows.Forms.DragDropEffects.Copy)
+                    sender.DoDragDrop(GetSelectedData(sender), Windows.Forms.DragDropEffects.Copy)
                 End If
 
         End Select
@@ -107,34 +108,19 @@ Partial Public Class FrmChangeGroup
     '----------------------------------------------------------------------------------------
     ' NAME:         GridDragOver
     '
-    ' PURPOSE:      Enables item to be dropped into grid if the cursor is not hovering over a
-    '               cell.
+    ' PURPOSE:      Enables item to be dropped anywhere on the grid if the drag data
+    '               implements the CSV clipboard format.
     ' PARAMETERS:   e As DragEventArgs - event arguments.
     ' RETURNS:      None
 
     Private Sub GridDragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
 
-        Dim ugData As Infragistics.Win.UltraWinGrid.UltraGrid
         Dim doData As Windows.Forms.DataObject
-        Dim pt As Point
-        Dim uiElem As Infragistics.Win.UIElement
-        Dim ugCell As Infragistics.Win.UltraWinGrid.UltraGridCell
 
-        ugData = sender
         doData = e.Data
         ' Effect is set on every move, which overrides what GridDragEnter chose.
         If doData.GetDataPresent(Windows.Forms.DataFormats.CommaSeparatedValue, True) Then
-            ' Determine if drop location is on the appropriate control.
-            pt = ugData.PointToClient(New Point(e.X, e.Y))
-            uiElem = ugData.DisplayLayout.UIElement.ElementFromPoint(pt)
-            ugCell = uiElem.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell))
-            If ugCell Is Nothing Then
-                ' Not dropped on grid cell.
-                e.Effect = DragDropEffects.All
-            Else
-                ' Dropped on cell.
-                e.Effect = DragDropEffects.None
-            End If
+            e.Effect = DragDropEffects.Copy
         Else
             ' Not CSV data.
             e.Effect = DragDropEffects.None
@@ -146,104 +132,66 @@ Partial Public Class FrmChangeGroup
     '----------------------------------------------------------------------------------------
     ' NAME:         GridDragDrop
     '
-    ' PURPOSE:      Takes a comma-separated set of values and copies it into the grid,
-    '               starting at the cell it is dropped on.
+    ' PURPOSE:      Takes the comma-separated rows dragged from the other grid and moves those
+    '               contacts in PhoneBook.xml to the group and subgroup shown over the grid
+    '               they are dropped on (FreeContacts when its captions are blank), then
+    '               reloads both grids.
     ' PARAMETERS:   e As DragEventArgs - event arguments.
     ' RETURNS:      None
 
-    Private Sub GridDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub GridDragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles UltraGrid1.DragDrop, UltraGrid2.DragDrop
 
-        Dim ugData As Infragistics.Win.UltraWinGrid.UltraGrid
-        Dim pt As Point
-        Dim uiElem As Infragistics.Win.UIElement
-        Dim ugCell As Infragistics.Win.UltraWinGrid.UltraGridCell
+        Dim doData As Windows.Forms.DataObject
 
-        ugData = sender
-        ' Determine if drop location is on the appropriate control.
-        pt = ugData.PointToClient(New Point(e.X, e.Y))
-        uiElem = ugData.DisplayLayout.UIElement.ElementFromPoint(pt)
-        ugCell = uiElem.GetContext(GetType(Infragistics.Win.UltraWinGrid.UltraGridCell))
-        If Not ugCell Is Nothing Then
-            Dim doData As Windows.Forms.DataObject
-            Dim strArray() As String
-            Dim idx As Integer
-
-            doData = e.Data
-            strArray = doData.GetFormats(True)
-            For idx = 0 To strArray.Length - 1
-                System.Console.WriteLine(strArray(idx))
-            Next
+        doData = e.Data
+        Try
             If doData.GetDataPresent(Windows.Forms.DataFormats.CommaSeparatedValue, True) Then
                 Dim msDrop As System.IO.MemoryStream
+                Dim grp As String = If(sender Is UltraGrid1, Label1.Text, Label3.Text)
+                Dim subgrp As String = If(sender Is UltraGrid1, Label2.Text, Label4.Text)
 
                 msDrop = doData.GetData(DataFormats.CommaSeparatedValue, True)
-                System.Console.WriteLine("Length=" & msDrop.Length.ToString)
-                Dim ugCurCell As Infragistics.Win.UltraWinGrid.UltraGridCell
-
-                ' Assign value of cell to input from stream.
-                ugCurCell = ugCell
                 ' The reader uses the default UTF-8 decoding, matching how GetSelectedData encoded
                 ' the text.
                 Dim sr As New System.IO.StreamReader(msDrop)
                 Dim strLine As String
+                Dim xdoc As XDocument = XDocument.Load(strPhoneBookPath)
+                Dim xTarget As XElement = If(grp = "", xdoc.Root.Element("FreeContacts"), xdoc.Root.Element("Groups").Element(grp).Element(subgrp))
 
                 strLine = sr.ReadLine
-                System.Console.WriteLine(strLine)
                 Dim objCSV As New clsCSV
 
-                Do Until strLine Is Nothing
-                    ' A line ends when its text is used up or when the row runs out of columns,
-                    ' whichever comes first.
+                ' GetSelectedData ends its text with Chr(0) after the last line break.
+                Do Until strLine Is Nothing OrElse strLine = Chr(0)
+                    ' A row line holds the 14 columns, each followed by a comma: 0 first name,
+                    ' 2 mobile, 12 group and 13 subgroup of the contact as it is now.
+                    Dim fields As New List(Of String)
                     Do While strLine <> ""
-                        Select Case ugCurCell.Column.DataType.ToString
-                            Case GetType(String).ToString
-                                ugCurCell.Value = objCSV.GetNextField(strLine)
-                            Case GetType(Decimal).ToString
-                                Try
-                                    ' Text that CDec cannot parse, in the current culture, writes
-                                    ' 0 rather than stopping the drop.
-                                    ugCurCell.Value = CDec(objCSV.GetNextField(strLine))
-                                Catch
-                                    ugCurCell.Value = 0
-                                End Try
-                            ' Columns that are neither String nor Decimal still take a field and
-                            ' discard it, so later fields stay lined up with their columns.
-                            Case Else
-                                objCSV.GetNextField(strLine)
-                        End Select
-                        ' Moving past the last column raises an exception here. The catch ends
-                        ' this line, and its remaining fields are dropped.
-                        Try
-                            ugCurCell = ugCurCell.Row.Cells(ugCurCell.Column.Index + 1)
-                        Catch
-                            Exit Do
-                        End Try
+                        fields.Add(objCSV.GetNextField(strLine))
                     Loop
-                    strLine = sr.ReadLine
-                    ' GetSelectedData ends its text with Chr(0) after the last line break. That
-                    ' terminator arrives here as a line of its own and is turned into an empty
-                    ' line, so no cell is written from it.
-                    If strLine = Chr(0) Then strLine = ""
-                    If Not strLine Is Nothing Then
-                        ' The drop never adds rows. Lines beyond the last sibling row are
-                        ' discarded.
-                        If ugCurCell.Row.HasNextSibling Then
-                            Dim ugRow As Infragistics.Win.UltraWinGrid.UltraGridRow
-
-                            ugRow = ugCurCell.Row.GetSibling(Infragistics.Win.UltraWinGrid.SiblingRow.Next)
-                            ' Each new line starts back in the drop cell's column, not where the
-                            ' last line ended. Dropping a 2x3 block on column 2 fills columns 2 to
-                            ' 4 of the drop row and the row after it.
-                            ugCurCell = ugRow.Cells(ugCell.Column.Index)
-                        Else
-                            Exit Do
+                    If fields.Count = 14 Then
+                        Dim xContact As XElement = (From xe In xdoc.Descendants("Contact") _
+                                                    Where xe.@FN = fields(0) And xe.@Mobile = fields(2) And xe.@InGroup = fields(12) And xe.@InSubGroup = fields(13)).FirstOrDefault
+                        If xContact IsNot Nothing Then
+                            xContact.Remove()
+                            xContact.@InGroup = If(grp = "", "NO", grp)
+                            xContact.@InSubGroup = If(grp = "", "NO", subgrp)
+                            xTarget.Add(xContact)
                         End If
                     End If
-
+                    strLine = sr.ReadLine
                 Loop
+                xdoc.Save(strPhoneBookPath)
 
+                If UltraGrid1.DataSource IsNot Nothing Then DisplaySubgrpInUltraGrid1(Label2.Text, Label1.Text)
+                If UltraGrid2.DataSource IsNot Nothing Then DisplaySubgrpInUltraGrid2(Label4.Text, Label3.Text)
+                LabelRecordsUltra1.Text = UltraGrid1.Rows.Count & " Records."
+                LabelRecordsUltra2.Text = UltraGrid2.Rows.Count & " Records."
             End If
-        End If
+        Catch
+            MessageBox.Show(Err.Description)
+            StoreError("<GridDragDrop> " & Err.Description)
+        End Try
 
     End Sub 'GridDragDrop()
 
@@ -266,15 +214,15 @@ Partial Public Class FrmChangeGroup
 
         ' A cell selection takes precedence over a row selection. With neither, the data holds
         ' only the Chr(0) terminator.
-        If UltraGrid1.Selected.Cells.Count > 0 Then ' Handle cell selection.
+        If ugData.Selected.Cells.Count > 0 Then ' Handle cell selection.
             Dim lngMinCol As Long
             Dim lngMaxCol As Long
 
-            ReDim cdArray(UltraGrid1.Selected.Cells.Count - 1) ' Size array.
+            ReDim cdArray(ugData.Selected.Cells.Count - 1) ' Size array.
             ' Starting at Long.MaxValue lets the first cell always set the minimum.
             lngMinCol = Long.MaxValue
             lngMaxCol = 0
-            For Each ugCell In UltraGrid1.Selected.Cells
+            For Each ugCell In ugData.Selected.Cells
                 ' Save cell data.
                 cdArray(intCount).RowIndex = ugCell.Row.Index
                 cdArray(intCount).ColIndex = ugCell.Column.Index
@@ -348,11 +296,11 @@ Partial Public Class FrmChangeGroup
             sb.Remove(sb.Length - 1, 1)
             sb.Append(System.Environment.NewLine)
 
-        ElseIf UltraGrid1.Selected.Rows.Count > 0 Then ' Handle row selection.
+        ElseIf ugData.Selected.Rows.Count > 0 Then ' Handle row selection.
             Dim ugRow As Infragistics.Win.UltraWinGrid.UltraGridRow
             Dim ugCellSel As Infragistics.Win.UltraWinGrid.UltraGridCell
 
-            For Each ugRow In UltraGrid1.Selected.Rows
+            For Each ugRow In ugData.Selected.Rows
 
                 ' Traverse all cells in row.
                 For Each ugCellSel In ugRow.Cells

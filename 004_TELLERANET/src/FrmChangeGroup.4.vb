@@ -20,7 +20,7 @@ Partial Public Class FrmChangeGroup
 #Region "Display in Ultragrids from XML (contacts)"
     ''' <summary>
     ''' Fills the bottom grid with contacts read fresh from the phonebook file on every call. A
-    ''' Contact is listed when its parent element is named grp and its grandparent is named subgrp.
+    ''' Contact is listed when its parent element is named subgrp and its grandparent is named grp.
     ''' When either argument is empty, or subgrp is "FreeContacts", the Contact children of a
     ''' FreeContacts element are listed instead.
     ''' </summary>
@@ -38,7 +38,7 @@ Partial Public Class FrmChangeGroup
             '----------------------------------------
             If subgrp <> "" And grp <> "" And subgrp <> "FreeContacts" Then
                 ' Contact in subgroup
-                Dim data = From xe In xDoc.Descendants().Elements("Contact") Where xe.Parent.Name = grp And xe.Parent.Parent.Name = subgrp Select New With {._FirstName = xe.Attribute("FN").Value, ._LastName = xe.Attribute("LN").Value, ._MobileNumber = xe.Attribute("Mobile").Value, .Email = xe.Attribute("Email").Value, .Country = xe.Attribute("Country").Value, .DateofBirth = xe.Attribute("DoB").Value, .Gender = xe.Attribute("Gender").Value, ._Title = xe.Attribute("Title").Value, .BusinessPhone = xe.Attribute("BusinessPhone").Value, .Company = xe.Attribute("Company").Value, .Address = xe.Attribute("Address").Value, .Fax = xe.Attribute("Fax").Value, .InGroup = xe.Attribute("InGroup").Value, .InSubGroup = xe.Attribute("InSubGroup").Value}
+                Dim data = From xe In xDoc.Descendants().Elements("Contact") Where xe.Parent.Name = subgrp And xe.Parent.Parent.Name = grp Select New With {._FirstName = xe.Attribute("FN").Value, ._LastName = xe.Attribute("LN").Value, ._MobileNumber = xe.Attribute("Mobile").Value, .Email = xe.Attribute("Email").Value, .Country = xe.Attribute("Country").Value, .DateofBirth = xe.Attribute("DoB").Value, .Gender = xe.Attribute("Gender").Value, ._Title = xe.Attribute("Title").Value, .BusinessPhone = xe.Attribute("BusinessPhone").Value, .Company = xe.Attribute("Company").Value, .Address = xe.Attribute("Address").Value, .Fax = xe.Attribute("Fax").Value, .InGroup = xe.Attribute("InGroup").Value, .InSubGroup = xe.Attribute("InSubGroup").Value}
                 ' The query is deferred and runs here at ToList. Every Contact must carry all
                 ' fourteen attributes read above, because Attribute returns Nothing for a missing
                 ' one and .Value then throws. And evaluates every operand, so a Contact placed
@@ -122,9 +122,9 @@ ErrorHandler:
         For i As Integer = 0 To Group1ToolStripMenuItemBottom.DropDownItems.Count - 1
             If Group1ToolStripMenuItemBottom.DropDownItems.Item(i).Selected = True Then
                 Label4.Text = Group1ToolStripMenuItemBottom.DropDownItems.Item(i).Text
-                ' The entry's text is passed as subgrp and the menu's text as grp. The query
-                ' therefore expects a Contact's parent element to be named after the menu's text
-                ' and its grandparent after the entry's text. An entry whose text is empty or
+                ' The entry's text is passed as subgrp and the menu's text as grp: a Contact's
+                ' parent element is named after the entry and its grandparent after the menu. An
+                ' entry whose text is empty or
                 ' "FreeContacts" switches to the free-contacts list.
                 DisplaySubgrpInUltraGrid2(Group1ToolStripMenuItemBottom.DropDownItems.Item(i).Text, Group1ToolStripMenuItemBottom.Text)
                 ' display record rows after populating the grid

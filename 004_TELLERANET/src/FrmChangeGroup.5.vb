@@ -42,7 +42,7 @@ Partial Public Class FrmChangeGroup
         If objUIElement Is Nothing Then
             Exit Sub
         ElseIf TypeOf objUIElement Is RowUIElement OrElse objUIElement.GetAncestor(GetType(RowUIElement)) IsNot Nothing Then
-            GridMouseMove(e)
+            GridMouseMove(sender, e)
         End If
     End Sub
     Private Sub UltraGrid1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles UltraGrid1.MouseUp
@@ -70,7 +70,7 @@ Partial Public Class FrmChangeGroup
         If objUIElement Is Nothing Then
             Exit Sub
         ElseIf TypeOf objUIElement Is RowUIElement OrElse objUIElement.GetAncestor(GetType(RowUIElement)) IsNot Nothing Then
-            GridMouseMove(e)
+            GridMouseMove(sender, e)
         End If
     End Sub
     Private Sub UltraGrid2_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles UltraGrid2.MouseUp
@@ -83,6 +83,29 @@ Partial Public Class FrmChangeGroup
     Private Sub UltraGrid2_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles UltraGrid2.DragOver
         GridDragOver(sender, e)
     End Sub
+    Private Sub UltraGrid2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles UltraGrid2.KeyPress
+        ' Ctrl+A, as in the first grid.
+        If e.KeyChar = Convert.ToChar(1) Then
+            UltraGrid2.Selected.Rows.AddRange(UltraGrid2.Rows.GetFilteredInNonGroupByRows)
+            e.Handled = True
+        End If
+    End Sub
 #End Region
+
+    ''' <summary>Select from / To over each grid: Enter selects those rows; anything but a number is cleared.</summary>
+    Private Sub TextBoxSelectUltra_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxSelectFromUltra1.KeyPress, TextBoxToUltra1.KeyPress, TextBoxSelectFromUltra2.KeyPress, TextBoxToUltra2.KeyPress
+        If e.KeyChar = Chr(13) Then
+            e.Handled = True
+            If sender Is TextBoxSelectFromUltra1 Or sender Is TextBoxToUltra1 Then
+                FrmPhonebook.SelectGridRows(UltraGrid1, TextBoxSelectFromUltra1, TextBoxToUltra1)
+            Else
+                FrmPhonebook.SelectGridRows(UltraGrid2, TextBoxSelectFromUltra2, TextBoxToUltra2)
+            End If
+        End If
+    End Sub
+
+    Private Sub TextBoxSelectUltra_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxSelectFromUltra1.TextChanged, TextBoxToUltra1.TextChanged, TextBoxSelectFromUltra2.TextChanged, TextBoxToUltra2.TextChanged
+        If Not IsNumeric(sender.Text) Then sender.Text = ""
+    End Sub
 
 End Class

@@ -175,7 +175,7 @@ Public Class FrmCreateContact
                 combos(i).Text = "None"
             Next
             If My.Computer.FileSystem.FileExists(strgroupsname) Then
-                Dim groups = XDocument.Load(strgroupsname).Root.Element("Groups").Elements().Take(8).ToList
+                Dim groups = XDocument.Load(CStr(strgroupsname)).Root.Element("Groups").Elements().Take(8).ToList
                 For i As Integer = 0 To groups.Count - 1
                     labels(i).Text = groups(i).Name.LocalName
                     For Each xSub As XElement In groups(i).Elements()

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Partial Public Class FrmPhonebook
     Inherits System.Windows.Forms.Form
 
-    Private Sub ButtonExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonExit.Click, Me.Disposed
         ' Any failure while closing or deleting is shown to the user and logged with this
         ' handler's name, and the remaining steps are skipped.
         On Error GoTo trap

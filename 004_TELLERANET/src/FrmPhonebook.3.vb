@@ -70,17 +70,17 @@ Partial Public Class FrmPhonebook
                 If result.SenderId.Count = result.RejectedNumbers.Count Then
                     Dim senderCount As Integer = result.SenderId.Count
                     Dim morning As XDocument = XDocument.Load(strQuickExclude)
+                    ' This removes the server's earlier Contacts under ExcludeList (the ones added
+                    ' by hand carry SenderID "All" and stay), once, before every sender's numbers
+                    ' are written.
+                    Dim deleteJohnElement = From xe In morning.Descendants().Elements("Contact")
+                    Where xe.Parent.Name = "ExcludeList" And xe.@SenderID <> "All"
+                    deleteJohnElement.Remove()
+                    morning.Save(strQuickExclude)
                     For i = 0 To senderCount - 1
                         ' An entry such as "111,222" splits into two numbers, and each one is
                         ' trimmed before it is added.
                         Dim mobnumberSplitedArray As Object = Split(result.RejectedNumbers(i).ToString, ",")
-                        ' This removes every Contact directly under an ExcludeList element, for
-                        ' all senders, and saves the file before the new numbers for this sender
-                        ' are written.
-                        Dim deleteJohnElement = From xe In morning.Descendants().Elements("Contact")
-                        Where xe.Parent.Name = "ExcludeList"
-                        deleteJohnElement.Remove()
-                        morning.Save(strQuickExclude)
                         For z = 0 To UBound(mobnumberSplitedArray)
                             CLSEVENT5.AddXMLContactQuickExclude(strQuickExclude, Trim(mobnumberSplitedArray(z).ToString), "", "", result.SenderId(i).ToString, "ExcludeList")
                         Next z

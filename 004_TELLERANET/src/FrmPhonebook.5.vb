@@ -11,7 +11,7 @@ Partial Public Class FrmPhonebook
     ''' differs from "None". Any other combination, such as two filters set, deletes nothing.
     ''' The grid is reloaded and recounted in every case except an error.
     ''' </summary>
-    Public Sub deletecontacts()
+    Public Sub deletecontacts() Handles ToolStripButtonDelete.Click
         Dim myWriter As System.IO.StreamWriter
         ' This is a scratch file in the application folder. Each rebuild overwrites it and
         ' deletes it with Kill once the rows are back in the XML. If a rebuild stops on an
