@@ -78,6 +78,8 @@ Namespace Infragistics.Win.UltraWinGrid
                     bindable = New BindingSource(list, Nothing)
                 End If
                 MyBase.DataSource = bindable
+                ' A freshly bound grid has no rows selected (the plain grid selects its first row).
+                ClearSelection()
                 ApplyLayout()
                 If value IsNot Nothing Then RaiseEvent InitializeLayout(Me, New InitializeLayoutEventArgs)
             End Set
@@ -329,6 +331,19 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Overrides Sub OnSelectionChanged(e As EventArgs)
             MyBase.OnSelectionChanged(e)
             RaiseEvent AfterSelectChange(Me, New AfterSelectChangeEventArgs)
+        End Sub
+
+        ''' <summary>
+        ''' A left press on a row of a selection of several rows keeps that selection, so the rows
+        ''' can be dragged together.
+        ''' </summary>
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+            Dim keep As List(Of DataGridViewRow) = Nothing
+            If e.Button = MouseButtons.Left AndAlso hit.RowIndex >= 0 AndAlso SelectedRows.Count > 1 AndAlso
+                MyBase.Rows(hit.RowIndex).Selected Then keep = SelectedRows.Cast(Of DataGridViewRow).ToList
+            MyBase.OnMouseDown(e)
+            If keep IsNot Nothing Then keep.ForEach(Sub(row) row.Selected = True)
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
