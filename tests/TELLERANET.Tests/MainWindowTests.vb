@@ -10,8 +10,6 @@ Imports System.Xml.Linq
 Imports TELLERA.NET
 Imports Xunit
 
-' The program's jobs and FrmMain share one process, as the program does.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>TELLERA.NET started through its entry point (or the one already started), the gateway
 ''' stand-in on a free port, account test/test123 in Files\Account.xml, design Original.</summary>
