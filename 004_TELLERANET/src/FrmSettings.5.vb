@@ -13,7 +13,7 @@ Partial Public Class FrmSettings
             ' The grid is cleared first, so a failed load leaves it empty instead of showing old
             ' rows.
             UltraGridQuickList.DataSource = Nothing
-            Dim xDoc = XDocument.Load(strQuickExclude)
+            Dim xDoc As XDocument = XDocument.Load(strQuickExclude)
             ' Only Contact elements directly under a QuickList element are taken. A Contact
             ' missing any of the four attributes throws, and the catch reports it.
             Dim res = xDoc.Descendants.Elements("Contact") _
@@ -36,7 +36,7 @@ Partial Public Class FrmSettings
     Public Sub loadgridexcludelist()
         Try
             UltraGridExcludeList.DataSource = Nothing
-            Dim xDoc = XDocument.Load(strQuickExclude)
+            Dim xDoc As XDocument = XDocument.Load(strQuickExclude)
             Dim res = xDoc.Descendants.Elements("Contact") _
                           .Where(Function(xe) xe.Parent.Name = "ExcludeList") _
                           .Select(Function(xe) New With {

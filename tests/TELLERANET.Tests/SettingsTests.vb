@@ -277,7 +277,7 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub QuickAndExcludeLists_Add()
+    Public Sub QuickAndExcludeLists_AddDelete()
         EnsureSignedIn()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
         Dim contact As Func(Of String, String, XElement) = Function(list, mobile) Doc("QuickExclude.xml").Element(list).Elements("Contact").SingleOrDefault(Function(c) c.@Mobile = mobile)
@@ -303,6 +303,17 @@ Public Class SettingsTests
                                                                                         Click(M(Of Button)(s, "ButtonPanelExcludeOk"))
                                                                                     End Sub))
         Assert.Equal("TESTSENDER", contact("ExcludeList", "96170333444").@SenderID)
+
+        ' Delete: the contact's row selected in each grid, then the list's Delete, confirmed.
+        For Each list As String() In {New String() {"QuickList", "96170111222", "Quick"}, New String() {"ExcludeList", "96170333444", "Exclude"}}
+            ShowTab(s, "Tab" & list(0))
+            Run(Raise(M(Of Control)(s, "Tab" & list(0)), "OnEnter"))
+            Run(Sub()
+                    M(Of Infragistics.Win.UltraWinGrid.UltraGrid)(s, "UltraGrid" & list(0)).Rows.Single(Function(r) r.Cells(2).Text = list(1)).Selected = True
+                    Click(M(Of Button)(s, "ButtonDelete" & list(2)))
+                End Sub, "Yes")
+            Assert.Null(contact(list(0), list(1)))
+        Next
         Run(AddressOf s.CancelExit)
     End Sub
 
