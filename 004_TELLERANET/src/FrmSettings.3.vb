@@ -232,7 +232,8 @@ ErrorHandler:
     End Sub
 
 
-    Private Sub TabGroups_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabGroups.Enter
+    Private Sub TabGroups_Enter(ByVal sender As System.Object, ByVal e As TabControlEventArgs) Handles TabControl1.Selected
+        If e.TabPage IsNot TabGroups Then Exit Sub
         On Error GoTo ErrorHandler
 
         ListViewGroups.Items.Clear()

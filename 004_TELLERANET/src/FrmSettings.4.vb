@@ -423,7 +423,8 @@ errorHandler:
         ListViewGroups.Enabled = True
         ListViewSubgroups.Enabled = True
     End Sub
-    Private Sub TabQuickList_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabQuickList.Enter
+    Private Sub TabQuickList_Enter(ByVal sender As Object, ByVal e As TabControlEventArgs) Handles TabControl1.Selected
+        If e.TabPage IsNot TabQuickList Then Exit Sub
         loadgridquicklist()
 
         ' The count is read after the grid has been reloaded.

@@ -253,7 +253,8 @@ Err_handler:
 
     End Sub
 
-    Private Sub TabExcludeList_Enter(sender As Object, e As EventArgs) Handles TabExcludeList.Enter
+    Private Sub TabExcludeList_Enter(sender As Object, e As TabControlEventArgs) Handles TabControl1.Selected
+        If e.TabPage IsNot TabExcludeList Then Exit Sub
         loadgridexcludelist()
         LabelExcludeRecords.Text = UltraGridExcludeList.Rows.Count & "  Record(s)"
     End Sub

@@ -141,6 +141,7 @@ Public Class SettingsTests
 
     ''' <summary>A click on a button: its Click event, whichever tab the button is on.</summary>
     Private Shared Sub Click(ByVal button As Button)
+        button.Focus()
         Raise(button, "OnClick")()
     End Sub
 
@@ -229,8 +230,11 @@ Public Class SettingsTests
         Dim before As String() = {File.ReadAllText(Path.Combine(Files, "groups.xml")), File.ReadAllText(Path.Combine(Files, "PhoneBook.xml"))}
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
         ShowTab(s, "TabGroups")
-        Run(Raise(M(Of Control)(s, "TabGroups"), "OnEnter"))
-        Dim pick As Action(Of ListView, String) = Sub(list, name) list.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
+        ' As a user's mouse does, each pick and click moves the focus within the tab.
+        Dim pick As Action(Of ListView, String) = Sub(list, name)
+                                                      list.Focus()
+                                                      list.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
+                                                  End Sub
         Dim inBoth As Func(Of String, Boolean) = Function(xpath) {"groups.xml", "PhoneBook.xml"}.All(Function(f) Doc(f).Element("Groups").Elements().Any(Function(g) xpath = g.Name.LocalName OrElse g.Elements().Any(Function(x) xpath = g.Name.LocalName & "/" & x.Name.LocalName)))
 
         Run(Sub()
@@ -283,7 +287,6 @@ Public Class SettingsTests
         Dim contact As Func(Of String, String, XElement) = Function(list, mobile) Doc("QuickExclude.xml").Element(list).Elements("Contact").SingleOrDefault(Function(c) c.@Mobile = mobile)
 
         ShowTab(s, "TabQuickList")
-        Run(Raise(M(Of Control)(s, "TabQuickList"), "OnEnter"))
         Run(Sub() Click(M(Of Button)(s, "ButtonAddQuick")))
         Assert.Equal({"All", "INFO", "TESTSENDER"}, Ui(Function() M(Of ComboBox)(s, "CmbSenderID").Items.Cast(Of Object)().Select(Function(o) o.ToString()).OrderBy(Function(o) o).ToArray()))
         Assert.Contains("Contact has been added successfully to Quick List!", Run(Sub()
@@ -295,7 +298,6 @@ Public Class SettingsTests
         Assert.Equal("INFO", contact("QuickList", "96170111222").@SenderID)
 
         ShowTab(s, "TabExcludeList")
-        Run(Raise(M(Of Control)(s, "TabExcludeList"), "OnEnter"))
         Run(Sub() Click(M(Of Button)(s, "ButtonAddExclude")))
         Assert.Contains("Contact has been added successfully to Exclude List!", Run(Sub()
                                                                                         M(Of ComboBox)(s, "CmbSendID").SelectedItem = "TESTSENDER"
@@ -307,8 +309,8 @@ Public Class SettingsTests
         ' Delete: the contact's row selected in each grid, then the list's Delete, confirmed.
         For Each list As String() In {New String() {"QuickList", "96170111222", "Quick"}, New String() {"ExcludeList", "96170333444", "Exclude"}}
             ShowTab(s, "Tab" & list(0))
-            Run(Raise(M(Of Control)(s, "Tab" & list(0)), "OnEnter"))
             Run(Sub()
+                    M(Of Infragistics.Win.UltraWinGrid.UltraGrid)(s, "UltraGrid" & list(0)).Focus()
                     M(Of Infragistics.Win.UltraWinGrid.UltraGrid)(s, "UltraGrid" & list(0)).Rows.Single(Function(r) r.Cells(2).Text = list(1)).Selected = True
                     Click(M(Of Button)(s, "ButtonDelete" & list(2)))
                 End Sub, "Yes")
