@@ -309,12 +309,16 @@ Public Class SettingsTests
         ' Delete: the contact's row selected in each grid, then the list's Delete, confirmed.
         For Each list As String() In {New String() {"QuickList", "96170111222", "Quick"}, New String() {"ExcludeList", "96170333444", "Exclude"}}
             ShowTab(s, "Tab" & list(0))
+            Dim others As Integer = Doc("QuickExclude.xml").Element(list(0)).Elements("Contact").Count() - 1
             Run(Sub()
-                    M(Of Infragistics.Win.UltraWinGrid.UltraGrid)(s, "UltraGrid" & list(0)).Focus()
-                    M(Of Infragistics.Win.UltraWinGrid.UltraGrid)(s, "UltraGrid" & list(0)).Rows.Single(Function(r) r.Cells(2).Text = list(1)).Selected = True
+                    ' As a click on the row: the grid takes the focus, and the row becomes current and selected.
+                    Dim grid As DataGridView = M(Of DataGridView)(s, "UltraGrid" & list(0))
+                    grid.Focus()
+                    grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(2).Value) = list(1)).Cells(0)
                     Click(M(Of Button)(s, "ButtonDelete" & list(2)))
                 End Sub, "Yes")
             Assert.Null(contact(list(0), list(1)))
+            Assert.Equal(others, Doc("QuickExclude.xml").Element(list(0)).Elements("Contact").Count())
         Next
         Run(AddressOf s.CancelExit)
     End Sub

@@ -97,7 +97,11 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return
             End If
             Dim manager As CurrencyManager = TryCast(BindingContext(MyBase.DataSource, DataMember), CurrencyManager)
+            Dim keep As List(Of DataGridViewRow) = SelectedRows.Cast(Of DataGridViewRow).Where(Function(other) other IsNot row).ToList
             manager.RemoveAt(row.Index)
+            ' The rows left keep their own selection (the plain grid selects the row that becomes current).
+            ClearSelection()
+            keep.ForEach(Sub(other) other.Selected = True)
         End Sub
 
 #Region "Layout"
