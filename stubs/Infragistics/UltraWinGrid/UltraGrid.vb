@@ -172,6 +172,8 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             MyBase.OnHandleCreated(e)
             ApplyLayout()
+            ' Nor when it is first shown.
+            ClearSelection()
         End Sub
 
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
