@@ -172,7 +172,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             MyBase.OnHandleCreated(e)
             ApplyLayout()
-            ' Nor when it is first shown.
+            ' A grid bound before it is shown has no rows selected either (the plain grid selects its first row here).
             ClearSelection()
         End Sub
 
