@@ -141,6 +141,7 @@ Public Class SettingsTests
 
     ''' <summary>A click on a button: its Click event, whichever tab the button is on.</summary>
     Private Shared Sub Click(ByVal button As Button)
+        button.Focus()
         Raise(button, "OnClick")()
     End Sub
 
@@ -229,8 +230,11 @@ Public Class SettingsTests
         Dim before As String() = {File.ReadAllText(Path.Combine(Files, "groups.xml")), File.ReadAllText(Path.Combine(Files, "PhoneBook.xml"))}
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
         ShowTab(s, "TabGroups")
-        Run(Raise(M(Of Control)(s, "TabGroups"), "OnEnter"))
-        Dim pick As Action(Of ListView, String) = Sub(list, name) list.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
+        ' As a user's mouse does, each pick and click moves the focus within the tab.
+        Dim pick As Action(Of ListView, String) = Sub(list, name)
+                                                      list.Focus()
+                                                      list.Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
+                                                  End Sub
         Dim inBoth As Func(Of String, Boolean) = Function(xpath) {"groups.xml", "PhoneBook.xml"}.All(Function(f) Doc(f).Element("Groups").Elements().Any(Function(g) xpath = g.Name.LocalName OrElse g.Elements().Any(Function(x) xpath = g.Name.LocalName & "/" & x.Name.LocalName)))
 
         Run(Sub()
@@ -277,13 +281,12 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub QuickAndExcludeLists_Add()
+    Public Sub QuickAndExcludeLists_AddDelete()
         EnsureSignedIn()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
         Dim contact As Func(Of String, String, XElement) = Function(list, mobile) Doc("QuickExclude.xml").Element(list).Elements("Contact").SingleOrDefault(Function(c) c.@Mobile = mobile)
 
         ShowTab(s, "TabQuickList")
-        Run(Raise(M(Of Control)(s, "TabQuickList"), "OnEnter"))
         Run(Sub() Click(M(Of Button)(s, "ButtonAddQuick")))
         Assert.Equal({"All", "INFO", "TESTSENDER"}, Ui(Function() M(Of ComboBox)(s, "CmbSenderID").Items.Cast(Of Object)().Select(Function(o) o.ToString()).OrderBy(Function(o) o).ToArray()))
         Assert.Contains("Contact has been added successfully to Quick List!", Run(Sub()
@@ -295,7 +298,6 @@ Public Class SettingsTests
         Assert.Equal("INFO", contact("QuickList", "96170111222").@SenderID)
 
         ShowTab(s, "TabExcludeList")
-        Run(Raise(M(Of Control)(s, "TabExcludeList"), "OnEnter"))
         Run(Sub() Click(M(Of Button)(s, "ButtonAddExclude")))
         Assert.Contains("Contact has been added successfully to Exclude List!", Run(Sub()
                                                                                         M(Of ComboBox)(s, "CmbSendID").SelectedItem = "TESTSENDER"
@@ -303,6 +305,21 @@ Public Class SettingsTests
                                                                                         Click(M(Of Button)(s, "ButtonPanelExcludeOk"))
                                                                                     End Sub))
         Assert.Equal("TESTSENDER", contact("ExcludeList", "96170333444").@SenderID)
+
+        ' Delete: the contact's row selected in each grid, then the list's Delete, confirmed.
+        For Each list As String() In {New String() {"QuickList", "96170111222", "Quick"}, New String() {"ExcludeList", "96170333444", "Exclude"}}
+            ShowTab(s, "Tab" & list(0))
+            Dim others As Integer = Doc("QuickExclude.xml").Element(list(0)).Elements("Contact").Count() - 1
+            Run(Sub()
+                    ' As a click on the row: the grid takes the focus, and the row becomes current and selected.
+                    Dim grid As DataGridView = M(Of DataGridView)(s, "UltraGrid" & list(0))
+                    grid.Focus()
+                    grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(2).Value) = list(1)).Cells(0)
+                    Click(M(Of Button)(s, "ButtonDelete" & list(2)))
+                End Sub, "Yes")
+            Assert.Null(contact(list(0), list(1)))
+            Assert.Equal(others, Doc("QuickExclude.xml").Element(list(0)).Elements("Contact").Count())
+        Next
         Run(AddressOf s.CancelExit)
     End Sub
 
