@@ -51,8 +51,9 @@ Dim counter As Integer
                             ' strDBparam exists. Otherwise only the resets below run.
                             If My.Computer.FileSystem.FileExists(strDBparam) Then
                                 ' GetProcessesByName matches on the process name without the
-                                ' ".exe" extension.
-                                If Process.GetProcessesByName("DeliveryChecker").Length = 0 Then
+                                ' ".exe" extension; under Mono the checker runs as mono-sgen and is
+                                ' known by its loaded DeliveryChecker.exe module.
+                                If Process.GetProcessesByName("DeliveryChecker").Concat(Process.GetProcessesByName("mono-sgen").Where(Function(p) p.Modules.Cast(Of ProcessModule)().Any(Function(m) m.ModuleName = "DeliveryChecker.exe"))).Count = 0 Then
                                     Try
                                         If MsgBox("Delivery Checker Stopped do you want run it ? ", MsgBoxStyle.YesNo, "Checking Status....") = MsgBoxResult.Yes Then
                                             Process.Start(strDeliveryReportChecker)
@@ -71,7 +72,7 @@ Dim counter As Integer
                                         ' Only the first matching process is killed, so any
                                         ' further instances keep running. A failure here is not
                                         ' caught locally and goes to the outer handler.
-                                        Process.GetProcessesByName("DeliveryChecker")(0).Kill()
+                                        Process.GetProcessesByName("DeliveryChecker").Concat(Process.GetProcessesByName("mono-sgen").Where(Function(p) p.Modules.Cast(Of ProcessModule)().Any(Function(m) m.ModuleName = "DeliveryChecker.exe"))).First().Kill()
                                     Else
                                         Exit Sub
                                     End If
