@@ -350,6 +350,27 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Filter_RemovesTheSelectedSentNumbersFromTheSendList()
+        Save(history, {Msg(71, "96171000071"), Msg(72, "96171000072,96171000073")})
+        Dim boxes = fx.Run(Sub()
+                               D("FrmSend").Show()
+                               For Each n As String In {"96171000071", "96171000072", "96171000074"}
+                                   C(D("FrmSend"), "ListViewSendToMobiles").Items.Add(n)
+                               Next
+                               C(D("FrmSend"), "SentMessagesToolStripMenuItem").PerformClick()
+                               Item(main.UltraExplorerBar2, "Sent Messages")
+                               CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "72").Selected = True
+                               Raise(C(main, "ListViewMain"), "OnClick", EventArgs.Empty)
+                               C(main, "ToolStripButtonFilter").PerformClick()
+                           End Sub)
+        Assert.Contains("2 number(s) remain in your original message!", boxes)
+        fx.Run(Sub()
+                   Assert.Equal({"96171000071", "96171000074"}, Texts(C(D("FrmSend"), "ListViewSendToMobiles")))
+                   D("FrmSend").Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Print_DrawsTheSelectedRows()
         Save(history, {Msg(41, "96171000041"), Msg(42, "96171000042")})
         Dim page As New Bitmap(800, 600)
