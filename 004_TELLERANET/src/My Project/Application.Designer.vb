@@ -28,5 +28,13 @@ Namespace My
         Protected Overrides Sub OnCreateSplashScreen()
             Me.SplashScreen = Global.TELLERA.NET.SplashScreen1
         End Sub
+
+        ' Read by the start-up code before the first form: under Mono, an AutoSize label with a border
+        ' draws no text unless text is drawn the compatible way (GDI+); on Windows the model's default stays.
+        Protected Shared Shadows ReadOnly Property UseCompatibleTextRendering() As Boolean
+            Get
+                Return Type.GetType("Mono.Runtime") IsNot Nothing
+            End Get
+        End Property
     End Class
 End Namespace
