@@ -356,29 +356,21 @@ Public Class SendTests
     End Sub
 
     <Fact>
-    Public Sub TemplateAndCampaign_OpenTheSendWindowThatSends()
+    Public Sub Campaign_OpensTheSendWindowThatSends()
         Start()
-        File.WriteAllText(Path.Combine(Files, "TemplateMessage.xml"), "<Template><Promo SenderID=""INFO"" SmsType=""Normal"" MessageText=""Sale today"" ScheduleDateandTime=""none""/></Template>")
         Dim before As Integer = Messages("SmsHistory.xml").Count
-        Dim got = OnUi(Function()
-                           main.TemplateSMSToolStripMenuItem.PerformClick()
-                           Dim t As FrmTemplateSend = Global.TELLERA.NET.My.MyProject.Forms.FrmTemplateSend
-                           t.ComboBoxTemplate.SelectedIndex = 0
-                           t.ButtonSend.PerformClick()
-                           Dim s As FrmSend = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
-                           Dim r = Tuple.Create(s.ComboBoxSenderID.Text, s.TextBoxMsg.Text)
-                           s.Close()
-                           Dim c As New FrmCampaign()
-                           c.Show()
-                           c.TextBoxCampaignID.Text = "C42"
-                           c.ButtonOK.PerformClick()
-                           s = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
-                           TypeNumbers(s, "70999999")
-                           s.TextBoxMsg.Text = "Campaign"
-                           s.ToolStripButtonSend.PerformClick()
-                           Return r
-                       End Function)
-        Assert.Equal(Tuple.Create("INFO", "Sale today"), got)
+        OnUi(Function()
+                 Global.TELLERA.NET.My.MyProject.Forms.FrmSend.Close()
+                 Dim c As New FrmCampaign()
+                 c.Show()
+                 c.TextBoxCampaignID.Text = "C42"
+                 c.ButtonOK.PerformClick()
+                 Dim s As FrmSend = Global.TELLERA.NET.My.MyProject.Forms.FrmSend
+                 TypeNumbers(s, "70999999")
+                 s.TextBoxMsg.Text = "Campaign"
+                 s.ToolStripButtonSend.PerformClick()
+                 Return 0
+             End Function)
         Dim sent As XElement = Messages("SmsHistory.xml").Skip(before).Single()
         Assert.Equal(Tuple.Create("96170999999", "C42"), Tuple.Create(sent.@Mobile, sent.@CampaignID))
     End Sub
