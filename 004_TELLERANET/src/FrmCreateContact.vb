@@ -183,6 +183,13 @@ Public Class FrmCreateContact
                     Next
                 Next
             End If
+            ' The rules list, as FrmSend's Load fills it: getRules refills the three rule lists.
+            If My.Computer.FileSystem.FileExists(strRules) Then
+                ListViewRules3.Items.Clear()
+                FrmSend.ListViewRules2.Items.Clear()
+                FrmSettings.ListViewRules.Items.Clear()
+                getRules()
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             StoreError("<FrmCreateContact_Load/FrmCreateContact> " & ex.Message)

@@ -766,6 +766,8 @@ Partial Class FrmMain
         resources.ApplyResources(Me.ToolStripTextBoxSearch, "ToolStripTextBoxSearch")
         Me.ToolStripTextBoxSearch.AutoToolTip = True
         Me.ToolStripTextBoxSearch.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        ' Mono's tool strip sizes a text box to its text: the minimum keeps the size of FrmMain.resx.
+        Me.ToolStripTextBoxSearch.TextBox.MinimumSize = Me.ToolStripTextBoxSearch.Size
         Me.ToolStripTextBoxSearch.ForeColor = System.Drawing.Color.Black
         Me.ToolStripTextBoxSearch.Name = "ToolStripTextBoxSearch"
         '

@@ -78,6 +78,20 @@ Partial Public Class FrmPhonebook
         LabelCountRecords.Text = DataGridPhonebook.Rows.Count & "  Record(s), " & DataGridPhonebook.Selected.Rows.Count & " Selected."
     End Sub
 
+    ''' <summary>Captions for the query's keys, which the callers read cells by.</summary>
+    Private Sub DataGridPhonebook_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles DataGridPhonebook.InitializeLayout
+        Dim keys() As String = {"_FirstName", "_LastName", "_MobileNumber", "_Title", "BusinessPhone", "DateofBirth", "InGroup", "InSubGroup"}
+        Dim captions() As String = {"First Name", "Last Name", "Mobile Number", "Title", "Business Phone", "Date of Birth", "Group", "Subgroup"}
+        For i As Integer = 0 To keys.Length - 1
+            DataGridPhonebook.DisplayLayout.Bands(0).Columns(keys(i)).Header.Caption = captions(i)
+        Next
+    End Sub
+
+    ''' <summary>As FrmChangeGroup's GridDragOver: a drag of CSV rows may be dropped, anything else not.</summary>
+    Private Sub DataGridPhonebook_DragOver(ByVal sender As Object, ByVal e As DragEventArgs) Handles DataGridPhonebook.DragOver
+        e.Effect = If(e.Data.GetDataPresent(DataFormats.CommaSeparatedValue, True), DragDropEffects.Copy, DragDropEffects.None)
+    End Sub
+
     Private Sub DataGridPhonebook_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles DataGridPhonebook.KeyDown
         If e.KeyCode = Keys.Delete Then
             e.Handled = True

@@ -201,14 +201,12 @@ errorHandler:
         strgroupsubset.Load(strgroupsname)
         For i = 0 To ListViewGroups.Items.Count - 1
             If ListViewGroups.Items.Item(i).Selected Then
+                groupclick = ListViewGroups.Items.Item(i).Text
                 For Each xel As Xml.XmlElement In strgroupsubset.DocumentElement.Item("Groups").Item(ListViewGroups.Items.Item(i).Text)
                     ' Counter elements added alongside each subgroup are hidden; any child whose
-                    ' name contains Counter is left out of the list. groupclick is set only when
-                    ' at least one child is listed, so a group with no subgroups leaves the
-                    ' previous value.
+                    ' name contains Counter is left out of the list.
                     If InStr(1, xel.LocalName, "Counter") = 0 Then
                         ListViewSubgroups.Items.Add(xel.LocalName)
-                        groupclick = ListViewGroups.Items.Item(i).Text
                     End If
                 Next
                 Exit For
@@ -233,10 +231,10 @@ errorHandler:
         strgroupsubset.Load(strgroupsname)
         For i = 0 To ListViewGroups.Items.Count - 1
             If ListViewGroups.Items.Item(i).Selected Then
+                groupclick = ListViewGroups.Items.Item(i).Text
                 For Each xel As Xml.XmlElement In strgroupsubset.DocumentElement.Item("Groups").Item(ListViewGroups.Items.Item(i).Text)
                     If InStr(1, xel.LocalName, "Counter") = 0 Then
                         ListViewSubgroups.Items.Add(xel.LocalName)
-                        groupclick = ListViewGroups.Items.Item(i).Text
                     End If
                 Next
                 Exit For

@@ -337,6 +337,9 @@ Public Class MainWindowTests
         Save(history, {Msg(31, "96171000031"), Msg(32, "96171000032")})
         Save(outbox, {Msg(33, "96171000033")})
         fx.Run(Sub()
+                   ' A click in the middle of the box (140 pixels wide) lands in it, to type there.
+                   Dim box As ToolStripItem = C(main, "ToolStripTextBoxSearch")
+                   Assert.Same(box, box.Owner.GetItemAt(box.Bounds.X + 70, box.Bounds.Y + 10))
                    C(main, "ToolStripTextBoxSearch").Text = "HELLO 32"
                    C(main, "ToolStripComboBoxSearch").Text = "Sent Messages"
                    C(main, "ToolStripButtonSearch").PerformClick()

@@ -190,6 +190,10 @@ Public Class PhonebookTests
         Dim grid As UltraGrid = Display(pb, False, "Friends")
         Assert.Equal({"Ann", "Ben"}, Column(grid, 0))
         Assert.Equal({"Group1", "Group1"}, Column(grid, 12))
+        Assert.Equal("First Name", grid.Columns(0).HeaderText)
+        Dim drag As New DragEventArgs(New DataObject(DataFormats.CommaSeparatedValue, "Ann"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        Ui(Sub() Raise(grid, "OnDragOver", drag))
+        Assert.Equal(DragDropEffects.Copy, drag.Effect)
         Assert.Equal("2  Record(s)", Part(pb, "LabelCountRecords").Text)
         ' Two groups: the contacts they share, one row each.
         Assert.Equal({"Friends", "Work"}, Column(Display(pb, False, "Friends", "Work"), 13))
@@ -259,6 +263,17 @@ Public Class PhonebookTests
            End Sub)
         Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
         Assert.Equal("Zee", Phonebook().Descendants("Contact").Single(Function(c) c.@FN = "Zed" And c.@InGroup = "NO").@LN)
+    End Sub
+
+    <Fact>
+    Public Sub NewContact_ListsTheRulesEachTimeItOpens()
+        Dim pb As Form = OpenPhonebook()
+        For Each time As Integer In {1, 2}
+            Ui(Sub() Part(pb, "ToolStripButtonNewContact").PerformClick())
+            Dim cc As Form = DefaultForm("FrmCreateContact")
+            Assert.Equal({"70"}, Ui(Function() CType(Part(cc, "ListViewRules3"), ListView).Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()))
+            Ui(Sub() Part(cc, "ButtonCancel").PerformClick())
+        Next
     End Sub
 
     <Fact>

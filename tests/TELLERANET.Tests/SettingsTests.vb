@@ -281,6 +281,34 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub Groups_RenameANewSubgroupOfAGroupWithoutSubgroups()
+        Program.Value.ToString()
+        Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
+        ShowTab(s, "TabGroups")
+        Dim pick As Action(Of String, String) = Sub(list, name)
+                                                    M(Of ListView)(s, list).Focus()
+                                                    M(Of ListView)(s, list).Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
+                                                End Sub
+        Run(Sub()
+                pick("ListViewGroups", "Group1")
+                Click(M(Of Button)(s, "ButtonRenameGroup"))
+                M(Of TextBox)(s, "TextBoxNewName").Text = "Sports"
+                Click(M(Of Button)(s, "ButtonOk"))
+                pick("ListViewGroups", "Sports")
+                M(Of TextBox)(s, "TextBoxNewSub").Text = "Kids"
+                Click(M(Of Button)(s, "ButtonAddSub"))
+                pick("ListViewSubgroups", "Kids")
+                Click(M(Of Button)(s, "ButtonRenameSub"))
+                M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
+                Click(M(Of Button)(s, "ButtonOk"))
+            End Sub)
+        For Each f As String In {"groups.xml", "PhoneBook.xml"}
+            Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
+        Next
+        Run(Sub() Click(M(Of Button)(s, "ButtonCancel2")))
+    End Sub
+
+    <Fact>
     Public Sub QuickAndExcludeLists_AddDelete()
         EnsureSignedIn()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))

@@ -90,9 +90,11 @@ Namespace Infragistics.Win.UltraWinGrid
         Private ReadOnly _override As New UltraGridOverride
         Private ReadOnly _groupByBox As New GroupByBox
         Private ReadOnly _uiElement As UltraGridUIElement
+        Private ReadOnly _grid As UltraGrid
 
         Friend Sub New(grid As UltraGrid)
             _uiElement = New UltraGridUIElement(grid)
+            _grid = grid
         End Sub
 
         ''' <summary>BackColor colours the area behind the rows.</summary>
@@ -117,6 +119,13 @@ Namespace Infragistics.Win.UltraWinGrid
         Public ReadOnly Property GroupByBox As GroupByBox
             Get
                 Return _groupByBox
+            End Get
+        End Property
+
+        ''' <summary>The bands of the bound data: one, Bands(0), as rows are never nested here.</summary>
+        Public ReadOnly Property Bands As UltraGridBand()
+            Get
+                Return {New UltraGridBand(_grid)}
             End Get
         End Property
 

@@ -220,6 +220,62 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return If(_column.ValueType, GetType(Object))
             End Get
         End Property
+
+        Public ReadOnly Property Header As ColumnHeader
+            Get
+                Return New ColumnHeader(_column)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A column's header: Caption is the text it shows (the column's key until set).</summary>
+    Public Class ColumnHeader
+        Private ReadOnly _column As DataGridViewColumn
+
+        Friend Sub New(column As DataGridViewColumn)
+            _column = column
+        End Sub
+
+        Public Property Caption As String
+            Get
+                Return _column.HeaderText
+            End Get
+            Set(value As String)
+                _column.HeaderText = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A band: the rows of one level of the bound data, and their columns.</summary>
+    Public Class UltraGridBand
+        Private ReadOnly _grid As UltraGrid
+
+        Friend Sub New(grid As UltraGrid)
+            _grid = grid
+        End Sub
+
+        Public ReadOnly Property Columns As ColumnsCollection
+            Get
+                Return New ColumnsCollection(_grid)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A band's columns, by key (the bound property name).</summary>
+    Public Class ColumnsCollection
+        Private ReadOnly _grid As UltraGrid
+
+        Friend Sub New(grid As UltraGrid)
+            _grid = grid
+        End Sub
+
+        Default Public ReadOnly Property Item(key As String) As UltraGridColumn
+            Get
+                Dim column As DataGridViewColumn = _grid.Columns(key)
+                If column Is Nothing Then Throw New ArgumentException("No column has the key '" & key & "'.", "key")
+                Return New UltraGridColumn(column)
+            End Get
+        End Property
     End Class
 
     ''' <summary>What is selected in the grid.</summary>
