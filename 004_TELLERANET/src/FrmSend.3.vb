@@ -124,11 +124,11 @@ Partial Public Class FrmSend
 
                         Dim xdoc As XDocument = XDocument.Load(strQuickExclude)
 
-                        ' Removing every stored entry for this sender ID before re-adding means
-                        ' each load replaces that sender's opt-out list rather than growing it.
-                        ' Entries saved with sender "All" are left alone unless a sender ID is
-                        ' literally "All".
-                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.@SenderID = strOptoutNumbers.SenderId(L).ToString
+                        ' Removing every ExcludeList entry for this sender ID before re-adding
+                        ' means each load replaces that sender's opt-out list rather than growing
+                        ' it; the Quick List is not touched. Entries saved with sender "All" are
+                        ' left alone unless a sender ID is literally "All".
+                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.Parent.Name = "ExcludeList" And Contact.@SenderID = strOptoutNumbers.SenderId(L).ToString
                         qCheck.Remove()
                         ' The file is saved with this sender's old entries removed before its new
                         ' numbers are added below.

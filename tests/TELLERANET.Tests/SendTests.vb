@@ -231,9 +231,12 @@ Public Class SendTests
     <Fact>
     Public Sub OptOut_LoadKeepsOneCopyExcludeAddsClearAndCloseEmpty()
         OpenSend()
+        ' A Quick List contact saved with the sender, as Settings saves one, stays.
+        Call New ClassEvents().AddXMLContactQuickExclude(strQuickExclude, "96170123123", "Ann", "", "TESTSENDER", "QuickList")
         Dim s As FrmSend = OpenSend()
         Dim excluded = XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Descendants("ExcludeList").Elements("Contact")
         Assert.Equal(2, excluded.Count(Function(c) c.@SenderID = "TESTSENDER"))
+        Assert.Contains(XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Root.Element("QuickList").Elements("Contact"), Function(c) c.@Mobile = "96170123123")
         Dim got = OnUi(Function()
                            TypeNumbers(s, "70666666")
                            s.ListViewSendToMobiles.Items(0).Selected = True
