@@ -243,7 +243,7 @@ Partial Public Class FrmSend
                 If IDV1 = True Then
                     Dim data As New Specialized.NameValueCollection()
                     Dim campaignId As String = labidcamp.Text
-                    FrmProgressBar.ListBoxProgressbar.Items.Add("Request sent succesfully " & StrErrMessage)
+                    FrmProgressBar.ListBoxProgressbar.Items.Add("Request sent succesfully " & FrmMain.StrErrMessage)
                     data.Add("identifier", maSTR(10))
                     data.Add("username", strUname)
                     data.Add("password", strPassW)
@@ -296,16 +296,16 @@ Partial Public Class FrmSend
                             FrmProgressBar.ProgressBarBrowser.Value = 6
                             CLSEVENT.SaveXMLMessage(ListViewStrAll.Items(l).Text, strXMLMessageOutboxPath)
                             Dim countEnvoi As Long = CountWordInString(maSTR(2), ",")
-                            If StrErrMessage = "" Then
-                                StrErrMessage = "Unknown error"
+                            If FrmMain.StrErrMessage = "" Then
+                                FrmMain.StrErrMessage = "Unknown error"
                             End If
-                            FrmProgressBar.ListBoxProgressbar.Items.Add("Request failed with error message :" & StrErrMessage)
+                            FrmProgressBar.ListBoxProgressbar.Items.Add("Request failed with error message :" & FrmMain.StrErrMessage)
                             FrmProgressBar.ListBoxProgressbar.Items.Add("Message(s) Not sent! They will be kept In your outbox!")
                             FrmProgressBar.ListBoxProgressbar.Items.Add("Message kept in Outbox with " & countEnvoi + 1 & " mobile number(s)!")
                             FrmProgressBar.LabelRemainingUnits.Text = "Calculation..."
                             longcALL += (countEnvoi + 1)
-                            FrmProgressBar.ListBoxProgressbar.Items.Add("Error message: " & StrErrMessage)
-                            StoreError(StrErrMessage)
+                            FrmProgressBar.ListBoxProgressbar.Items.Add("Error message: " & FrmMain.StrErrMessage)
+                            StoreError(FrmMain.StrErrMessage)
                             FrmProgressBar.ButtonClose.Enabled = True
                             Continue For
                         End If
@@ -315,14 +315,14 @@ Partial Public Class FrmSend
                         FrmProgressBar.ProgressBarBrowser.Value = 6
                         CLSEVENT.SaveXMLMessage(ListViewStrAll.Items(l).Text, strXMLMessageOutboxPath)
                         Dim countEnvoi As Long = CountWordInString(maSTR(2), ",")
-                        FrmProgressBar.ListBoxProgressbar.Items.Add("Request failed with error message :" & StrErrMessage)
+                        FrmProgressBar.ListBoxProgressbar.Items.Add("Request failed with error message :" & FrmMain.StrErrMessage)
                         FrmProgressBar.ListBoxProgressbar.Items.Add("Message(s) Not sent! They will be kept In your outbox!")
                         FrmProgressBar.ListBoxProgressbar.Items.Add("Message kept in Outbox with " & countEnvoi + 1 & " mobile number(s)!")
 
                         FrmProgressBar.LabelRemainingUnits.Text = "Calculation..."
                         longcALL += (countEnvoi + 1)
-                        FrmProgressBar.ListBoxProgressbar.Items.Add("Error message: " & StrErrMessage)
-                        StoreError(StrErrMessage)
+                        FrmProgressBar.ListBoxProgressbar.Items.Add("Error message: " & FrmMain.StrErrMessage)
+                        StoreError(FrmMain.StrErrMessage)
                         FrmProgressBar.ButtonClose.Enabled = True
                         Continue For
                     End If

@@ -27,7 +27,6 @@ Partial Public Class FrmSend
 
 #Region "Declaration"
 
-    Public StrErrMessage As String = ""
     Dim CLSEVENT As New ClassEvents
 
 #End Region

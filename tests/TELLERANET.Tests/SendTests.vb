@@ -385,4 +385,23 @@ Public Class SendTests
         Dim sent As XElement = Messages("SmsHistory.xml").Skip(before).Single()
         Assert.Equal(Tuple.Create("96170999999", "C42"), Tuple.Create(sent.@Mobile, sent.@CampaignID))
     End Sub
+
+    ''' <summary>Campaign SMS on the open Send window (one number a message if asked); returns the progress lines.</summary>
+    Private Shared Function SendCampaign(s As FrmSend, numbers As String, split As Boolean) As List(Of String)
+        Return OnUi(Function()
+                        main.CampaignSMSToolStripMenuItem.PerformClick()
+                        Global.TELLERA.NET.My.MyProject.Forms.FrmCampaign.TextBoxCampaignID.Text = "CAMP43"
+                        Global.TELLERA.NET.My.MyProject.Forms.FrmCampaign.ButtonOK.PerformClick()
+                        TypeNumbers(s, numbers)
+                        s.TextBoxMsg.Text = "Campaign"
+                        If split Then s.CheckBoxSplitMessagePerMobiles.Checked = True : s.ComboBoxNbMobilesPerMessage.Text = "1"
+                        s.ToolStripButtonSend.PerformClick()
+                        Return Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.ListBoxProgressbar.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+                    End Function)
+    End Function
+
+    <Fact>
+    Public Sub Campaign_RefusedRequestShowsTheGatewaysError()
+        Assert.Contains("Request failed with error message :Invalid mobile format", SendCampaign(OpenSend(), "1234567890123456", False))
+    End Sub
 End Class
