@@ -259,7 +259,7 @@ ended:
                                              & globalSeparator & strNot & globalSeparator & strSenderId _
                                              & globalSeparator & smstype & globalSeparator & Message _
                                              & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg _
-                                             & globalSeparator & DateTime.Now.ToString("yyyyMMddHHmmssfff") _
+                                             & globalSeparator & DateTime.Now.ToString("yyyyMMddHHmmssfff") & CountRounds _
                                              & globalSeparator & TxtMsgStatus.Text & globalSeparator _
                                              & globalSeparator & CampaignId & globalSeparator & Num _
                                              & globalSeparator & "-"

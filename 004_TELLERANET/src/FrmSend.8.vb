@@ -10,6 +10,7 @@ Partial Public Class FrmSend
 
     Public Sub Fill_Message_sched_Recurrent(ByVal strpath As String)
         Dim icount As Integer
+        Dim intRecord As Integer 'counts the records of this call, for their message ids
         ' Any runtime error, including date text that CDate cannot parse, jumps to error1, which
         ' shows and logs it.
         On Error GoTo error1
@@ -268,13 +269,14 @@ Partial Public Class FrmSend
                             strSchedDate = schedDate.ToString("yyyy-MM-dd HH:mm")
                         End If
                         ' Fields are identified only by position, so adding or moving one shifts
-                        ' every later field. The creation stamp goes down to milliseconds.
+                        ' every later field. The creation stamp goes down to milliseconds and
+                        ' is followed by the record's number, as occurrences restart CountRounds.
                         strAll = strId & globalSeparator & Today & globalSeparator & strTo & globalSeparator _
                         & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype _
                          & globalSeparator & Message _
                          & globalSeparator & strSchedDate _
                          & globalSeparator & strunicodeMsg _
-                         & globalSeparator & Date.Now.ToString("yyyyMMddHHmmssfff") _
+                         & globalSeparator & Date.Now.ToString("yyyyMMddHHmmssfff") & intRecord _
                          & globalSeparator & TxtMsgStatus.Text _
                             & globalSeparator & "" _
                             & globalSeparator & idcamp _
@@ -287,6 +289,7 @@ Partial Public Class FrmSend
                         Else
                             ListViewStrAll.Items.Add(strAll)
                         End If
+                        intRecord = intRecord + 1
                         If boolwhile = False Then
                             Exit While
                         Else

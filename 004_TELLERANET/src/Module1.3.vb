@@ -284,10 +284,10 @@ Début:
         If booloutboxtoformsend = True Then
 
             ' Both record layouts are the same except for the eleventh field. This one carries the
-            ' outbox id, and the other carries a timestamp down to the millisecond.
+            ' outbox id, and the other a timestamp down to the millisecond and the batch number.
             strAll = strId & globalSeparator & Today() & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & FrmSend.txtoutboxid.Text & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strlabidcamp & globalSeparator & CntMobinString & globalSeparator & "" & "-"
         Else
-            strAll = strId & globalSeparator & Today() & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & Date.Now.ToString("yyyyMMddHHmmssfff") & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strlabidcamp & globalSeparator & CntMobinString & globalSeparator & "" & "-"
+            strAll = strId & globalSeparator & Today() & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & Date.Now.ToString("yyyyMMddHHmmssfff") & CountRounds & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strlabidcamp & globalSeparator & CntMobinString & globalSeparator & "" & "-"
         End If
         FrmSend.ListViewStrAll.Items.Add(strAll)
 

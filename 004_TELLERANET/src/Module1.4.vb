@@ -240,7 +240,7 @@ L:
 
         ' FillOutboxWhenConnectionTimedOut compares everything after the first separator. That
         ' makes the ID the only field left out of its duplicate check.
-        strAll = strId & globalSeparator & Today & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & DateTime.Now.ToString("yyyyMMddHHmmssfff") & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strLabelIdADS & globalSeparator & CntMobinString & globalSeparator & "-"
+        strAll = strId & globalSeparator & Today & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & DateTime.Now.ToString("yyyyMMddHHmmssfff") & CountRounds & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strLabelIdADS & globalSeparator & CntMobinString & globalSeparator & "-"
         FrmSend.ListViewStrAll.Items.Add(strAll)
         ' The non-split path sets nbofmsg to 1 and CountNbreMessages to 2, so it produces exactly
         ' one row.

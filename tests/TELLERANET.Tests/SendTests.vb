@@ -401,6 +401,15 @@ Public Class SendTests
     End Function
 
     <Fact>
+    Public Sub Campaign_SplitBatchesGoOutEachUnderItsOwnIdentifier()
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsHistory.xml").Count
+        ' One number a message: eight batches built within a few milliseconds, all sent.
+        SendCampaign(s, String.Join(",", Enumerable.Range(1, 8).Select(Function(i) "7011111" & i)), True)
+        Assert.Equal(8, Messages("SmsHistory.xml").Skip(before).Select(Function(m) m.@MessageID).Distinct().Count())
+    End Sub
+
+    <Fact>
     Public Sub Campaign_RefusedRequestShowsTheGatewaysError()
         Assert.Contains("Request failed with error message :Invalid mobile format", SendCampaign(OpenSend(), "1234567890123456", False))
     End Sub
