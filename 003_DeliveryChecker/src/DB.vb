@@ -244,7 +244,7 @@ Module DB
             DBcnn.ConnectionString = strConString
             DBcnn.Open()
         Catch ex As Exception
-            FrmDeliveryChecker.StoreError("openDBaccess : " & Err.Description.ToString)
+            FrmDeliveryChecker.LogError("openDBaccess : ", Err.Description.ToString)
         Finally
             OpenACCESS = DBcnn
         End Try
@@ -438,7 +438,7 @@ Module DB
             sTrans.Commit()
 
         Catch ex As Exception
-            FrmDeliveryChecker.StoreError("setSQL : While executing Query:" & strQuery & " : " & Err.Description.ToString())
+            FrmDeliveryChecker.LogError("setSQL : While executing Query:" & strQuery, Err.Description.ToString())
             setSQL = -1
 
             If sTrans IsNot Nothing Then
@@ -547,7 +547,7 @@ Module DB
             setOleDB = DBcmd.ExecuteNonQuery
 
         Catch ex As Exception
-            FrmDeliveryChecker.StoreError("SetOleDB : While executing Query:" & strQuery & " : " & Err.Description.ToString())
+            FrmDeliveryChecker.LogError("SetOleDB : While executing Query:" & strQuery, Err.Description.ToString())
             setOleDB = -1
             DBcnn.close()
         End Try
@@ -615,7 +615,7 @@ Module DB
             oleDbTrans.Commit()
 
         Catch ex As Exception
-            FrmDeliveryChecker.StoreError("setACCESS : While executing Query:" & strQuery & " : " & Err.Description.ToString())
+            FrmDeliveryChecker.LogError("setACCESS : While executing Query:" & strQuery, Err.Description.ToString())
             setACCESS = -1
 
             If oleDbTrans IsNot Nothing Then

@@ -73,4 +73,16 @@ Public Class DeliveryCheckerTests
             Assert.True(c.ProgramRunning)
         End Using
     End Sub
+
+    ' Mono's OleDb throws, so the Access database never opens: the error goes to the file.
+    <Fact>
+    Public Sub AccessMode_FailedOpenIsLoggedToTheFile()
+        Using c As New Checker("<Database Source=""MSACCESS"" Path=""tellera.mdb"" />")
+            c.StartProgram()
+
+            Assert.True(Checker.WaitFor(Function() c.ErrorLog().Contains("<StoreError>"), 30), c.ErrorLog())
+            Assert.Contains("openDBaccess", c.ErrorLog())
+            Assert.True(c.ProgramRunning)
+        End Using
+    End Sub
 End Class
