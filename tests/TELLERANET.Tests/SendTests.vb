@@ -231,9 +231,12 @@ Public Class SendTests
     <Fact>
     Public Sub OptOut_LoadKeepsOneCopyExcludeAddsClearAndCloseEmpty()
         OpenSend()
+        ' A Quick List contact saved with the sender, as Settings saves one, stays.
+        Call New ClassEvents().AddXMLContactQuickExclude(strQuickExclude, "96170123123", "Ann", "", "TESTSENDER", "QuickList")
         Dim s As FrmSend = OpenSend()
         Dim excluded = XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Descendants("ExcludeList").Elements("Contact")
         Assert.Equal(2, excluded.Count(Function(c) c.@SenderID = "TESTSENDER"))
+        Assert.Contains(XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Root.Element("QuickList").Elements("Contact"), Function(c) c.@Mobile = "96170123123")
         Dim got = OnUi(Function()
                            TypeNumbers(s, "70666666")
                            s.ListViewSendToMobiles.Items(0).Selected = True
@@ -373,5 +376,33 @@ Public Class SendTests
              End Function)
         Dim sent As XElement = Messages("SmsHistory.xml").Skip(before).Single()
         Assert.Equal(Tuple.Create("96170999999", "C42"), Tuple.Create(sent.@Mobile, sent.@CampaignID))
+    End Sub
+
+    ''' <summary>Campaign SMS on the open Send window (one number a message if asked); returns the progress lines.</summary>
+    Private Shared Function SendCampaign(s As FrmSend, numbers As String, split As Boolean) As List(Of String)
+        Return OnUi(Function()
+                        main.CampaignSMSToolStripMenuItem.PerformClick()
+                        Global.TELLERA.NET.My.MyProject.Forms.FrmCampaign.TextBoxCampaignID.Text = "CAMP43"
+                        Global.TELLERA.NET.My.MyProject.Forms.FrmCampaign.ButtonOK.PerformClick()
+                        TypeNumbers(s, numbers)
+                        s.TextBoxMsg.Text = "Campaign"
+                        If split Then s.CheckBoxSplitMessagePerMobiles.Checked = True : s.ComboBoxNbMobilesPerMessage.Text = "1"
+                        s.ToolStripButtonSend.PerformClick()
+                        Return Global.TELLERA.NET.My.MyProject.Forms.FrmProgressBar.ListBoxProgressbar.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+                    End Function)
+    End Function
+
+    <Fact>
+    Public Sub Campaign_SplitBatchesGoOutEachUnderItsOwnIdentifier()
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsHistory.xml").Count
+        ' One number a message: eight batches built within a few milliseconds, all sent.
+        SendCampaign(s, String.Join(",", Enumerable.Range(1, 8).Select(Function(i) "7011111" & i)), True)
+        Assert.Equal(8, Messages("SmsHistory.xml").Skip(before).Select(Function(m) m.@MessageID).Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub Campaign_RefusedRequestShowsTheGatewaysError()
+        Assert.Contains("Request failed with error message :Invalid mobile format", SendCampaign(OpenSend(), "1234567890123456", False))
     End Sub
 End Class
