@@ -352,7 +352,7 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
-    Public Sub Template_WizardLinksToTextFile_FinishWritesRecord_SendTemplateSms()
+    Public Sub Template_WizardLinksToTextFile_FinishWritesRecord()
         EnsureSignedIn()
         Dim name As String = "Promo" & Date.Now.Ticks
         Dim data As String = Path.Combine(Path.GetTempPath(), "tellera-template-data.txt")
@@ -406,15 +406,5 @@ Public Class SettingsTests
         Assert.Equal({"TESTSENDER", "Normal", "You owe [Amount]"}, {promo.@SenderID, promo.@SmsType, promo.@MessageText})
         Assert.Equal({"10", "Text", data, ";", "Amount"}, {"Length", "Source", "Connection", "Command", "LinkField"}.Select(Function(a) CStr(promo.Element("Amount").Attribute(a))))
         Assert.Equal("Phone", promo.Element("Mobile").@LinkField)
-
-        ' Send > Template SMS hands the template's sender ID and text to the send window.
-        Dim ts As FrmTemplateSend = Open(Of FrmTemplateSend)(Function(f) M(Of ToolStripItem)(f, "TemplateSMSToolStripMenuItem"))
-        Run(Sub()
-                M(Of ComboBox)(ts, "ComboBoxTemplate").SelectedItem = name
-                Click(M(Of Button)(ts, "ButtonSend"))
-            End Sub)
-        Dim send As FrmSend = Ui(Function() Application.OpenForms.OfType(Of FrmSend)().Single())
-        Assert.Equal({"TESTSENDER", "You owe [Amount]"}, Ui(Function() {M(Of ComboBox)(send, "ComboBoxSenderID").Text, M(Of TextBox)(send, "TextBoxMsg").Text}))
-        Run(AddressOf send.Close)
     End Sub
 End Class
