@@ -205,7 +205,7 @@ Partial Public Class FrmSend
                     If OptionSendNow.Checked = True Then
                         strNewScheduleDate = "none"
                         ' MessageID is the current time to the millisecond. It is taken again just
-                        ' before the element is built.
+                        ' before the element is built, followed there by the batch's first index.
                         strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff"))
                         SeparatedBy = strNewMessageID & globalSeparator & Today & globalSeparator & strNewData & globalSeparator _
                         & unit & globalSeparator & notify & globalSeparator & senderID _
@@ -215,7 +215,7 @@ Partial Public Class FrmSend
                     End If
 
                     If booleditoutbox = False Then
-                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff"))
+                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff")) & cpt
 
                         'IF "NEW MESSAGE DATA" PROCEED WHITH CORRESPONDING SCHEMA
                         Newmessage = objXML.CreateElement("Message")
@@ -247,7 +247,7 @@ Partial Public Class FrmSend
                         intCountMobile = intCountMobile + 1
 
                     Else
-                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff"))
+                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff")) & cpt
 
                         ' idcount holds the ID read from the last Message in the group above. It
                         ' stays 0 if the group was empty.
@@ -366,7 +366,7 @@ Partial Public Class FrmSend
                         strNewCampagnID = ""
                     End If
                     If booleditoutbox = False Then
-                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff"))
+                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff")) & cpt
 
                         'IF "NEW MESSAGE DATA" PROCEED WHITH CORRESPONDING SCHEMA
                         Newmessage = objXML.CreateElement("Message")
@@ -396,7 +396,7 @@ Partial Public Class FrmSend
 
 
                     Else
-                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff"))
+                        strNewID = (DateTime.Now.ToString("yyyyMMddHHmmssfff")) & cpt
 
                         CLSEVENT.Editxmloutbox(idcount, FormatDateTime(Now.Date, DateFormat.ShortDate) & " " & FormatDateTime(TimeOfDay, DateFormat.LongTime), strNewData, unit, notify, senderID, smstype, strNewMessage, strNewScheduleDate, strNewUnicode, strNewID, "", strNewCampagnID, nbMobiles + 1)
                         booleditoutbox = False

@@ -399,6 +399,17 @@ Public Class SendTests
         ' One number a message: eight batches built within a few milliseconds, all sent.
         SendCampaign(s, String.Join(",", Enumerable.Range(1, 8).Select(Function(i) "7011111" & i)), True)
         Assert.Equal(8, Messages("SmsHistory.xml").Skip(before).Select(Function(m) m.@MessageID).Distinct().Count())
+        ' The same split kept in the outbox (To Outbox, 10 a message): one id a batch there too.
+        s = OpenSend()
+        Dim kept As Integer = Messages("SmsOutbox.xml").Count
+        OnUi(Function()
+                 TypeNumbers(s, String.Join(",", Enumerable.Range(10, 80).Select(Function(i) "702222" & i)))
+                 s.TextBoxMsg.Text = "Kept"
+                 s.CheckBoxSplitMessagePerMobiles.Checked = True : s.ComboBoxNbMobilesPerMessage.SelectedIndex = 0
+                 s.ToolStripButtonOutbox.PerformClick()
+                 Return 0
+             End Function)
+        Assert.Equal(8, Messages("SmsOutbox.xml").Skip(kept).Select(Function(m) m.@MessageID).Distinct().Count())
     End Sub
 
     <Fact>
