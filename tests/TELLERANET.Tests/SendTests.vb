@@ -26,6 +26,7 @@ Public Class SendTests
     Private Shared ReadOnly Files As String = Path.Combine(Application.StartupPath, "Files")
     Private Shared main As FrmMain
     Private Shared gateway As Process
+    Private Shared url As String
     Private Shared ReadOnly Boxes As New List(Of String)
 
     Private Shared Sub Start()
@@ -44,7 +45,7 @@ Public Class SendTests
                 Thread.Sleep(200)
             End Try
         Next
-        Dim url As String = "http://127.0.0.1:" & port & "/Soap/service/gateway"
+        url = "http://127.0.0.1:" & port & "/Soap/service/gateway"
         Global.TELLERA.NET.My.MySettings.Default("TELLERA_NET_ValsanorefUpdate_ValsanoService") = url
         Global.TELLERA.NET.My.MySettings.Default("RestApiBase") = "http://127.0.0.1:" & port & "/api/"
         ' The program may be running already (StartTests): then it only takes the account and the servers.
@@ -415,5 +416,38 @@ Public Class SendTests
     <Fact>
     Public Sub Campaign_RefusedRequestShowsTheGatewaysError()
         Assert.Contains("Request failed with error message :Invalid mobile format", SendCampaign(OpenSend(), "1234567890123456", False))
+    End Sub
+
+    <Fact>
+    Public Sub TemplateSms_OneMessagePerRowWithItsValues_BadMobileLeftOut()
+        Start()
+        Dim rows As String = Path.Combine(Files, "rows.txt")
+        File.WriteAllText(rows, "Name;Code;Mobile" & vbLf & "Annabel;A1;70123456" & vbLf & "Bob;B2;123" & vbLf & "Cyd;C3;71222333" & vbLf)
+        Dim link = Function(name As String, field As String) String.Format("<{0} {1}Source=""Text"" Connection=""{2}"" Command="";"" LinkField=""{3}""/>", name, If(name = "Mobile", "", "Length=""3"" "), rows, field)
+        File.WriteAllText(Path.Combine(Files, "TemplateMessage.xml"), "<Template><Promo SenderID=""INFO"" SmsType=""Normal"" MessageText=""Hi [name], your code is [code]"" ScheduleDateandTime="""">" &
+                          link("name", "Name") & link("code", "Code") & link("Mobile", "Mobile") & "</Promo></Template>")
+        Dim vb As New ValsanorefUpdate.ValsanoService With {.Url = url, .AuthHeaderValue = New ValsanorefUpdate.AuthHeader With {.username = "test", .password = "test123"}}
+        Dim before As Long = CLng(vb.testAccount("test"))
+        Dim kept As Integer = Messages("SmsOutbox.xml").Count
+        OnUi(Function()
+                 main.TemplateSMSToolStripMenuItem.PerformClick()
+                 Dim t As FrmTemplateSend = Global.TELLERA.NET.My.MyProject.Forms.FrmTemplateSend
+                 t.ComboBoxTemplate.SelectedIndex = 0
+                 t.ButtonSend.PerformClick()
+                 Return 0
+             End Function)
+        Assert.Equal({"96170123456|Hi Ann, your code is A1|INFO|none", "96171222333|Hi Cyd, your code is C3|INFO|none"},
+                     Messages("SmsOutbox.xml").Skip(kept).Select(Function(m) m.@Mobile & "|" & m.@Message & "|" & m.@SenderID & "|" & m.@ScheduleDate))
+        ' The main window's Send SMS sends the selected outbox rows to the gateway: two units.
+        OnUi(Function()
+                 main.txtoutorsent.Text = "o"
+                 main.clickoutbox()
+                 For Each i As ListViewItem In main.ListViewMain.Items
+                     i.Selected = i.SubItems(8).Text.StartsWith("Hi ")
+                 Next
+                 main.ToolStripSplitButtonSendSmS.PerformButtonClick()
+                 Return 0
+             End Function)
+        Assert.Equal(2, before - CLng(vb.testAccount("test")))
     End Sub
 End Class
