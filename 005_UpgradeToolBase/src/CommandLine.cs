@@ -122,9 +122,9 @@ namespace UpgradeToolBase
 					e.dirType = NADirectoryType.Win;
 					this.RequestInvalidDirectoryAction(this, e);
 					string message = String.Format(SR.GetString("WinInstallDirectoryDoesntExist"), args.WinDllDirectory);
-					// The return value is inverted here: when Cancel is false the run aborts, and
-					// when Cancel is true the upgrade proceeds.
-					if(!e.Cancel)
+					// When Cancel is true the run aborts, and
+					// when Cancel is false the upgrade proceeds.
+					if(e.Cancel)
 					{
 						System.Console.WriteLine(message + "; " + SR.GetString("ReceivedCancellationRequest"));
 						return 1; //error
@@ -149,7 +149,7 @@ namespace UpgradeToolBase
 					e.dirType = NADirectoryType.Web;
 					this.RequestInvalidDirectoryAction(this, e);
 					string message = String.Format(SR.GetString("WebInstallDirectoryDoesntExist"), args.WebDllDirectory);
-					if(!e.Cancel)
+					if(e.Cancel)
 					{
 						System.Console.WriteLine(message + "; " + SR.GetString("ReceivedCancellationRequest"));
 						return 1; //error

@@ -147,10 +147,10 @@ namespace UpgradeToolBaseTests
 				string missing = Path.Combine(sample.Root, "missing");
 				string[] common = { "-backup", "-webdir:" + sample.WebDir, "-directory:" + sample.Projects };
 
-				// An assembly folder that doesn't exist is put to the caller; not cancelling stops the run.
+				// An assembly folder that doesn't exist is put to the caller; cancelling stops the run.
 				CommandLine commandLine = new CommandLine(true, sample.LogDir);
 				List<NADirectoryType> asked = new List<NADirectoryType>();
-				commandLine.RequestInvalidDirectoryAction += delegate(object s, CommandLine.InvalidNADirectoryEventArgs e) { asked.Add(e.DirectoryType); };
+				commandLine.RequestInvalidDirectoryAction += delegate(object s, CommandLine.InvalidNADirectoryEventArgs e) { asked.Add(e.DirectoryType); e.Cancel = true; };
 				Assert.Equal(1, commandLine.processCommandLine(sample.Args("-backup", "-windir:" + missing, "-webdir:" + sample.WebDir, "-directory:" + sample.Projects)));
 				Assert.Equal(new NADirectoryType[] { NADirectoryType.Win }, asked.ToArray());
 
@@ -158,9 +158,9 @@ namespace UpgradeToolBaseTests
 				Assert.Equal(1, new CommandLine(true, sample.LogDir).processCommandLine(sample.Args("-backup", "-windir:" + sample.WinDir, "-webdir:" + sample.WebDir, "-proj:" + Path.Combine(missing, "A.csproj"))));
 				Assert.False(Directory.Exists(Path.Combine(sample.Projects, "Web/backup")));
 
-				// Cancelling the request lets the upgrade go on without the Windows Forms folder.
+				// Not cancelling the request lets the upgrade go on without the Windows Forms folder.
 				commandLine = new CommandLine(true, sample.LogDir);
-				commandLine.RequestInvalidDirectoryAction += delegate(object s, CommandLine.InvalidNADirectoryEventArgs e) { e.Cancel = true; };
+				commandLine.RequestInvalidDirectoryAction += delegate(object s, CommandLine.InvalidNADirectoryEventArgs e) { };
 				List<string> errors = new List<string>();
 				commandLine.UpgradeError += delegate(object s, CommandLine.UpgradeErrorEventArgs e) { errors.Add(e.Error); };
 				Assert.Equal(0, commandLine.processCommandLine(sample.Args("-backup", "-windir:" + missing, "-webdir:" + sample.WebDir, "-directory:" + sample.Projects)));
