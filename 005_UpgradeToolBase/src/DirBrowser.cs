@@ -132,9 +132,9 @@ namespace UpgradeToolBase
 			DirectoryInfo dir=new DirectoryInfo(path);
 			FileInfo[] file=dir.GetFiles();
 			
-			// The prompt appears only when SupressDialog is true. Otherwise a backup folder's
+			// The prompt appears only when SupressDialog is false. Otherwise a backup folder's
 			// projects are added with no prompt at all.
-			if(dir.Name.ToLower()=="backup" && SupressDialog)
+			if(dir.Name.ToLower()=="backup" && !SupressDialog)
 				ShowDialog(file);
 			else
 			{
