@@ -1,4 +1,5 @@
 using System;
+using System.Globalization;
 using System.Xml;
 using System.Collections;
 using System.IO;
@@ -297,9 +298,9 @@ namespace UpgradeToolBase
             iVersion.WebDir = iVersion.InstallDir + "asp.net\\bin";
             iVersion.DesignDir = iVersion.InstallDir + "asp.net\\bin\\design";
             // ResolveCLRName returns "CLR1.x", "CLR2.0" or "CLR3.5", which parse to 1.0, 2.0 and
-            // 3.5. double.Parse uses the current culture, so a culture with a comma decimal
-            // separator reads "2.0" differently or throws.
-            iVersion.CLRVersion = double.Parse(clrVersion.ToLower().Replace("clr", "").Replace("x", "0"));
+            // 3.5. double.Parse uses the invariant culture, so the value is read the same on
+            // every machine.
+            iVersion.CLRVersion = double.Parse(clrVersion.ToLower().Replace("clr", "").Replace("x", "0"), CultureInfo.InvariantCulture);
             // Only entries resolved to CLR 2.0 use the ".CLR20" assembly folder keys. 1.x and 3.5
             // keep the plain keys.
             if (clrVersion.ToLower() == "clr2.0")
@@ -730,12 +731,12 @@ namespace UpgradeToolBase
                 // For 2008 releases and later, an old "infragistics2.web" reference below v8.1 is
                 // redirected to the WebResizingExtender assembly. For example,
                 // "Infragistics2.Web.v8.1, Version=..." reads "8.1", which is not below 8.1, so no
-                // redirect is made. The IndexOf on assemblyName is case-sensitive, so "web.v" must
-                // be in lower case in the reference.
+                // redirect is made. The IndexOf on assemblyName ignores case, so "web.v" may
+                // be in any case in the reference.
                 if (intVersion >= 20081)
                 {
                     string versionKey = "web.v";
-                    int versionIndex = assemblyName.IndexOf(versionKey);
+                    int versionIndex = assemblyName.IndexOf(versionKey, StringComparison.OrdinalIgnoreCase);
                     if (versionIndex >= 0)
                     {
                         versionIndex += versionKey.Length;
@@ -744,7 +745,7 @@ namespace UpgradeToolBase
                         {
                             string versionString = assemblyName.Substring(versionIndex, commaIndex - versionIndex);
                             double versionValue = -1.0;
-                            if (Double.TryParse(versionString, out versionValue))
+                            if (Double.TryParse(versionString, NumberStyles.Float, CultureInfo.InvariantCulture, out versionValue))
                             {
                                 // webresizingextender has changed namespaces between
                                 // 8.0 to 8.2 (perform UT conversion).
