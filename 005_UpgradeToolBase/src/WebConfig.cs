@@ -280,14 +280,14 @@ namespace UpgradeToolBase
 
 					// Only add the WebUI.Shared assembly once
 					bool IsSharedAssembly = (node.Attributes["assembly"].Value.IndexOf("WebUI.Shared") != -1 );
-					// A WebUI.Shared entry is appended only while SharedDllExists is false. Any
-					// successful add sets that flag, so a shared entry is skipped once any
-					// assembly has been added by this instance.
+					// A WebUI.Shared entry is appended only while SharedDllExists is false. Adding
+					// a shared entry sets that flag, so later shared entries are skipped by this
+					// instance.
 					if ((IsSharedAssembly && !SharedDllExists && version.InternalName.IndexOf("WebUI.Shared") != -1) || !IsSharedAssembly)
 					{
 						asm.AppendChild(node);
 						report.AddReportData(this._ProjID,this._filename,version.InternalName + ": Added to web.config ",true,ReportDataType.Assembly);
-						SharedDllExists = true;
+						if (IsSharedAssembly) SharedDllExists = true;
 					}
 				}
 			}
@@ -309,8 +309,13 @@ namespace UpgradeToolBase
 			{
 				XmlElement node = null;
 				XmlNode AsmPathNode = _rb.FindAssemblyNode(AssemblyName.ToLower());
+				if (AsmPathNode == null)
+				{
+					report.AddReportData(this._ProjID,this._filename,AssemblyName + " " +SR.GetString("WebConfig_NoIGAssembliesFound"),false,ReportDataType.Aspx);
+					return;
+				}
 
-				// The lookup result is used without a null check.
+				// An uninstalled assembly is reported and nothing is added.
 				FileVersionInfo version = FileVersionInfo.GetVersionInfo(AsmPathNode.ChildNodes[2].InnerText);
 
 				if (HasNameSpace())
@@ -423,6 +428,11 @@ namespace UpgradeToolBase
 		{
 			string ass_tok = n.Attributes["assembly"].InnerText;
 			XmlNode AsmPathNode = _rb.FindAssemblyNode(ass_tok.ToLower());
+			if (AsmPathNode == null)
+			{
+				report.AddReportData(this._ProjID,this._filename,ass_tok + " " +SR.GetString("WebConfig_NoIGAssembliesFound"),false,ReportDataType.Aspx);
+				return;
+			}
 			FileVersionInfo version = FileVersionInfo.GetVersionInfo(AsmPathNode.ChildNodes[2].InnerText);
 
 			XmlElement node = null;

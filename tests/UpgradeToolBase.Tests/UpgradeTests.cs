@@ -168,5 +168,29 @@ namespace UpgradeToolBaseTests
 				Assert.Contains(".WebUI.Grid.v9.1, Version=9.1.20091.1,", sample.Read("Web/Web.csproj"));
 			}
 		}
+
+		[Fact]
+		public void WebConfigGetsEachPageAssemblyAndKeepsRegistrationsWithNoNewAssembly()
+		{
+			using (Sample sample = new Sample())
+			{
+				string suite = Sample.Suite, old = ", Version=8.1.20081.1, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
+				// The shared assembly's directive comes after the grid's, whose assembly is added first.
+				sample.Write("Web/Default.aspx", "<%@ Page Language=\"C#\" %>\n"
+					+ "<%@ Register TagPrefix=\"grid\" Namespace=\"" + suite + ".WebUI.Grid\" Assembly=\"" + suite + ".WebUI.Grid.v8.1" + old + "\" %>\n"
+					+ "<%@ Register TagPrefix=\"shared\" Namespace=\"" + suite + ".WebUI.Shared\" Assembly=\"" + suite + ".WebUI.Shared.v8.1" + old + "\" %>\n<html></html>\n");
+				// The chart has no assembly in the new version.
+				sample.Write("Web/web.config", "<?xml version=\"1.0\" encoding=\"utf-8\"?>\n<configuration><system.web>"
+					+ "<compilation><assemblies></assemblies></compilation>"
+					+ "<pages><controls><add tagPrefix=\"chart\" namespace=\"" + suite + ".WebUI.Chart\" assembly=\"" + suite + ".WebUI.Chart.v8.1\" /></controls></pages>"
+					+ "</system.web></configuration>\n");
+				Assert.Equal(0, new CommandLine(true, sample.LogDir).processCommandLine(sample.Args()));
+				string config = sample.Read("Web/web.config");
+				Assert.Contains("<add assembly=\"" + suite + ".WebUI.Grid.v9.1, Version=9.1.20091.1,", config);
+				Assert.Contains("<add assembly=\"" + suite + ".WebUI.Shared.v9.1, Version=9.1.20091.1,", config);
+				Assert.Contains("assembly=\"" + suite + ".WebUI.Chart.v8.1\"", config);
+				Assert.DoesNotContain("v8.1", sample.Read("Web/Default.aspx"));
+			}
+		}
 	}
 }
