@@ -191,7 +191,7 @@ namespace AlviMex
         {
             get
             {
-                return (Color)lTitle.ForeColor;
+                return lTitle.ForeColor;
             }
             set
             {
@@ -427,10 +427,10 @@ namespace AlviMex
             aLinkLabel.BackColor = Color.Transparent;
             aLinkLabel.Enabled = _ListLinks[i].Enabled;
             aLinkLabel.Padding = _ListItemPadding;
-            aLinkLabel.ActiveLinkColor = (Color)_ListLinks[i].ClickColor;
-            aLinkLabel.VisitedLinkColor = (Color)_ListLinks[i].VisitedColor;
-            aLinkLabel.Font = (Font)_ListLinks[i].LinkItemFont;
-            aLinkLabel.LinkColor = (Color)_ListLinks[i].LinkColor;
+            aLinkLabel.ActiveLinkColor = _ListLinks[i].ClickColor;
+            aLinkLabel.VisitedLinkColor = _ListLinks[i].VisitedColor;
+            aLinkLabel.Font = _ListLinks[i].LinkItemFont;
+            aLinkLabel.LinkColor = _ListLinks[i].LinkColor;
             // The tag is the label's position before it is added. DoAddLinks clears the panel and
             // adds labels in list order, so the tag equals the item's index in _ListLinks. For
             // example, the third item gets tag 2.
