@@ -744,9 +744,9 @@ namespace AlviMex
                 rad = 2;
             }
 
-            gp.AddArc((float)pad, (float)x, (float)rad, (float)rad, (float)180, (float)90);
-            gp.AddArc((float)(w - pad - rad), (float)(x), (float)rad, (float)rad, (float)270, (float)90);
-            gp.AddArc((float)(w - pad - rad), (float)(h - x * 2 - rad), (float)rad, (float)rad, (float)0, (float)90);
+            gp.AddArc(pad, x, rad, rad, 180, 90);
+            gp.AddArc(w - pad - rad, x, rad, rad, 270, 90);
+            gp.AddArc(w - pad - rad, h - x * 2 - rad, rad, rad, 0, 90);
             gp.AddArc(pad, h - x * 2 - rad, rad, rad, 90, 90);
 
             gp.AddLine(pad, h - x * 2 - rad, pad, x + rad / 2);
