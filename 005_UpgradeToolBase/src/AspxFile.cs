@@ -182,9 +182,9 @@ namespace UpgradeToolBase
 			wc.AddRegTag = AddToConfig;
 			wc.ProjID = _ProjID;
 			FileInfo F = new FileInfo(FileName);
-			DirectoryInfo Fold=new DirectoryInfo(F.DirectoryName);
-			FileInfo[] Fileone=Fold.GetFiles();
-			foreach(FileInfo f in Fileone)
+			DirectoryInfo folder=new DirectoryInfo(F.DirectoryName);
+			FileInfo[] files=folder.GetFiles();
+			foreach(FileInfo f in files)
 			{
 				if(f.Name.ToLower() == "web.config")
 				{
@@ -266,8 +266,8 @@ namespace UpgradeToolBase
 		{
 			report = Utility.GetReportObject();
 			report.AddReportData(_ProjID, FileName, null, true, ReportDataType.Project);
-			DirectoryInfo Fold=new DirectoryInfo(FileName);
-			FileInfo[] Fileone=Fold.GetFiles();
+			DirectoryInfo folder=new DirectoryInfo(FileName);
+			FileInfo[] files=folder.GetFiles();
 			AddWebUIShared=WebUIShared;
 			if(!ExclusionList.isInList(this.FileName))
 				TraverseDirectory(this.FileName, backup, AddToConfig, AddAsmToConfig, WebUIShared);

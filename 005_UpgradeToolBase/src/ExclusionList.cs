@@ -33,8 +33,8 @@ namespace UpgradeToolBase
 				{
 					// A trailing "*" entry drops its last two characters, so "C:\a\*" becomes the
 					// prefix "C:\a". A path of "*" alone makes Substring throw.
-					string _p=d.Path.Substring(0, d.Path.Length-2);
-					if(directory.StartsWith(_p))
+					string prefix=d.Path.Substring(0, d.Path.Length-2);
+					if(directory.StartsWith(prefix))
 						return true;
 				}
 				else

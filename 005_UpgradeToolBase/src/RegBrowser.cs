@@ -651,8 +651,8 @@ namespace UpgradeToolBase
             string searchName2 = assemblyName.ToLower();
             string assemName = searchName.Split(new char[] { ',' })[0];
             string[] assemNameParts = assemName.Split(new char[] { '.' });
-            string bean = "";
-            // When the last dotted segment of the simple name parses as an integer, bean stays
+            string lastSegment = "";
+            // When the last dotted segment of the simple name parses as an integer, lastSegment stays
             // empty. Otherwise that segment is kept as an extra text every candidate must contain.
             try
             {
@@ -660,7 +660,7 @@ namespace UpgradeToolBase
             }
             catch
             {
-                bean = assemNameParts[assemNameParts.Length - 1];
+                lastSegment = assemNameParts[assemNameParts.Length - 1];
             }
             string prefix = "infragistics2.";
             // Only an exact 3.5 switches to the 3.5 prefix. Both 0 (unknown) and 2.0 start with
@@ -794,7 +794,7 @@ namespace UpgradeToolBase
                             // segment must also appear in the candidate's name.
                             if (!(curAssemblyName.ToLower() == searchName ||
                                   curAssemblyName.ToLower() == searchName2) || 
-                                (bean.Length > 0 ? innerText.ToLower().IndexOf(bean) == -1 : false))
+                                (lastSegment.Length > 0 ? innerText.ToLower().IndexOf(lastSegment) == -1 : false))
                             {
                                 continue;
                             }

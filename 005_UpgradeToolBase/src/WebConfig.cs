@@ -647,11 +647,11 @@ namespace UpgradeToolBase
 			file.Attributes = FileAttributes.Normal;
 			if(WebConfigXml != null)
 			{
-				XmlTextWriter XTRInspw = new XmlTextWriter(FileName,fileEncoding);
-				XTRInspw.Formatting = Formatting.Indented;
-				WebConfigXml.WriteTo(XTRInspw);
-				XTRInspw.Flush();
-				XTRInspw.Close();
+				XmlTextWriter writer = new XmlTextWriter(FileName,fileEncoding);
+				writer.Formatting = Formatting.Indented;
+				WebConfigXml.WriteTo(writer);
+				writer.Flush();
+				writer.Close();
 			}
 		}
 

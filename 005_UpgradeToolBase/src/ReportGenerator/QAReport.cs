@@ -181,14 +181,14 @@ namespace ReportGenerator
 			{
 				case UpgradeToolBase.ReportDataType.Project:
 					//add to master data
-					DataTable maserTable = _ReportData.Tables["ProjectMaster"];
-					DataRow dr = maserTable.NewRow();
+					DataTable masterTable = _ReportData.Tables["ProjectMaster"];
+					DataRow dr = masterTable.NewRow();
 					dr[0] = id;
 					// "App.csproj" gives "App". With no extension, IndexOf("") returns 0 and the
 					// name is empty.
 					dr[1] = fi.Name.Substring(0, fi.Name.IndexOf(ext));
 					dr[2] = fi.DirectoryName;
-					maserTable.Rows.Add(dr);
+					masterTable.Rows.Add(dr);
 					break;
 				case UpgradeToolBase.ReportDataType.Assembly:
 				case UpgradeToolBase.ReportDataType.Aspx:
