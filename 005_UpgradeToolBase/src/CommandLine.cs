@@ -110,7 +110,7 @@ namespace UpgradeToolBase
 			bool		backup			= args.Backup;
 			bool		regtag			= args.RegisterTag;
 			bool		asmb			= args.Assemblies;
-			bool		wish			= args.webuishared;
+			bool		webUIShared		= args.webuishared;
 			bool		dontupdatehintpath	= args.dontupdatehintpath;
 			// Validate the parameters
 			// 1) Win/Web directories
@@ -207,7 +207,7 @@ namespace UpgradeToolBase
 			// When no project files are found, Directory is upgraded as a web folder tree instead.
 			if(_db.ProjFiles.Count > 0)
 			{
-				ConvertProjects(_db.ProjFiles, backup, regtag, asmb, wish, dontupdatehintpath);									
+				ConvertProjects(_db.ProjFiles, backup, regtag, asmb, webUIShared, dontupdatehintpath);									
 			}
 			else
 			{
@@ -217,7 +217,7 @@ namespace UpgradeToolBase
 					AspxFile af = new AspxFile();				
 					af.ProjID = projectID++;
 					af.FileName = args.Directory;
-					af.UpgradeCLR2(backup, regtag, asmb, wish);										
+					af.UpgradeCLR2(backup, regtag, asmb, webUIShared);										
 				}
 				finally
 				{
@@ -231,7 +231,7 @@ namespace UpgradeToolBase
 		/// </summary>
 		private static int projectID = 0;
 		
-		private void ConvertProjects(ArrayList Proj, bool backup, bool regtag, bool asmb, bool wish, bool dontupdatehintpath)
+		private void ConvertProjects(ArrayList Proj, bool backup, bool regtag, bool asmb, bool webUIShared, bool dontupdatehintpath)
 		{
 			ProjectFile p = null;
 			
@@ -263,11 +263,11 @@ namespace UpgradeToolBase
 						AspxFile af = new AspxFile();				
 						af.ProjID = i;
 						af.FileName = p.FileName;
-						af.UpgradeCLR2(backup, regtag, asmb, wish);						
+						af.UpgradeCLR2(backup, regtag, asmb, webUIShared);						
 					}
 					else
 					{
-						p.Upgrade(backup, regtag, asmb, wish,dontupdatehintpath);
+						p.Upgrade(backup, regtag, asmb, webUIShared,dontupdatehintpath);
 					}
 					p = null;
 				}

@@ -80,55 +80,55 @@ namespace UpgradeToolBase
 		public void Write(string str)
 		{
 			// ASCII encoding turns every non-ASCII character into '?'.
-			ASCIIEncoding encodedString = new ASCIIEncoding();
-			byte[] buffer = encodedString.GetBytes(str);
+			ASCIIEncoding encoding = new ASCIIEncoding();
+			byte[] buffer = encoding.GetBytes(str);
 
 			loggerFile.Write(buffer, 0, buffer.Length);
 		}
 
 		public void Write(string oldValue, string newValue, bool isAssembly)
 		{
-			ASCIIEncoding encodedString = new ASCIIEncoding();
+			ASCIIEncoding encoding = new ASCIIEncoding();
 			byte[] buffer;
 
 			// Writes an upgraded line and a backup line, each stamped with the local short date
 			// and time. The second line has no line break; WriteLine adds it.
 			if (!isAssembly)
 			{
-				buffer = encodedString.GetBytes(SR.GetString("Logger_UpgradedFile") + newValue);
+				buffer = encoding.GetBytes(SR.GetString("Logger_UpgradedFile") + newValue);
 				loggerFile.Write(buffer, 0, buffer.Length);
-				buffer = encodedString.GetBytes("\t");
+				buffer = encoding.GetBytes("\t");
 				loggerFile.Write(buffer, 0, buffer.Length);
 				
 				string txt = System.DateTime.Now.ToShortDateString() + " " + System.DateTime.Now.ToShortTimeString();
-				buffer = encodedString.GetBytes(txt);
+				buffer = encoding.GetBytes(txt);
 				loggerFile.Write(buffer, 0, buffer.Length);
-				buffer=encodedString.GetBytes("\r\n");
+				buffer=encoding.GetBytes("\r\n");
 				loggerFile.Write(buffer, 0, buffer.Length);
 
-				buffer = encodedString.GetBytes(SR.GetString("Logger_BackupFile") + oldValue);
+				buffer = encoding.GetBytes(SR.GetString("Logger_BackupFile") + oldValue);
 				loggerFile.Write(buffer, 0, buffer.Length);
-				buffer = encodedString.GetBytes("\t");
+				buffer = encoding.GetBytes("\t");
 				loggerFile.Write(buffer, 0, buffer.Length);
 				
 				txt = System.DateTime.Now.ToShortDateString() + " " + System.DateTime.Now.ToShortTimeString();
-				buffer = encodedString.GetBytes(txt);
+				buffer = encoding.GetBytes(txt);
 				loggerFile.Write(buffer, 0, buffer.Length);
 				return;
 			}
 			// Assembly form: one "old is replaced by new" entry with a tab and timestamp, and no
 			// line break.
-			buffer = encodedString.GetBytes(oldValue);
+			buffer = encoding.GetBytes(oldValue);
 			loggerFile.Write(buffer, 0, buffer.Length);
-			buffer = encodedString.GetBytes(" is replaced by ");
+			buffer = encoding.GetBytes(" is replaced by ");
 			loggerFile.Write(buffer, 0, buffer.Length);
-			buffer = encodedString.GetBytes(newValue);
+			buffer = encoding.GetBytes(newValue);
 			loggerFile.Write(buffer, 0, buffer.Length);
-			buffer = encodedString.GetBytes("\t");
+			buffer = encoding.GetBytes("\t");
 			loggerFile.Write(buffer, 0, buffer.Length);
 				
 			string text = System.DateTime.Now.ToShortDateString() + " " + System.DateTime.Now.ToShortTimeString();
-			buffer = encodedString.GetBytes(text);
+			buffer = encoding.GetBytes(text);
 			loggerFile.Write(buffer, 0, buffer.Length);
 		}
 
