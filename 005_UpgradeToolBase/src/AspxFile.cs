@@ -206,11 +206,7 @@ namespace UpgradeToolBase
 					wc.SaveWebConfig(f.FullName);
 				}
 			}
-			string pattern2;
-
-				pattern2 = Utility.RegisterTagPattern;
-
-			Regex reg2 = new Regex(pattern2, RegexOptions.IgnoreCase);
+			Regex reg2 = new Regex(Utility.RegisterTagPattern, RegexOptions.IgnoreCase);
 			// If the file is not upgradable, Save is never called, so the file is neither written
 			// nor backed up.
 			if(Utility.IsFileUpgradable(F))
@@ -280,7 +276,6 @@ namespace UpgradeToolBase
 		/// </summary>
 		private void Load()
 		{
-			object document = _rb.Document;
 			fileEncoding = Encoding.UTF8;
 			if(fileEncoding == null)
 			{
