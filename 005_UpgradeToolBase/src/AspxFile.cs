@@ -182,9 +182,9 @@ namespace UpgradeToolBase
 			wc.AddRegTag = AddToConfig;
 			wc.ProjID = _ProjID;
 			FileInfo F = new FileInfo(FileName);
-			DirectoryInfo Fold=new DirectoryInfo(F.DirectoryName);
-			FileInfo[] Fileone=Fold.GetFiles();
-			foreach(FileInfo f in Fileone)
+			DirectoryInfo folder=new DirectoryInfo(F.DirectoryName);
+			FileInfo[] files=folder.GetFiles();
+			foreach(FileInfo f in files)
 			{
 				if(f.Name.ToLower() == "web.config")
 				{
@@ -206,11 +206,7 @@ namespace UpgradeToolBase
 					wc.SaveWebConfig(f.FullName);
 				}
 			}
-			string pattern2;
-
-				pattern2 = Utility.RegisterTagPattern;
-
-			Regex reg2 = new Regex(pattern2, RegexOptions.IgnoreCase);
+			Regex reg2 = new Regex(Utility.RegisterTagPattern, RegexOptions.IgnoreCase);
 			// If the file is not upgradable, Save is never called, so the file is neither written
 			// nor backed up.
 			if(Utility.IsFileUpgradable(F))
@@ -266,8 +262,8 @@ namespace UpgradeToolBase
 		{
 			report = Utility.GetReportObject();
 			report.AddReportData(_ProjID, FileName, null, true, ReportDataType.Project);
-			DirectoryInfo Fold=new DirectoryInfo(FileName);
-			FileInfo[] Fileone=Fold.GetFiles();
+			DirectoryInfo folder=new DirectoryInfo(FileName);
+			FileInfo[] files=folder.GetFiles();
 			AddWebUIShared=WebUIShared;
 			if(!ExclusionList.isInList(this.FileName))
 				TraverseDirectory(this.FileName, backup, AddToConfig, AddAsmToConfig, WebUIShared);
@@ -280,7 +276,6 @@ namespace UpgradeToolBase
 		/// </summary>
 		private void Load()
 		{
-			object document = _rb.Document;
 			fileEncoding = Encoding.UTF8;
 			if(fileEncoding == null)
 			{
