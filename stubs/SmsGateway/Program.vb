@@ -1,4 +1,4 @@
-' Stand-in for the outside SMS gateway that TELLERA.NET (004) and the Delivery Checker (003) call:
+' Stand-in for the outside SMS gateway that TELLERA.NET and the Delivery Checker call:
 ' a console program on HttpListener, bound to 127.0.0.1, serving the SOAP service and the REST
 ' campaign API from the accounts of a plain data file. State is kept in memory.
 
