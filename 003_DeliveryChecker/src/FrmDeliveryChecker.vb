@@ -8,8 +8,8 @@ Public Class FrmDeliveryChecker
     Dim strdomain As String
     Dim arrDomains As New ArrayList
 
-    Dim elb As ValsanorefUpdate.AuthHeader = New ValsanorefUpdate.AuthHeader
-    Dim cl As ValsanorefUpdate.ValsanoService = New ValsanorefUpdate.ValsanoService
+    Dim header As ValsanorefUpdate.AuthHeader = New ValsanorefUpdate.AuthHeader
+    Dim service As ValsanorefUpdate.ValsanoService = New ValsanorefUpdate.ValsanoService
 
 
     Private Sub cmdClose_Click()
@@ -28,25 +28,25 @@ Public Class FrmDeliveryChecker
         TimerDatabase.Enabled = True
         ' The header is refilled from DB on every tick, so it always carries the credentials
         ' read at load time.
-        elb.username = DB.strONLINEun
-        elb.password = DB.strONLINEpwd
+        header.username = DB.strONLINEun
+        header.password = DB.strONLINEpwd
         ' fix username and password weren't passed
         System.Net.ServicePointManager.Expect100Continue = False
         Try
             If DB.strDomainDelivery.Contains("https://") Then
                 DB.strDomainDelivery = DB.strDomainDelivery.Replace("http://", "https://")
-                cl.Url = DB.strDomainDelivery
+                service.Url = DB.strDomainDelivery
             End If
             If DB.strDomainDelivery.ToUpper.StartsWith("HTTPS") Then
                 System.Net.ServicePointManager.ServerCertificateValidationCallback = Function(certSender As Object, certificate As X509Certificate, chain As X509Chain, policyErrors As SslPolicyErrors) policyErrors = SslPolicyErrors.None
             End If
-            cl.AuthHeaderValue = elb
-            cl.Credentials = System.Net.CredentialCache.DefaultCredentials
+            service.AuthHeaderValue = header
+            service.Credentials = System.Net.CredentialCache.DefaultCredentials
             ' Proxy flags are compared as exact lowercase strings "true" and "false"; a
             ' non-numeric port makes CInt throw into the outer Catch.
             If DB.strCheckProxy = "true" Then
                 Dim webProxy1 As WebProxy = New WebProxy("http://" & DB.strProxyIP & ":" & CInt(DB.strProxyPort), True)
-                cl.Proxy = webProxy1
+                service.Proxy = webProxy1
                 Dim myProxy As New WebProxy(DB.strProxyIP, CInt(DB.strProxyPort))
                 Dim cred As New NetworkCredential()
                 If DB.strUserCredentials = "false" Then
@@ -56,15 +56,15 @@ Public Class FrmDeliveryChecker
                 Else
                     ' Supply your credentials, if required.
                     myProxy.UseDefaultCredentials = True
-                    cl.Proxy = myProxy
+                    service.Proxy = myProxy
                 End If
             End If
 
-            Dim dlrs As ValsanorefUpdate.BulkDeliveryReport = cl.collectDlrs
+            Dim dlrs As ValsanorefUpdate.BulkDeliveryReport = service.collectDlrs
             ' Each field holds one value per report joined by "#!#"; position j in every array
             ' refers to the same report.
-            Dim arrCombinations() As String = Split(dlrs.deliveredAt, "#!#")
-            Dim arrDLMatch() As String = Split(dlrs.status, "#!#")
+            Dim arrDeliveredAts() As String = Split(dlrs.deliveredAt, "#!#")
+            Dim arrStatuses() As String = Split(dlrs.status, "#!#")
             Dim arrMessagesId() As String = Split(dlrs.vbIdTime, "#!#")
             Dim arrMobiles() As String = Split(dlrs.phoneNumber, "#!#")
             Dim arrIDs() As String = Split(dlrs.id, "#!#")
@@ -73,17 +73,17 @@ Public Class FrmDeliveryChecker
             Dim Status As String = Nothing
             Dim strMessageId As String = Nothing
             Dim strDeliveryAt As String = Nothing
-            If Not arrCombinations Is Nothing Then
+            If Not arrDeliveredAts Is Nothing Then
                 ' Split of an empty or missing value gives one empty element, so a single
                 ' empty element means the service returned no reports.
-                If UBound(arrCombinations) > 0 OrElse arrCombinations(0).ToString <> "" Then
+                If UBound(arrDeliveredAts) > 0 OrElse arrDeliveredAts(0).ToString <> "" Then
                     ' The seven fields are parallel lists indexed by j, so their counts must
                     ' match; if any differ, nothing is stored and no report is confirmed on
                     ' this tick.
-                    If UBound(arrCombinations) = UBound(arrDLMatch) And UBound(arrCombinations) = UBound(arrIDs) And UBound(arrCombinations) = UBound(arrMessagesId) And UBound(arrCombinations) = UBound(arrSendAts) And UBound(arrCombinations) = UBound(arrMobiles) Then
-                        For j = 0 To UBound(arrDLMatch)
+                    If UBound(arrDeliveredAts) = UBound(arrStatuses) And UBound(arrDeliveredAts) = UBound(arrIDs) And UBound(arrDeliveredAts) = UBound(arrMessagesId) And UBound(arrDeliveredAts) = UBound(arrSendAts) And UBound(arrDeliveredAts) = UBound(arrMobiles) Then
+                        For j = 0 To UBound(arrStatuses)
                             'Status
-                            If arrDLMatch(j) = "1" Then
+                            If arrStatuses(j) = "1" Then
                                 Status = "Delivered"
                             Else
                                 Status = "Undelivered"
@@ -91,7 +91,7 @@ Public Class FrmDeliveryChecker
                             ' Each delivery and sent timestamp must contain a space between
                             ' date and time, otherwise index 1 does not exist and the outer
                             ' Catch abandons the whole batch.
-                            Dim arrDeliveryAt() As String = Split(arrCombinations(j), " ")
+                            Dim arrDeliveryAt() As String = Split(arrDeliveredAts(j), " ")
                             arrDeliveryAt(0) = Replace(arrDeliveryAt(0).ToString, "-", "")
                             arrDeliveryAt(1) = Replace(arrDeliveryAt(1), ":", "")
                             Dim arrSentAt() As String = Split(arrSendAts(j), " ")
@@ -105,13 +105,13 @@ Public Class FrmDeliveryChecker
                                 ' prefix; the name uses today's date at each record, so a
                                 ' batch that runs across midnight is split over two files.
                                 If Not My.Computer.FileSystem.FileExists(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml") Then
-                                    Dim secElement As XmlWriterSettings = New XmlWriterSettings
-                                    secElement.Indent = True
-                                    secElement.NewLineOnAttributes = True
+                                    Dim writerSettings As XmlWriterSettings = New XmlWriterSettings
+                                    writerSettings.Indent = True
+                                    writerSettings.NewLineOnAttributes = True
                                     ' A new daily file is first written with an empty
                                     ' DeliveryInfo root so that the Load below has a document
                                     ' element to append to.
-                                    Dim secWriter As XmlWriter = XmlWriter.Create(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml", secElement)
+                                    Dim secWriter As XmlWriter = XmlWriter.Create(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml", writerSettings)
 
 
                                     ' setup XMLWriter
@@ -123,14 +123,14 @@ Public Class FrmDeliveryChecker
                                     secWriter.Close()
                                     Dim Doc2 As New XmlDocument
                                     Doc2.Load(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml")
-                                    Dim SenderNode As XmlElement = Doc2.CreateElement("DeliveryRecord")
-                                    SenderNode.SetAttribute("MessageId", arrMessagesId(j))
-                                    SenderNode.SetAttribute("Mobile", arrMobiles(j))
-                                    SenderNode.SetAttribute("Status", Status)
-                                    SenderNode.SetAttribute("SentAt", arrSendAts(j))
-                                    SenderNode.SetAttribute("DeliveryAt", arrCombinations(j))
-                                    SenderNode.SetAttribute("Description", arrDescs(j))
-                                    Doc2.DocumentElement.AppendChild(SenderNode)
+                                    Dim RecordNode As XmlElement = Doc2.CreateElement("DeliveryRecord")
+                                    RecordNode.SetAttribute("MessageId", arrMessagesId(j))
+                                    RecordNode.SetAttribute("Mobile", arrMobiles(j))
+                                    RecordNode.SetAttribute("Status", Status)
+                                    RecordNode.SetAttribute("SentAt", arrSendAts(j))
+                                    RecordNode.SetAttribute("DeliveryAt", arrDeliveredAts(j))
+                                    RecordNode.SetAttribute("Description", arrDescs(j))
+                                    Doc2.DocumentElement.AppendChild(RecordNode)
                                     Doc2.Save(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml")
                                     ' The service id (arrIDs) is what gets confirmed, not the
                                     ' MessageId stored in the file; it is added only after the
@@ -141,36 +141,36 @@ Public Class FrmDeliveryChecker
                                     ' record is on disk before its id is queued for
                                     ' confirmation.
                                     Doc.Load(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml")
-                                    Dim SenderNode As XmlElement = Doc.CreateElement("DeliveryRecord")
-                                    SenderNode.SetAttribute("MessageId", arrMessagesId(j))
-                                    SenderNode.SetAttribute("Mobile", arrMobiles(j))
-                                    SenderNode.SetAttribute("Status", Status)
-                                    SenderNode.SetAttribute("SentAt", arrSendAts(j))
-                                    SenderNode.SetAttribute("DeliveryAt", arrCombinations(j))
-                                    SenderNode.SetAttribute("Description", arrDescs(j))
-                                    Doc.DocumentElement.AppendChild(SenderNode)
+                                    Dim RecordNode As XmlElement = Doc.CreateElement("DeliveryRecord")
+                                    RecordNode.SetAttribute("MessageId", arrMessagesId(j))
+                                    RecordNode.SetAttribute("Mobile", arrMobiles(j))
+                                    RecordNode.SetAttribute("Status", Status)
+                                    RecordNode.SetAttribute("SentAt", arrSendAts(j))
+                                    RecordNode.SetAttribute("DeliveryAt", arrDeliveredAts(j))
+                                    RecordNode.SetAttribute("Description", arrDescs(j))
+                                    Doc.DocumentElement.AppendChild(RecordNode)
                                     Doc.Save(DB.strDeliveryReport & Date.Now.ToString("yyyyMMdd") & ".xml")
                                     strAllMessageId &= arrIDs(j) & ","
                                 End If
                             ElseIf DB.strDBtype = "MSSQL" Then
                                 Try
-                                    Dim bContainMobileRecord As Boolean
-                                    Dim drSQL As String = Nothing
+                                    Dim bNewMobileRecord As Boolean
+                                    Dim ConnectionString As String = Nothing
                                     ' CBool throws for values other than True, False or a
                                     ' number, which lands in the per-record Catch; the nested
                                     ' connections below instead accept only "true" or "false"
                                     ' after trimming and lowercasing, and any other value
                                     ' leaves their connection string empty so Open fails.
                                     If CBool(DB.strSQLsec) Then
-                                        drSQL = "Data Source=" & DB.strSQLsrv & "; Initial Catalog=" & DB.strSQLdb & "; Integrated Security=SSPI;"
+                                        ConnectionString = "Data Source=" & DB.strSQLsrv & "; Initial Catalog=" & DB.strSQLdb & "; Integrated Security=SSPI;"
                                     ElseIf Not CBool(DB.strSQLsec) Then
-                                        drSQL = "Data Source=" & DB.strSQLsrv & "; Initial Catalog=" & DB.strSQLdb & " ;User Id=" & DB.strSQLun & " ;Password=" & DB.strSQLpwd & " ;Trusted_Connection=False;"
+                                        ConnectionString = "Data Source=" & DB.strSQLsrv & "; Initial Catalog=" & DB.strSQLdb & " ;User Id=" & DB.strSQLun & " ;Password=" & DB.strSQLpwd & " ;Trusted_Connection=False;"
                                     End If
                                     ' A report is stored only if its message appears in
                                     ' sms_history within the last 10 days; otherwise its id is
                                     ' left out of the confirmation list.
                                     Dim strQ As String = "Select * from sms_history where MessageId= @MessageId and Time >@Time"
-                                    Using Connection As New SqlConnection(drSQL)
+                                    Using Connection As New SqlConnection(ConnectionString)
                                         Connection.Open()
                                         Using Command As New SqlCommand(strQ, Connection)
                                             Command.Parameters.AddWithValue("@MessageId", strMessageId)
@@ -203,17 +203,17 @@ Public Class FrmDeliveryChecker
                                                     ' message and mobile is not inserted and its id is
                                                     ' not confirmed.
                                                     If Not myreader.Read Then
-                                                        bContainMobileRecord = True
+                                                        bNewMobileRecord = True
                                                     Else
-                                                        bContainMobileRecord = False
+                                                        bNewMobileRecord = False
                                                     End If
                                                     myreader.Close()
                                                     ReadHistoryCommand.Dispose()
                                                 Else
-                                                    bContainMobileRecord = False
+                                                    bNewMobileRecord = False
                                                 End If
                                                 ' insert if not found
-                                                If bContainMobileRecord Then
+                                                If bNewMobileRecord Then
                                                     Dim InsertCommand As New SqlCommand
                                                     Dim InsertConnection As New SqlConnection
                                                     Dim strinsertHistory As String = "insert into SMS_DeliveryReport(MessageId, Mobile, Status, SentAt,DeliveryAt, Description) values (@MessageId, @Mobile, @Status, @SentAt, @DeliveryAt, @Description)"
@@ -232,7 +232,7 @@ Public Class FrmDeliveryChecker
                                                     InsertCommand.Parameters.AddWithValue("@Mobile", arrMobiles(j))
                                                     InsertCommand.Parameters.AddWithValue("@Status", Status)
                                                     InsertCommand.Parameters.AddWithValue("@SentAt", arrSendAts(j))
-                                                    InsertCommand.Parameters.AddWithValue("@DeliveryAt", arrCombinations(j))
+                                                    InsertCommand.Parameters.AddWithValue("@DeliveryAt", arrDeliveredAts(j))
                                                     InsertCommand.Parameters.AddWithValue("@Description", arrDescs(j))
                                                     Dim NumAffected As Integer = InsertCommand.ExecuteNonQuery()
                                                     InsertCommand.Dispose()
@@ -265,7 +265,7 @@ Public Class FrmDeliveryChecker
                             ' Confirmation is sent before delivery counts are recalculated; if
                             ' this call throws, the outer Catch logs it and the counts are not
                             ' updated on this tick.
-                            cl.submitDeliveryReceived(strAllMessageId)
+                            service.submitDeliveryReceived(strAllMessageId)
                             Dim intNumRows As Integer = 0
                             strMessageId = ""
                             ' XML storage keeps no per-message delivery count, so there is
@@ -296,7 +296,7 @@ Public Class FrmDeliveryChecker
                                                             ' busy until the While loop ends.
                                                             Dim ConnectionHistory As New SqlConnection
                                                             Dim CommandHistory As New SqlCommand
-                                                            Dim Command1 As New SqlCommand
+                                                            Dim UpdateCommand As New SqlCommand
                                                             If LCase(Trim(DB.strSQLsec)) = "true" Then
                                                                 ConnectionHistory.ConnectionString = "Data Source=" & Trim(DB.strSQLsrv) & ";Initial Catalog=" & Trim(DB.strSQLdb) & ";Integrated Security=True"
                                                             ElseIf LCase(Trim(DB.strSQLsec)) = "false" Then
@@ -317,18 +317,18 @@ Public Class FrmDeliveryChecker
                                                             End While
                                                             readerhistory.Close()
                                                             If intNumRows <> 0 Then
-                                                                Command1.CommandText = ""
-                                                                Command1.Connection = ConnectionHistory
-                                                                Command1.CommandText = "Update sms_history set MobileDelivery= @MobileDelivery where MessageId= @MessageId"
-                                                                Command1.Parameters.AddWithValue("@MobileDelivery", CStr(intNumRows))
-                                                                Command1.Parameters.AddWithValue("@MessageId", strMessageId)
-                                                                Command1.ExecuteNonQuery()
-                                                                Command1.Dispose()
+                                                                UpdateCommand.CommandText = ""
+                                                                UpdateCommand.Connection = ConnectionHistory
+                                                                UpdateCommand.CommandText = "Update sms_history set MobileDelivery= @MobileDelivery where MessageId= @MessageId"
+                                                                UpdateCommand.Parameters.AddWithValue("@MobileDelivery", CStr(intNumRows))
+                                                                UpdateCommand.Parameters.AddWithValue("@MessageId", strMessageId)
+                                                                UpdateCommand.ExecuteNonQuery()
+                                                                UpdateCommand.Dispose()
                                                                 intNumRows = 0
                                                                 strMessageId = ""
                                                             End If
                                                             readerhistory.Close()
-                                                            Command1.Dispose()
+                                                            UpdateCommand.Dispose()
                                                         End While
                                                     End If
                                                 End Using
