@@ -631,7 +631,7 @@ Module DB
         Dim XmlDoc As XmlDocument
         Dim XmlEl As XmlElement
         Dim blnDBRead As Boolean
-        Dim i As Boolean
+        Dim blnOnlineRead As Boolean
         GetDBparam = False
         If My.Computer.FileSystem.FileExists(strDBparam) = True Then
             XmlDoc = New XmlDocument
@@ -692,7 +692,7 @@ Module DB
                 ElseIf XmlEl.LocalName.ToUpper = "VALSANO" Then
                     strONLINEun = XmlEl.GetAttribute("Username")
                     strONLINEpwd = ValsanoDecrypt(XmlEl.GetAttribute("Password"))
-                    i = True
+                    blnOnlineRead = True
                 ElseIf XmlEl.LocalName.ToUpper = "PROXY" Then
                     If XmlEl.GetAttribute("CheckProxy") = "1" Then
                         strCheckProxy = "true"
