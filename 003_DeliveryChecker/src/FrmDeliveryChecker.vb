@@ -45,8 +45,7 @@ Public Class FrmDeliveryChecker
             ' Proxy flags are compared as exact lowercase strings "true" and "false"; a
             ' non-numeric port makes CInt throw into the outer Catch.
             If DB.strCheckProxy = "true" Then
-                Dim webProxy1 As WebProxy = New WebProxy("http://" & DB.strProxyIP & ":" & CInt(DB.strProxyPort), True)
-                service.Proxy = webProxy1
+                service.Proxy = New WebProxy("http://" & DB.strProxyIP & ":" & CInt(DB.strProxyPort), True)
                 Dim myProxy As New WebProxy(DB.strProxyIP, CInt(DB.strProxyPort))
                 Dim cred As New NetworkCredential()
                 If DB.strUserCredentials = "false" Then
@@ -379,8 +378,7 @@ Public Class FrmDeliveryChecker
                 If DB.strDBtype = "XML" Then
                     If IO.File.Exists(DB.strXMLAccountPath) Then
                         Doc.Load(DB.strXMLAccountPath)
-                        Dim root As XmlNodeList = Doc.DocumentElement.ChildNodes
-                        For Each node As XmlNode In root
+                        For Each node As XmlNode In Doc.DocumentElement.ChildNodes
                             If node.Name = "UserName" Then
                                 DB.strONLINEun = node.InnerText
                                 ' Stored values use the tokens "@#@", "##@" and "@##" in place
