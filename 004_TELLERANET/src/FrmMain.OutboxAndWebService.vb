@@ -332,8 +332,8 @@ errCategory:
             Dim iStream As New IO.StreamReader(Response.GetResponseStream(), System.Text.Encoding.GetEncoding("UTF-8"))
             Dim strResponseValue As String = iStream.ReadToEnd()
             Response.Close()
-            Dim syc_client = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
-            Dim strSuccess = syc_client.Success
+            Dim restReply = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
+            Dim strSuccess = restReply.Success
             api.response = strResponseValue
             If Response.StatusCode = System.Net.HttpStatusCode.OK Or Response.StatusCode = System.Net.HttpStatusCode.Created Then
                 api.httpStatus = "200"
@@ -345,7 +345,7 @@ errCategory:
             api.httpDescription = Response.StatusDescription
 
             If UCase(strSuccess) = "TRUE" Then
-                StrErrMessage = syc_client.Message
+                StrErrMessage = restReply.Message
                 Return True
 
 
@@ -353,7 +353,7 @@ errCategory:
 
 
                 callWebService = False
-                StrErrMessage = syc_client.Message
+                StrErrMessage = restReply.Message
             End If
 
         Catch ex As System.Net.WebException
@@ -425,14 +425,14 @@ errCategory:
             Dim iStream As New IO.StreamReader(Response.GetResponseStream(), System.Text.Encoding.GetEncoding("UTF-8"))
             Dim strResponseValue As String = iStream.ReadToEnd()
             Response.Close()
-            Dim syc_client = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
-            Dim strSuccess = syc_client.Success
-            Dim strStatus = syc_client.Status
-            Dim strSiteUrl = syc_client.SiteUrl
+            Dim restReply = Newtonsoft.Json.JsonConvert.DeserializeObject(Of clsIcons)(strResponseValue)
+            Dim strSuccess = restReply.Success
+            Dim strStatus = restReply.Status
+            Dim strSiteUrl = restReply.SiteUrl
             StrSiteBuilder = strSiteUrl
 
 
-            StrErrMessage = syc_client.ErrorMessage
+            StrErrMessage = restReply.ErrorMessage
             api.response = strResponseValue
             If Response.StatusCode = System.Net.HttpStatusCode.OK Or Response.StatusCode = System.Net.HttpStatusCode.Created Then
                 api.httpStatus = "200"

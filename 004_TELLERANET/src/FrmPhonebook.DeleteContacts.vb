@@ -22,7 +22,7 @@ Partial Public Class FrmPhonebook
         Dim oRead As System.IO.StreamReader
         Dim strRead As String
         Dim row As String = ""
-        Dim dholo As Integer
+        Dim itemIndex As Integer
         Dim rowid, selected As Integer
         Dim recordfound As String = ""
         Dim phonebookrec As String = ""
@@ -43,15 +43,15 @@ Partial Public Class FrmPhonebook
         If boolSMSlistDelete = True Then
             ' The loop runs backwards because Remove shifts later items down. A forward loop
             ' would skip the item after each removed one.
-            For dholo = ListViewSMSList.Items.Count - 1 To 0 Step -1
+            For itemIndex = ListViewSMSList.Items.Count - 1 To 0 Step -1
 
-                If ListViewSMSList.Items(dholo).Selected = True Then
+                If ListViewSMSList.Items(itemIndex).Selected = True Then
 
-                    ListViewSMSList.Items(dholo).Remove()
+                    ListViewSMSList.Items(itemIndex).Remove()
 
                 End If
 
-            Next dholo
+            Next itemIndex
 
             ' Cleared so that the next call works on the phonebook unless the flag is set
             ' again.
@@ -60,14 +60,14 @@ Partial Public Class FrmPhonebook
             LabelSMSlistcount.Text = CStr(ListViewSMSList.Items.Count) & " Records"
         Else
 
-            For dholo = DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+            For itemIndex = DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                If DataGridPhonebook.Rows(dholo).Selected = True Then
+                If DataGridPhonebook.Rows(itemIndex).Selected = True Then
                     ' selected starts at 0. It feeds both the prompt and the 400-row
                     ' threshold.
                     selected = selected + 1
                 End If
-            Next dholo
+            Next itemIndex
 
             ' On No nothing is deleted, but the grid is still reloaded below.
             If MsgBox("Are you sure you want to delete these " & selected & " selected record(s) from the list?", MsgBoxStyle.YesNo, "Deleting...") = MsgBoxResult.Yes Then
@@ -97,9 +97,9 @@ Partial Public Class FrmPhonebook
                         ' Kept rows are written from the last grid row to the first and read
                         ' back in file order. The rebuilt section therefore holds them in
                         ' reverse grid order. If every row is selected, the file stays empty.
-                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                            If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
                                 ' Cells go out in the order 0,1,2,9,7,8,11,3,5,6,4,10,12,13.
                                 ' Position k pairs with placeholder k of the template below,
@@ -107,7 +107,7 @@ Partial Public Class FrmPhonebook
                                 ' Cell text is written unchanged, so a comma inside a value
                                 ' becomes one more piece when the line is split again. Only
                                 ' cell 13 is trimmed.
-                                recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                 myWriter.WriteLine(recordfound)
 
@@ -159,21 +159,21 @@ Partial Public Class FrmPhonebook
                             ' A limit of i + 1 returns at most i + 1 pieces and leaves any
                             ' further commas inside the last one. With i = 13, a line ending
                             ' "sub,x" gives piece 13 = "sub,x". A line with fewer pieces than
-                            ' i + 1 makes BufferString(dholo) below raise an index error,
+                            ' i + 1 makes BufferString(itemIndex) below raise an index error,
                             ' which jumps to err_.
                             BufferString = Split(strRead, ",", i + 1)
 
                             phrase = buffer
 
-                            ' Each pass swaps the first copy of placeholder dholo still in the
-                            ' phrase for field dholo. With i = 13 that is 14 passes, one per
+                            ' Each pass swaps the first copy of placeholder itemIndex still in the
+                            ' phrase for field itemIndex. With i = 13 that is 14 passes, one per
                             ' template piece. Replace searches the whole phrase, including
                             ' values already put in. So a value containing the text of a later
                             ' placeholder takes that later field instead of the placeholder
                             ' slot. For example, a company "NORTH" written in while "NO" is
                             ' still waiting has its "NO" replaced.
-                            For dholo = 0 To i
-                                phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                            For itemIndex = 0 To i
+                                phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                             Next
                             ' autostring(0) to autostring(13) are read below, so this split
@@ -332,11 +332,11 @@ Partial Public Class FrmPhonebook
 
                         ' Rows are visited backwards so that deleting one does not shift rows
                         ' still to be visited.
-                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                            If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                     ' Only the first child whose Mobile equals cell 2 and
                                     ' whose FN equals cell 0 is removed; last name is not
@@ -348,7 +348,7 @@ Partial Public Class FrmPhonebook
 
                                         ' The comparison is exact and case-sensitive, against
                                         ' the stripped Mobile attribute.
-                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -363,9 +363,9 @@ Partial Public Class FrmPhonebook
                                     ' removals made in this pass are then lost, because Save
                                     ' runs only after the loop, while the grid rows already
                                     ' deleted stay gone on screen.
-                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -377,7 +377,7 @@ Partial Public Class FrmPhonebook
 
                                 ' Delete(False) removes the row without a confirmation prompt,
                                 ' whether or not a node was found above.
-                                Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                             End If
                         Next
 
@@ -418,11 +418,11 @@ Partial Public Class FrmPhonebook
 
                             ' As in the display-all branch, the rows go out bottom-up and come
                             ' back in reverse grid order.
-                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                    recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                     myWriter.WriteLine(recordfound)
 
@@ -463,10 +463,10 @@ Partial Public Class FrmPhonebook
 
                                 phrase = buffer
 
-                                For dholo = 0 To i
+                                For itemIndex = 0 To i
                                     ' As above, each pass replaces only the first copy of its
                                     ' placeholder anywhere in the phrase.
-                                    phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                    phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                 Next
                                 autostring = Split(phrase, globalSeparator)
@@ -595,17 +595,17 @@ Partial Public Class FrmPhonebook
                             ' removal, one save.
                             xmlRootDoc.Load(strPhoneBookPath)
 
-                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
                                     ' Only rows whose cell 12 is "NO" have a node removed
                                     ' here. Other selected rows lose only their grid row.
-                                    If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                    If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                         For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                 childnode.ParentNode.RemoveChild(childnode)
 
@@ -618,7 +618,7 @@ Partial Public Class FrmPhonebook
 
                                     ' The row is deleted without a prompt, whether or not a
                                     ' node matched.
-                                    Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                    Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                 End If
                             Next
 
@@ -655,11 +655,11 @@ Partial Public Class FrmPhonebook
                                 myWriter = Nothing
                                 myWriter = New System.IO.StreamWriter(fileSent)
 
-                                For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                    If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                    If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                        recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                         myWriter.WriteLine(recordfound)
 
@@ -705,8 +705,8 @@ Partial Public Class FrmPhonebook
 
                                     phrase = buffer
 
-                                    For dholo = 0 To i
-                                        phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                    For itemIndex = 0 To i
+                                        phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                     Next
                                     autostring = Split(phrase, globalSeparator)
@@ -834,15 +834,15 @@ Partial Public Class FrmPhonebook
 
                                 ' Rows are visited backwards, so deletes do not shift rows
                                 ' still to be visited.
-                                For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                    If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                    If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                        If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                        If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                             For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                     childnode.ParentNode.RemoveChild(childnode)
 
@@ -854,9 +854,9 @@ Partial Public Class FrmPhonebook
 
                                             ' As in the display-all branch, one matching node
                                             ' per selected row, compared on Mobile and FN only.
-                                            For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                            For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                     childnode.ParentNode.RemoveChild(childnode)
 
@@ -866,7 +866,7 @@ Partial Public Class FrmPhonebook
 
                                         End If
 
-                                        Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                        Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                     End If
                                 Next
 
@@ -900,11 +900,11 @@ Partial Public Class FrmPhonebook
                                     myWriter = Nothing
                                     myWriter = New System.IO.StreamWriter(fileSent)
 
-                                    For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                    For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                        If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                        If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                            recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                             myWriter.WriteLine(recordfound)
 
@@ -945,8 +945,8 @@ Partial Public Class FrmPhonebook
 
                                         phrase = buffer
 
-                                        For dholo = 0 To i
-                                            phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                        For itemIndex = 0 To i
+                                            phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                         Next
                                         autostring = Split(phrase, globalSeparator)
@@ -1072,15 +1072,15 @@ Partial Public Class FrmPhonebook
 
                                     xmlRootDoc.Load(strPhoneBookPath)
 
-                                    For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                    For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                        If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                        If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                            If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                            If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                 For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                         childnode.ParentNode.RemoveChild(childnode)
 
@@ -1093,9 +1093,9 @@ Partial Public Class FrmPhonebook
                                                 ' Item returns Nothing for a missing group or
                                                 ' subgroup, and the loop then jumps to err_ before
                                                 ' Save.
-                                                For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                         childnode.ParentNode.RemoveChild(childnode)
 
@@ -1105,7 +1105,7 @@ Partial Public Class FrmPhonebook
 
                                             End If
 
-                                            Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                            Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                         End If
                                     Next
 
@@ -1140,11 +1140,11 @@ Partial Public Class FrmPhonebook
                                         myWriter = Nothing
                                         myWriter = New System.IO.StreamWriter(fileSent)
 
-                                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                            If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                 myWriter.WriteLine(recordfound)
 
@@ -1185,8 +1185,8 @@ Partial Public Class FrmPhonebook
 
                                             phrase = buffer
 
-                                            For dholo = 0 To i
-                                                phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                            For itemIndex = 0 To i
+                                                phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                             Next
                                             autostring = Split(phrase, globalSeparator)
@@ -1312,15 +1312,15 @@ Partial Public Class FrmPhonebook
 
                                         xmlRootDoc.Load(strPhoneBookPath)
 
-                                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                            If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                     For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -1333,9 +1333,9 @@ Partial Public Class FrmPhonebook
                                                     ' Item returns Nothing for a missing group or
                                                     ' subgroup, and the loop then jumps to err_ before
                                                     ' Save.
-                                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -1345,7 +1345,7 @@ Partial Public Class FrmPhonebook
 
                                                 End If
 
-                                                Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                             End If
                                         Next
 
@@ -1382,11 +1382,11 @@ Partial Public Class FrmPhonebook
                                             myWriter = Nothing
                                             myWriter = New System.IO.StreamWriter(fileSent)
 
-                                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                    recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                     myWriter.WriteLine(recordfound)
 
@@ -1427,8 +1427,8 @@ Partial Public Class FrmPhonebook
 
                                                 phrase = buffer
 
-                                                For dholo = 0 To i
-                                                    phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                                For itemIndex = 0 To i
+                                                    phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                                 Next
                                                 autostring = Split(phrase, globalSeparator)
@@ -1554,15 +1554,15 @@ Partial Public Class FrmPhonebook
 
                                             xmlRootDoc.Load(strPhoneBookPath)
 
-                                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                    If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                    If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                         For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                 childnode.ParentNode.RemoveChild(childnode)
 
@@ -1575,9 +1575,9 @@ Partial Public Class FrmPhonebook
                                                         ' Item returns Nothing for a missing group or
                                                         ' subgroup, and the loop then jumps to err_ before
                                                         ' Save.
-                                                        For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                        For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                 childnode.ParentNode.RemoveChild(childnode)
 
@@ -1587,7 +1587,7 @@ Partial Public Class FrmPhonebook
 
                                                     End If
 
-                                                    Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                    Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                                 End If
                                             Next
 
@@ -1622,11 +1622,11 @@ Partial Public Class FrmPhonebook
                                                 myWriter = Nothing
                                                 myWriter = New System.IO.StreamWriter(fileSent)
 
-                                                For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                    If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                                    If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                        recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                         myWriter.WriteLine(recordfound)
 
@@ -1667,8 +1667,8 @@ Partial Public Class FrmPhonebook
 
                                                     phrase = buffer
 
-                                                    For dholo = 0 To i
-                                                        phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                                    For itemIndex = 0 To i
+                                                        phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                                     Next
                                                     autostring = Split(phrase, globalSeparator)
@@ -1794,15 +1794,15 @@ Partial Public Class FrmPhonebook
 
                                                 xmlRootDoc.Load(strPhoneBookPath)
 
-                                                For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                    If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                                    If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                        If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                        If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                             For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                     childnode.ParentNode.RemoveChild(childnode)
 
@@ -1815,9 +1815,9 @@ Partial Public Class FrmPhonebook
                                                             ' Item returns Nothing for a missing group or
                                                             ' subgroup, and the loop then jumps to err_ before
                                                             ' Save.
-                                                            For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                            For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                     childnode.ParentNode.RemoveChild(childnode)
 
@@ -1827,7 +1827,7 @@ Partial Public Class FrmPhonebook
 
                                                         End If
 
-                                                        Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                        Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                                     End If
                                                 Next
 
@@ -1862,11 +1862,11 @@ Partial Public Class FrmPhonebook
                                                     myWriter = Nothing
                                                     myWriter = New System.IO.StreamWriter(fileSent)
 
-                                                    For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                    For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                        If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                                        If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                            recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                             myWriter.WriteLine(recordfound)
 
@@ -1907,8 +1907,8 @@ Partial Public Class FrmPhonebook
 
                                                         phrase = buffer
 
-                                                        For dholo = 0 To i
-                                                            phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                                        For itemIndex = 0 To i
+                                                            phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                                         Next
                                                         autostring = Split(phrase, globalSeparator)
@@ -2034,15 +2034,15 @@ Partial Public Class FrmPhonebook
 
                                                     xmlRootDoc.Load(strPhoneBookPath)
 
-                                                    For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                    For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                        If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                                        If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                            If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                            If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                                 For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                         childnode.ParentNode.RemoveChild(childnode)
 
@@ -2055,9 +2055,9 @@ Partial Public Class FrmPhonebook
                                                                 ' Item returns Nothing for a missing group or
                                                                 ' subgroup, and the loop then jumps to err_ before
                                                                 ' Save.
-                                                                For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                                For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                    If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                         childnode.ParentNode.RemoveChild(childnode)
 
@@ -2067,7 +2067,7 @@ Partial Public Class FrmPhonebook
 
                                                             End If
 
-                                                            Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                            Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                                         End If
                                                     Next
 
@@ -2103,11 +2103,11 @@ Partial Public Class FrmPhonebook
                                                         myWriter = Nothing
                                                         myWriter = New System.IO.StreamWriter(fileSent)
 
-                                                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                            If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                                recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                                 myWriter.WriteLine(recordfound)
 
@@ -2148,8 +2148,8 @@ Partial Public Class FrmPhonebook
 
                                                             phrase = buffer
 
-                                                            For dholo = 0 To i
-                                                                phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                                            For itemIndex = 0 To i
+                                                                phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                                             Next
                                                             autostring = Split(phrase, globalSeparator)
@@ -2275,15 +2275,15 @@ Partial Public Class FrmPhonebook
 
                                                         xmlRootDoc.Load(strPhoneBookPath)
 
-                                                        For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                        For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                            If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                                            If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                                If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                                If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                                     For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -2296,9 +2296,9 @@ Partial Public Class FrmPhonebook
                                                                     ' Item returns Nothing for a missing group or
                                                                     ' subgroup, and the loop then jumps to err_ before
                                                                     ' Save.
-                                                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                                    For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                        If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                             childnode.ParentNode.RemoveChild(childnode)
 
@@ -2308,7 +2308,7 @@ Partial Public Class FrmPhonebook
 
                                                                 End If
 
-                                                                Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                                Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                                             End If
                                                         Next
 
@@ -2344,11 +2344,11 @@ Partial Public Class FrmPhonebook
                                                             myWriter = Nothing
                                                             myWriter = New System.IO.StreamWriter(fileSent)
 
-                                                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                                If Me.DataGridPhonebook.Rows(dholo).Selected = False Then
+                                                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                                    recordfound = DataGridPhonebook.Rows(dholo).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(dholo).Cells(1).Text + "," + DataGridPhonebook.Rows(dholo).Cells(2).Text + "," + DataGridPhonebook.Rows(dholo).Cells(9).Text + "," + DataGridPhonebook.Rows(dholo).Cells(7).Text + "," + DataGridPhonebook.Rows(dholo).Cells(8).Text + "," + DataGridPhonebook.Rows(dholo).Cells(11).Text & "," + DataGridPhonebook.Rows(dholo).Cells(3).Text + "," + DataGridPhonebook.Rows(dholo).Cells(5).Text + "," + DataGridPhonebook.Rows(dholo).Cells(6).Text + "," + DataGridPhonebook.Rows(dholo).Cells(4).Text + "," + DataGridPhonebook.Rows(dholo).Cells(10).Text + "," + DataGridPhonebook.Rows(dholo).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                                     myWriter.WriteLine(recordfound)
 
@@ -2389,8 +2389,8 @@ Partial Public Class FrmPhonebook
 
                                                                 phrase = buffer
 
-                                                                For dholo = 0 To i
-                                                                    phrase = Replace(phrase, NewString(dholo), BufferString(dholo), 1, 1)
+                                                                For itemIndex = 0 To i
+                                                                    phrase = Replace(phrase, NewString(itemIndex), BufferString(itemIndex), 1, 1)
 
                                                                 Next
                                                                 autostring = Split(phrase, globalSeparator)
@@ -2516,15 +2516,15 @@ Partial Public Class FrmPhonebook
 
                                                             xmlRootDoc.Load(strPhoneBookPath)
 
-                                                            For dholo = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
+                                                            For itemIndex = Me.DataGridPhonebook.Rows.Count - 1 To 0 Step -1
 
-                                                                If Me.DataGridPhonebook.Rows(dholo).Selected = True Then
+                                                                If Me.DataGridPhonebook.Rows(itemIndex).Selected = True Then
 
-                                                                    If Me.DataGridPhonebook.Rows(dholo).Cells(12).Text = "NO" Then
+                                                                    If Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text = "NO" Then
 
                                                                         For Each childnode As XmlElement In xmlRootDoc.DocumentElement("FreeContacts")
 
-                                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                                 childnode.ParentNode.RemoveChild(childnode)
 
@@ -2537,9 +2537,9 @@ Partial Public Class FrmPhonebook
                                                                         ' Item returns Nothing for a missing group or
                                                                         ' subgroup, and the loop then jumps to err_ before
                                                                         ' Save.
-                                                                        For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(dholo).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(dholo).Cells(13).Text)
+                                                                        For Each childnode As XmlElement In xmlRootDoc.DocumentElement("Groups").Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(12).Text).Item(Me.DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
-                                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(dholo).Cells(0).Text Then
+                                                                            If childnode.GetAttribute("Mobile").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(2).Text And childnode.GetAttribute("FN").ToString = Me.DataGridPhonebook.Rows(itemIndex).Cells(0).Text Then
 
                                                                                 childnode.ParentNode.RemoveChild(childnode)
 
@@ -2549,7 +2549,7 @@ Partial Public Class FrmPhonebook
 
                                                                     End If
 
-                                                                    Me.DataGridPhonebook.Rows.Item(dholo).Delete(False)
+                                                                    Me.DataGridPhonebook.Rows.Item(itemIndex).Delete(False)
                                                                 End If
                                                             Next
 

@@ -69,14 +69,14 @@ Partial Public Class FrmPhonebook
                 ' on with whatever the exclude file holds at that point.
                 If result.SenderId.Count = result.RejectedNumbers.Count Then
                     Dim senderCount As Integer = result.SenderId.Count
-                    Dim morning As XDocument = XDocument.Load(strQuickExclude)
+                    Dim excludeDoc As XDocument = XDocument.Load(strQuickExclude)
                     ' This removes the server's earlier Contacts under ExcludeList (the ones added
                     ' by hand carry SenderID "All" and stay), once, before every sender's numbers
                     ' are written.
-                    Dim deleteJohnElement = From xe In morning.Descendants().Elements("Contact")
+                    Dim serverExcludeContacts = From xe In excludeDoc.Descendants().Elements("Contact")
                     Where xe.Parent.Name = "ExcludeList" And xe.@SenderID <> "All"
-                    deleteJohnElement.Remove()
-                    morning.Save(strQuickExclude)
+                    serverExcludeContacts.Remove()
+                    excludeDoc.Save(strQuickExclude)
                     For i = 0 To senderCount - 1
                         ' An entry such as "111,222" splits into two numbers, and each one is
                         ' trimmed before it is added.
@@ -235,19 +235,19 @@ ComboBox8.Text <> "" Then
                                                     ' The anonymous type has no Key property, so Union
                                                     ' compares by reference and keeps every copy. The
                                                     ' grouping below is what finds repeats.
-                                                    Dim ugh = (phonebooknumbers1.Union(phonebooknumbers2).Union(phonebooknumbers3).Union(phonebooknumbers4).Union(phonebooknumbers5).Union(phonebooknumbers6).Union(phonebooknumbers7).Union(phonebooknumbers8)).ToList
+                                                    Dim allNumbers = (phonebooknumbers1.Union(phonebooknumbers2).Union(phonebooknumbers3).Union(phonebooknumbers4).Union(phonebooknumbers5).Union(phonebooknumbers6).Union(phonebooknumbers7).Union(phonebooknumbers8)).ToList
 
                                                     ' Ordering before grouping keeps the groups in
                                                     ' ascending order. The exclusion walk below depends
                                                     ' on this.
-                                                    Dim rep = From a In ugh.ToList
+                                                    Dim rep = From a In allNumbers.ToList
                                                               Order By a.MobileNumber
                                                               Group By a.MobileNumber Into Group
                                                               Select New With {.MobileNumber = Group.ToArray()(0).MobileNumber}
 
                                                     ' uniqueCount is the number of surplus copies. For
                                                     ' example, 10 numbers with 7 distinct gives 3.
-                                                    Dim countallnumbers As Long = ugh.ToList.Count
+                                                    Dim countallnumbers As Long = allNumbers.ToList.Count
                                                     Dim uniqueCount As Long = countallnumbers - rep.Count
                                                     Dim countallnumbersnoduplicate As Long = rep.Count
 
@@ -357,21 +357,21 @@ exitthisloop:
                                                     ' The same anonymous type as above has no Key
                                                     ' property, so every copy from every group is kept
                                                     ' here.
-                                                    Dim ugh = (phonebooknumbers1.Union(phonebooknumbers2).Union(phonebooknumbers3).Union(phonebooknumbers4).Union(phonebooknumbers5).Union(phonebooknumbers6).Union(phonebooknumbers7).Union(phonebooknumbers8)).ToList
-                                                    Dim suppressme = From a In ugh.ToList
+                                                    Dim allNumbers = (phonebooknumbers1.Union(phonebooknumbers2).Union(phonebooknumbers3).Union(phonebooknumbers4).Union(phonebooknumbers5).Union(phonebooknumbers6).Union(phonebooknumbers7).Union(phonebooknumbers8)).ToList
+                                                    Dim sortedNumbers = From a In allNumbers.ToList
                                                                      Order By a.MobileNumber
                                                                      Select New With {.MobileNumber = a.MobileNumber}
 
                                                     ' Only numbers that occur more than once are kept.
                                                     ' This includes a number listed twice in the same
                                                     ' group.
-                                                    Dim doubleLine = From a In suppressme.ToList
+                                                    Dim doubleLine = From a In sortedNumbers.ToList
                                                                      Group By Key = a.MobileNumber
                                                                      Into Group = Group
                                                                      Where Group.Count > 1
                                                                      Select New With {.Mobile = Group.ToArray()(0).MobileNumber}
 
-                                                    Dim countallnumbers As Long = ugh.ToList.Count
+                                                    Dim countallnumbers As Long = allNumbers.ToList.Count
                                                     ' Example: groups 1,2,3 and 2,3,4 give 6 numbers, of
                                                     ' which 2 and 3 repeat. countdoublenumbers is 2, and
                                                     ' 4 numbers are reported as not usable.

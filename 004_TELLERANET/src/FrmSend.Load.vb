@@ -108,19 +108,19 @@ Partial Public Class FrmSend
             objAuthHeader.password = strPassW
 
 
-            Dim strOptoutNumbers = Webserv.optOutNumbers()
+            Dim optOutResult = Webserv.optOutNumbers()
             Try
                 ' Sender IDs and rejected-number lists are paired by index, so they are used only
                 ' when both counts match. On a mismatch nothing is synced, and any error here is
                 ' swallowed so the form still loads.
-                If strOptoutNumbers.SenderId.Count = strOptoutNumbers.RejectedNumbers.Count Then
+                If optOutResult.SenderId.Count = optOutResult.RejectedNumbers.Count Then
 
-                    For L As Integer = 0 To strOptoutNumbers.SenderId.Count - 1
+                    For L As Integer = 0 To optOutResult.SenderId.Count - 1
 
                         ' Each sender's rejected numbers arrive as one comma-separated string. "1,
                         ' 2" gives two entries, trimmed when added. An empty string still gives
                         ' one empty entry.
-                        Dim acontact2arr As Object = Split(strOptoutNumbers.RejectedNumbers(L).ToString, ",")
+                        Dim acontact2arr As Object = Split(optOutResult.RejectedNumbers(L).ToString, ",")
 
                         Dim xdoc As XDocument = XDocument.Load(strQuickExclude)
 
@@ -128,14 +128,14 @@ Partial Public Class FrmSend
                         ' means each load replaces that sender's opt-out list rather than growing
                         ' it; the Quick List is not touched. Entries saved with sender "All" are
                         ' left alone unless a sender ID is literally "All".
-                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.Parent.Name = "ExcludeList" And Contact.@SenderID = strOptoutNumbers.SenderId(L).ToString
+                        Dim qCheck = From Contact In xdoc.Descendants.<Contact> Where Contact.Parent.Name = "ExcludeList" And Contact.@SenderID = optOutResult.SenderId(L).ToString
                         qCheck.Remove()
                         ' The file is saved with this sender's old entries removed before its new
                         ' numbers are added below.
                         xdoc.Save(strQuickExclude)
 
                         For i As Integer = 0 To UBound(acontact2arr)
-                            CLSEVENT.AddXMLContactQuickExclude(strQuickExclude, Trim(acontact2arr(i).ToString), "", "", strOptoutNumbers.SenderId(L).ToString, "ExcludeList")
+                            CLSEVENT.AddXMLContactQuickExclude(strQuickExclude, Trim(acontact2arr(i).ToString), "", "", optOutResult.SenderId(L).ToString, "ExcludeList")
                         Next
                     Next
                 End If

@@ -4,7 +4,6 @@ Imports System.Windows.Forms
 Imports Infragistics.Win.UltraWinGrid
 Imports System.Data.OleDb
 Imports VB = Microsoft.VisualBasic
-Imports Nnnm = TELLERA.NET.ValsanorefUpdate
 Partial Public Class FrmSend
     Inherits System.Windows.Forms.Form
 
@@ -18,8 +17,8 @@ Partial Public Class FrmSend
         Dim obj = Nothing
         Dim strCheckSum As String = ""
         'Auth info  =>  Send username and password
-        Dim auth As New Nnnm.AuthHeader
-        Dim lst As New Nnnm.ValsanoService
+        Dim auth As New ValsanorefUpdate.AuthHeader
+        Dim lst As New ValsanorefUpdate.ValsanoService
         auth.username = strUname
         auth.password = strPassW
         ' Process-wide setting: requests send their body at once instead of waiting for a

@@ -142,8 +142,8 @@ Partial Public Class FrmText
                         ' anywhere in the phonebook. Because Except returns distinct values, a
                         ' number repeated within the file is added only once.
                         If CheckBox1.Checked = True Then
-                            Dim NonDuplicated As List(Of String) = (From c In idom.Descendants().Elements("Contact") Select c.Attribute("Mobile").Value).ToList
-                            Dim hasDeplicated = list3.Except(NonDuplicated).ToList
+                            Dim MobileNo As List(Of String) = (From c In idom.Descendants().Elements("Contact") Select c.Attribute("Mobile").Value).ToList
+                            Dim hasDeplicated = list3.Except(MobileNo).ToList
                             list2 = hasDeplicated
                             '******************************Set current file ready to add contacts**************
                             Dim addnew As XElement = New XElement("Contact")
@@ -277,15 +277,15 @@ Partial Public Class FrmText
             i = 0
 
 
-            ' Nondpl lists each mobile number that appears more than once among free contacts
+            ' duplicatedNumbers lists each mobile number that appears more than once among free contacts
             ' after the new contacts are added. These numbers are exported later as duplicates.
-            Dim Nondpl = From xd In idom.Document.Element("Phonebook").Element("FreeContacts").Elements("Contact").OfType(Of XElement)()
+            Dim duplicatedNumbers = From xd In idom.Document.Element("Phonebook").Element("FreeContacts").Elements("Contact").OfType(Of XElement)()
                          Order By xd.Attribute("Mobile").Value
                          Group xd By xd.Attribute("Mobile").Value Into xe = Group
                          Where xe.Count > 1
                          Select New With {.Mobile = xe.Attributes("Mobile").ToArray()(0).Value}
 
-            Nondpl = Nondpl.ToList
+            duplicatedNumbers = duplicatedNumbers.ToList
             ' The branch follows the group of the last row read.
             If strImportRule(12) = "NO" Then
                 ' The rebuilt FreeContacts keeps one contact per mobile number, taking the first
@@ -397,14 +397,14 @@ Partial Public Class FrmText
             Else
                 ' For a group import, the duplicate list is taken from the target subgroup rather
                 ' than from free contacts.
-                Nondpl = From xgr In idom.Document.Element("Phonebook").Element("Groups").Element(strImportRule(12).ToString).Element(strImportRule(13).ToString).Elements().OfType(Of XElement)()
+                duplicatedNumbers = From xgr In idom.Document.Element("Phonebook").Element("Groups").Element(strImportRule(12).ToString).Element(strImportRule(13).ToString).Elements().OfType(Of XElement)()
                          Where xgr.Name = "Contact"
                          Order By xgr.Attribute("Mobile").Value
                          Group xgr By key2 = (xgr.Attribute("Mobile").Value) Into ggroup = Group
                          Where ggroup.Count > 1
                          Select New With {.Mobile = ggroup.Attributes("Mobile").ToArray()(0).Value}
 
-                Nondpl = Nondpl.ToList
+                duplicatedNumbers = duplicatedNumbers.ToList
                 ' test2 holds only the target subgroup, deduplicated in the same way as free
                 ' contacts: one contact per non-empty mobile number, with the first one kept.
                 Dim test2 As New XDocument(
@@ -526,7 +526,7 @@ Partial Public Class FrmText
                     For Each st In list4.ToList
                         myStream.Write(st & vbNewLine)
                     Next
-                    For Each pn In Nondpl.ToList
+                    For Each pn In duplicatedNumbers.ToList
                         myStream.Write(pn.Mobile & vbNewLine)
                     Next
                     myStream.Close()
@@ -535,7 +535,7 @@ Partial Public Class FrmText
             End If
 
 
-            Nondpl = Nothing
+            duplicatedNumbers = Nothing
             h = 0
             cl = 0
             mintTotal = 0
