@@ -362,9 +362,9 @@ err_sub:
                         Dim xAreaCode As String
                         Dim xLength As String
                         Dim xInternationalCode As String
-                        xAreaCode = CStr(xnode.GetAttribute("AreaCode")).ToString()
-                        xLength = CStr(xnode.GetAttribute("Length")).ToString()
-                        xInternationalCode = CStr(xnode.GetAttribute("InternationalCode")).ToString()
+                        xAreaCode = xnode.GetAttribute("AreaCode")
+                        xLength = xnode.GetAttribute("Length")
+                        xInternationalCode = xnode.GetAttribute("InternationalCode")
                         If xAreaCode = ListViewAccesss.Items(i).Text And xLength = ListViewAccesss.Items(i).SubItems(1).Text And xInternationalCode = ListViewAccesss.Items(i).SubItems(2).Text Then
                             xnode.ParentNode.RemoveChild(xnode)
                             ' The file is saved after each removal, so rules removed before a

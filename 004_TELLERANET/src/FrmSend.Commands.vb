@@ -87,7 +87,7 @@ Partial Public Class FrmSend
     ''' <summary>A sub-group of a Phonebook menu group adds that sub-group's contacts.</summary>
     Private Sub GroupToolStripMenuItem_DropDownItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Group1ToolStripMenuItem.DropDownItemClicked, Group2ToolStripMenuItem.DropDownItemClicked, Group3ToolStripMenuItem.DropDownItemClicked, Group4ToolStripMenuItem.DropDownItemClicked, Group5ToolStripMenuItem.DropDownItemClicked, Group6ToolStripMenuItem.DropDownItemClicked, Group7ToolStripMenuItem.DropDownItemClicked, Group8ToolStripMenuItem.DropDownItemClicked
         Try
-            AddContacts(XDocument.Load(CStr(strPhoneBookPath)).Root.Element("Groups").Element(CType(sender, ToolStripMenuItem).Text).Element(e.ClickedItem.Text))
+            AddContacts(XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(CType(sender, ToolStripMenuItem).Text).Element(e.ClickedItem.Text))
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             StoreError("<GroupToolStripMenuItem_DropDownItemClicked/frmsend> " & ex.Message)
@@ -97,7 +97,7 @@ Partial Public Class FrmSend
     ''' <summary>Adds the contacts of the ticked FreeContacts node and sub-groups, then hides the panel.</summary>
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         Try
-            Dim xPhonebook As XElement = XDocument.Load(CStr(strPhoneBookPath)).Root
+            Dim xPhonebook As XElement = XDocument.Load(strPhoneBookPath).Root
             For Each nGroup As TreeNode In trGroups.Nodes
                 If nGroup.Index = 0 Then
                     If nGroup.Checked Then AddContacts(xPhonebook.Element("FreeContacts"))
