@@ -308,7 +308,7 @@ Partial Public Class FrmSend
         boolFilterfromSentMessages = True
         Hide()
         FrmMain.Focus()
-        MsgBox("Please choose the sent messages to be filtered from the list!", 64, "Filtering...")
+        MsgBox("Please choose the sent messages to be filtered from the list!", MsgBoxStyle.Information, "Filtering...")
     End Sub
 
     Private Sub ToolStripButtonExclude_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonExclude.Click
