@@ -143,8 +143,7 @@ Partial Public Class FrmText
                         ' number repeated within the file is added only once.
                         If CheckBox1.Checked = True Then
                             Dim MobileNo As List(Of String) = (From c In idom.Descendants().Elements("Contact") Select c.Attribute("Mobile").Value).ToList
-                            Dim hasDeplicated = list3.Except(MobileNo).ToList
-                            list2 = hasDeplicated
+                            list2 = list3.Except(MobileNo).ToList
                             '******************************Set current file ready to add contacts**************
                             Dim addnew As XElement = New XElement("Contact")
                             addnew.Add(New XAttribute("FN", ""))
