@@ -17,6 +17,8 @@ namespace UpgradeToolBaseTests
 		// The suite's name as the library itself matches it (its register-tag pattern).
 		public static readonly string Suite = Capitalize(Regex.Match(Utility.RegisterTagPattern, "namespace=\"(\\w+)").Groups[1].Value) + "2";
 		const string Token = "PublicKeyToken=7dd5c3163f2cd0cb";
+		// The rest of an old reference's full name, after its simple name.
+		public const string OldVersion = ", Version=8.1.20081.1, Culture=neutral, " + Token;
 
 		public readonly string Root, WinDir, WebDir, Projects, LogDir;
 
@@ -32,20 +34,19 @@ namespace UpgradeToolBaseTests
 			MakeAssembly(WebDir, Suite + ".WebUI.Shared.v9.1");
 			MakeAssembly(WebDir, Suite + ".WebUI.Grid.v9.1");
 
-			string old = ", Version=8.1.20081.1, Culture=neutral, " + Token;
 			Write("Web/Web.csproj", "<Project xmlns=\"http://schemas.microsoft.com/developer/msbuild/2003\">\n<ItemGroup>\n"
 				+ "<Reference Include=\"System\" />\n"
-				+ "<Reference Include=\"" + Suite + ".WebUI.Grid.v8.1" + old + "\"><HintPath>old\\grid.dll</HintPath></Reference>\n"
-				+ "<Reference Include=\"" + Suite + ".WebUI.Chart.v8.1" + old + "\" />\n"
+				+ "<Reference Include=\"" + Suite + ".WebUI.Grid.v8.1" + OldVersion + "\"><HintPath>old\\grid.dll</HintPath></Reference>\n"
+				+ "<Reference Include=\"" + Suite + ".WebUI.Chart.v8.1" + OldVersion + "\" />\n"
 				+ "<Content Include=\"Default.aspx\" />\n<Content Include=\"web.config\" />\n"
 				+ "<EmbeddedResource Include=\"Properties\\licenses.licx\" />\n</ItemGroup>\n</Project>\n");
 			Write("Web/Default.aspx", "<%@ Page Language=\"C#\" %>\n<%@ Register TagPrefix=\"grid\" Namespace=\"" + Suite
-				+ ".WebUI.Grid\" Assembly=\"" + Suite + ".WebUI.Grid.v8.1" + old + "\" %>\n<html></html>\n");
+				+ ".WebUI.Grid\" Assembly=\"" + Suite + ".WebUI.Grid.v8.1" + OldVersion + "\" %>\n<html></html>\n");
 			Write("Web/web.config", "<?xml version=\"1.0\" encoding=\"utf-8\"?>\n<configuration><system.web>"
-				+ "<compilation><assemblies><add assembly=\"" + Suite + ".WebUI.Grid.v8.1" + old + "\" /></assemblies></compilation>"
+				+ "<compilation><assemblies><add assembly=\"" + Suite + ".WebUI.Grid.v8.1" + OldVersion + "\" /></assemblies></compilation>"
 				+ "<pages><controls><add tagPrefix=\"shared\" namespace=\"" + Suite + ".WebUI.Shared\" assembly=\"" + Suite + ".WebUI.Shared.v8.1\" /></controls></pages>"
 				+ "</system.web></configuration>\n");
-			Write("Web/Properties/licenses.licx", Suite + ".Win.Grid.GridControl, " + Suite + ".Win.Grid.v8.1" + old + "\r\nOther.Control, Other, Version=1.0.0.0\r\n");
+			Write("Web/Properties/licenses.licx", Suite + ".Win.Grid.GridControl, " + Suite + ".Win.Grid.v8.1" + OldVersion + "\r\nOther.Control, Other, Version=1.0.0.0\r\n");
 			Write("Win/Win.vbproj", "<VisualStudioProject><VisualBasic><Build><References>\n<Reference Name=\"System\" AssemblyName=\"System\" />\n"
 				+ "<Reference Name=\"" + Suite + ".Win.Grid.v8.1\" AssemblyName=\"" + Suite + ".Win.Grid.v8.1\" HintPath=\"old\\grid.dll\" />\n"
 				+ "</References></Build></VisualBasic></VisualStudioProject>\n");

@@ -174,11 +174,11 @@ namespace UpgradeToolBaseTests
 		{
 			using (Sample sample = new Sample())
 			{
-				string suite = Sample.Suite, old = ", Version=8.1.20081.1, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
+				string suite = Sample.Suite;
 				// The shared assembly's directive comes after the grid's, whose assembly is added first.
 				sample.Write("Web/Default.aspx", "<%@ Page Language=\"C#\" %>\n"
-					+ "<%@ Register TagPrefix=\"grid\" Namespace=\"" + suite + ".WebUI.Grid\" Assembly=\"" + suite + ".WebUI.Grid.v8.1" + old + "\" %>\n"
-					+ "<%@ Register TagPrefix=\"shared\" Namespace=\"" + suite + ".WebUI.Shared\" Assembly=\"" + suite + ".WebUI.Shared.v8.1" + old + "\" %>\n<html></html>\n");
+					+ "<%@ Register TagPrefix=\"grid\" Namespace=\"" + suite + ".WebUI.Grid\" Assembly=\"" + suite + ".WebUI.Grid.v8.1" + Sample.OldVersion + "\" %>\n"
+					+ "<%@ Register TagPrefix=\"shared\" Namespace=\"" + suite + ".WebUI.Shared\" Assembly=\"" + suite + ".WebUI.Shared.v8.1" + Sample.OldVersion + "\" %>\n<html></html>\n");
 				// The chart has no assembly in the new version.
 				sample.Write("Web/web.config", "<?xml version=\"1.0\" encoding=\"utf-8\"?>\n<configuration><system.web>"
 					+ "<compilation><assemblies></assemblies></compilation>"
