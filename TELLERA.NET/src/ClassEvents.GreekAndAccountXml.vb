@@ -202,10 +202,10 @@ Err_Renamed:
                 End If
             Next
         Else
-            ' The recursion ends only because SaveXMLAccount creates the file, and the empty
+            ' The recursive call is made only if SaveXMLAccount created the file, and the empty
             ' sample makes it write the blank template.
             SaveXMLAccount(Module1.strEmptySample, path)
-            GetXMLAccount(path)
+            If My.Computer.FileSystem.FileExists(path) Then GetXMLAccount(path)
         End If
         Exit Sub
 Err_Renamed:
