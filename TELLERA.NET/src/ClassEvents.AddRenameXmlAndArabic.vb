@@ -174,7 +174,7 @@ Err_Renamed:
             Dim xd As XDocument = XDocument.Load(path)
             Dim xelements As IEnumerable(Of XElement) =
                 From xe As XElement In xd.Descendants.Elements("Contact")
-                Where xe.Value = strarr(0)
+                Where xe.Value = strarr(2)
                 Select xe
             Dim xec As Integer = xelements.ToList.Count()
 
@@ -604,7 +604,7 @@ Err_Renamed:
         strMessage2 = Split(_tmpstrMess, strUDH)
 
 
-        ' Only 1, 2 or 3 headers give a result; any other count leaves returnMess as Nothing.
+        ' Every header count from 1 up gives a result; no header leaves returnMess as Nothing.
         If CountUDH = 1 Then
             ' Each piece after a header starts with the part count and the part number, two hex
             ' digits each, so the first 4 characters are dropped before decoding.
@@ -648,6 +648,12 @@ Err_Renamed:
 
             returnMess = strMessageUnicode + _strMessageUnicode + _strMessageUnicode2
 
+        ElseIf CountUDH > 3 Then
+            returnMess = ""
+            Dim i As Integer
+            For i = 1 To CountUDH
+                returnMess += DecodeUnicode(Microsoft.VisualBasic.Right(strMessage2(i), Microsoft.VisualBasic.Len(strMessage2(i)) - 4))
+            Next
         End If
 
 
