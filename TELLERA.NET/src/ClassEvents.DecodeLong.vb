@@ -17,7 +17,7 @@ Partial Public Class ClassEvents
         ' start at parts(1).
         parts = Split(strLatin, separator)
 
-        ' Only counts 1 to 3 are handled; any other count returns Nothing.
+        ' Counts of 1 or more are decoded; any other count returns Nothing.
         Select Case count
             Case 1
                 ' Drops the first four characters; a part shorter than four makes the length
@@ -49,6 +49,13 @@ Partial Public Class ClassEvents
                 Dim part8 As String = GetOct(part7)
                 Dim part9 As String = Getletters(part8)
                 str = part3 + part6 + part9
+            Case Is >= 4
+                For i As Integer = 1 To count
+                    part1 = Right(parts(i), Len(parts(i)) - 4)
+                    part2 = GetOct(part1)
+                    part3 = Getletters(part2)
+                    str &= part3
+                Next
         End Select
 
         Return str
