@@ -207,6 +207,8 @@ Partial Public Class ClassEvents
                     strMessage2 &= "|"
                 Case "175"
                     strMessage2 &= "}"
+                Case "176"
+                    strMessage2 &= "~"
                 ' These five codes sit outside the octal run above and are matched as literal
                 ' strings like every other case.
                 Case "224"
@@ -219,8 +221,8 @@ Partial Public Class ClassEvents
                     strMessage2 &= "è"
                 Case "231"
                     strMessage2 &= "ç"
-                ' A group not listed adds nothing and raises no error, so "176" and any code above
-                ' "175" other than the five accented ones vanish silently.
+                ' A group not listed adds nothing and raises no error, so any code above
+                ' "176" other than the five accented ones vanishes silently.
                 Case Else
                     strMessage2 = strMessage2
             End Select
@@ -238,11 +240,11 @@ Partial Public Class ClassEvents
             'can contain letters digits dash undderscore period
             'cannot contain spaces
 
-            If Char.ConvertToUtf32(strNode, c) >= 48 And Char.ConvertToUtf32(strNode, c) <= 57 Then
+            If AscW(strNode(c)) >= 48 And AscW(strNode(c)) <= 57 Then
                 ' Digits before the first ASCII letter are dropped so the name starts with a
                 ' letter.
                 If literalFound Then newNode.Append(strNode(c))
-            ElseIf (Char.ConvertToUtf32(strNode, c) >= 97 And Char.ConvertToUtf32(strNode, c) <= 122) Or (Char.ConvertToUtf32(strNode, c) >= 65 And Char.ConvertToUtf32(strNode, c) <= 90) Then
+            ElseIf (AscW(strNode(c)) >= 97 And AscW(strNode(c)) <= 122) Or (AscW(strNode(c)) >= 65 And AscW(strNode(c)) <= 90) Then
                 literalFound = True
                 newNode.Append(strNode(c))
             ElseIf strNode(c) = " " Or strNode(c) = "(" Or strNode(c) = ")" Or strNode(c) = "-" Or strNode(c) = "=" Or strNode(c) = "+" Or strNode(c) = "|" Or strNode(c) = "\" Or strNode(c) = "/" Or strNode(c) = "[" Or strNode(c) = "]" Or strNode(c) = "{" Or strNode(c) = "}" Or strNode(c) = "_" Then
