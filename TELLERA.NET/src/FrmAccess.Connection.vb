@@ -325,6 +325,7 @@ Err_frmAccess_Load:
 
         GoTo Exit_cmdshow_Click
 Err_cmdshow_Click:
+        connection.Close()
         MessageBox.Show(Err.Description)
         StoreError("<cmdshow_Click/frmaccess> " & Err.Description)
 Exit_cmdshow_Click:
@@ -391,23 +392,24 @@ Err_ButtonForward1_Click:
         tablename = ""
         For i = 0 To Lstfieldtable.Items.Count - 1
             If Trim(Lstfieldtable.Items.Item(i).SubItems(0).Text) <> "" Then
-                fieldnames = fieldnames & ", " & Lstfieldtable.Items.Item(i).Text
+                fieldnames = fieldnames & ", [" & Replace(Lstfieldtable.Items.Item(i).Text, ".", "].[", 1, 1) & "]"
             End If
         Next i
         'get selected table
         For i = 0 To ListViewAccess.Items.Count - 1
             If ListViewAccess.Items.Item(i).Selected = True Then
-                ' If more than one table is selected, the last one in list order is used.
+                ' If more than one table is selected, the first one in list order is used.
                 tablename = ListViewAccess.Items.Item(i).Text
+                Exit For
             End If
         Next i
         tablename = Trim(tablename)
         If tablename <> "" And fieldnames <> "" Then
             ' Each field was added with a leading ", ", so the first two characters are dropped.
-            ' For example, Contacts.Name and Contacts.Email give "select Contacts.Name,
-            ' Contacts.Email from Contacts".
+            ' For example, Contacts.Name and Contacts.Email give "select [Contacts].[Name],
+            ' [Contacts].[Email] from [Contacts]".
             fieldnames = Mid(fieldnames, 3)
-            fieldnames = "select " & fieldnames & " from " & tablename
+            fieldnames = "select " & fieldnames & " from [" & tablename & "]"
             GenerateQuery = fieldnames
         Else
             ' Without both a selected table and at least one field, the query is empty. TextBox1
@@ -444,9 +446,9 @@ TryagainPrimary:
             'if a destination item is checked
             If Lstfieldtable.Items.Item(i).Checked Then
                 'check that the item has no link/primary key relationships
-                For j = 1 To Cmbprimarykey.Items.Count
-                    If Lstfieldtable.Items.Item(i).Text = Cmbprimarykey.Items.ToString.Chars(j) Then
-                        Cmbprimarykey.Items.Remove(i)
+                For j = 0 To Cmbprimarykey.Items.Count - 1
+                    If Lstfieldtable.Items.Item(i).Text = Cmbprimarykey.Items.Item(j).ToString Then
+                        Cmbprimarykey.Items.RemoveAt(j)
                         GoTo TryagainPrimary         'try again
                     End If
                 Next j
@@ -454,13 +456,13 @@ TryagainPrimary:
         Next i
 TryagainVariable:
 
-        For i = 1 To Lstfieldtable.Items.Count - 1
+        For i = 0 To Lstfieldtable.Items.Count - 1
             'if a destination item is checked
             If Lstfieldtable.Items.Item(i).Checked Then
                 'check that the item has no link/ linked variable relationships
-                For j = 1 To cmbvariablefield.Items.Count
-                    If Lstfieldtable.Items.Item(i).Text = cmbvariablefield.Items.ToString.Chars(j) Then
-                        cmbvariablefield.Items.Remove(i)
+                For j = 0 To cmbvariablefield.Items.Count - 1
+                    If Lstfieldtable.Items.Item(i).Text = cmbvariablefield.Items.Item(j).ToString Then
+                        cmbvariablefield.Items.RemoveAt(j)
                         GoTo TryagainVariable     'try again
                     End If
                 Next j
