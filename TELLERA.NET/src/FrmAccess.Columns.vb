@@ -69,6 +69,7 @@ Partial Public Class FrmAccess
         Dim cmd As New OleDbCommand(strSelectedTable, connection)
         connection.Open()
         sourceReader = cmd.ExecuteReader()
+        sourceReader.Close()
         Dim sql As String
         sql = txtquery.Text
 
@@ -97,6 +98,8 @@ Partial Public Class FrmAccess
         Exit Sub
 eh:
         Me.Cursor = Cursors.Arrow
+        If sourceReader IsNot Nothing Then sourceReader.Close()
+        If connection IsNot Nothing Then connection.Close()
         MessageBox.Show(Err.Description)
         StoreError("<cmdtest_Click/frmaccess> " & Err.Description)
     End Sub
@@ -117,7 +120,7 @@ eh:
                             If ListViewVariables.Items(i).Text = "Mobile Number" Then
                                 ButtonImport.Enabled = True
                                 strMobileCol = ListViewColumns.Items(j).Text
-                                ButtonOK.Enabled = True
+                                ButtonOK.Enabled = (ListViewVariables.Items.Count = 1)
                             End If
 
                             ListViewVarcol.Items.Add(ListViewColumns.Items(j).Text)
@@ -129,11 +132,11 @@ eh:
                             ' Removing the mapped field stops it from being paired a second time.
                             ListViewVariables.Items(i).Remove()
 
-                            ' OK also becomes available once every contact field is mapped, even
-                            ' if no mobile column was chosen.
+                            ' OK becomes available once every contact field is mapped.
                             If ListViewVariables.Items.Count = 0 Then
                                 ButtonOK.Enabled = True
                             End If
+                            Exit For
 
                         End If
                     Next
