@@ -328,12 +328,12 @@ err_sub:
                 ListViewAccesss.Items(i).SubItems.Add(TextBoxLength1.Text)
                 ListViewAccesss.Items(i).SubItems.Add(TextBoxInter1.Text)
                 i = i + 1
+                Xnode.SetAttribute("AreaCode", TextBoxstarting1.Text)
+                Xnode.SetAttribute("Length", TextBoxLength1.Text)
+                Xnode.SetAttribute("InternationalCode", TextBoxInter1.Text)
+                XmlDoc.DocumentElement.AppendChild(Xnode)
+                XmlDoc.Save(strRulesAccess)
             End If
-            Xnode.SetAttribute("AreaCode", TextBoxstarting1.Text)
-            Xnode.SetAttribute("Length", TextBoxLength1.Text)
-            Xnode.SetAttribute("InternationalCode", TextBoxInter1.Text)
-            XmlDoc.DocumentElement.AppendChild(Xnode)
-            XmlDoc.Save(strRulesAccess)
             XmlDoc = Nothing
             TextBoxInter1.Text = ""
             TextBoxLength1.Text = ""
