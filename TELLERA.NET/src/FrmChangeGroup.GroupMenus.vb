@@ -309,7 +309,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub Group5ToolStripMenuItemTop_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles Group5ToolStripMenuItemTop.DropDownItemClicked
         On Error GoTo ErrorHandler
-        Label1.Text = Group5ToolStripMenuItemBottom.Text
+        Label1.Text = Group5ToolStripMenuItemTop.Text
         ' put in label 2 the subgroup and display in the ultragrid1 the first field and the second tile (subgroup) [cause we know what is the first parrent]
         For i As Integer = 0 To Group5ToolStripMenuItemTop.DropDownItems.Count - 1
             If Group5ToolStripMenuItemTop.DropDownItems.Item(i).Selected = True Then
@@ -356,8 +356,8 @@ ErrorHandler:
         Label1.Text = Group6ToolStripMenuItemTop.Text
         ' put in label 2 the subgroup and display in the ultragrid1 the first field and the second tile (subgroup) [cause we know what is the first parrent]
         For i As Integer = 0 To Group6ToolStripMenuItemTop.DropDownItems.Count - 1
-            Label2.Text = Group6ToolStripMenuItemTop.DropDownItems.Item(i).Text
             If Group6ToolStripMenuItemTop.DropDownItems.Item(i).Selected = True Then
+                Label2.Text = Group6ToolStripMenuItemTop.DropDownItems.Item(i).Text
                 DisplaySubgrpInUltraGrid1(Group6ToolStripMenuItemTop.DropDownItems.Item(i).Text, Group6ToolStripMenuItemTop.Text)
                 ' display record rows after populating the grid
                 LabelRecordsUltra1.Text = UltraGrid1.Rows.Count & " Records."
@@ -379,8 +379,8 @@ ErrorHandler:
         Label3.Text = Group7ToolStripMenuItemBottom.Text
         ' put in label 4 the subgroup and display in the ultragrid2 the first field and the second tile (subgroup) [cause we know what is the first parrent]
         For i As Integer = 0 To Group7ToolStripMenuItemBottom.DropDownItems.Count - 1
-            Label4.Text = Group7ToolStripMenuItemBottom.DropDownItems.Item(i).Text
             If Group7ToolStripMenuItemBottom.DropDownItems.Item(i).Selected = True Then
+                Label4.Text = Group7ToolStripMenuItemBottom.DropDownItems.Item(i).Text
                 DisplaySubgrpInUltraGrid2(Group7ToolStripMenuItemBottom.DropDownItems.Item(i).Text, Group7ToolStripMenuItemBottom.Text)
                 ' display record rows after populating the grid
                 LabelRecordsUltra2.Text = UltraGrid2.Rows.Count & " Records."
@@ -401,8 +401,8 @@ ErrorHandler:
         Label1.Text = Group7ToolStripMenuItemTop.Text
         ' put in label 2 the subgroup and display in the ultragrid1 the first field and the second tile (subgroup) [cause we know what is the first parrent]
         For i As Integer = 0 To Group7ToolStripMenuItemTop.DropDownItems.Count - 1
-            Label2.Text = Group7ToolStripMenuItemTop.DropDownItems.Item(i).Text
             If Group7ToolStripMenuItemTop.DropDownItems.Item(i).Selected = True Then
+                Label2.Text = Group7ToolStripMenuItemTop.DropDownItems.Item(i).Text
                 DisplaySubgrpInUltraGrid1(Group7ToolStripMenuItemTop.DropDownItems.Item(i).Text, Group7ToolStripMenuItemTop.Text)
                 ' display record rows after populating the grid
                 LabelRecordsUltra1.Text = UltraGrid1.Rows.Count & " Records."
@@ -445,8 +445,8 @@ ErrorHandler:
         Label1.Text = Group8ToolStripMenuItemTop.Text
         ' put in label 2 the subgroup and display in the ultragrid1 the first field and the second tile (subgroup) [cause we know what is the first parrent]
         For i As Integer = 0 To Group8ToolStripMenuItemTop.DropDownItems.Count - 1
-            Label2.Text = Group8ToolStripMenuItemTop.DropDownItems.Item(i).Text
             If Group8ToolStripMenuItemTop.DropDownItems.Item(i).Selected = True Then
+                Label2.Text = Group8ToolStripMenuItemTop.DropDownItems.Item(i).Text
                 DisplaySubgrpInUltraGrid1(Group8ToolStripMenuItemTop.DropDownItems.Item(i).Text, Group8ToolStripMenuItemTop.Text)
                 ' display record rows after populating the grid
                 LabelRecordsUltra1.Text = UltraGrid1.Rows.Count & " Records."
