@@ -50,7 +50,7 @@ Public Class FrmHistoryFiles
                         ' first check succeeds and the loop exits.
                         For Each elt As Xml.XmlNode In element.ParentNode
 
-                            If element.HasAttribute("CampaignID") = False Then
+                            If elt.Attributes("CampaignID") Is Nothing Then
 
                                 Dim repAtt As Xml.XmlAttribute = xmldoc.CreateAttribute("CampaignID")
                                 Dim curAtt As Xml.XmlAttribute = elt.Attributes("ID")
@@ -59,13 +59,13 @@ Public Class FrmHistoryFiles
                                 elt.Attributes.InsertAfter(repAtt, curAtt)
                                 elt.Attributes("CampaignID").Value = ""
                             End If
-                            If element.HasAttribute("MobileCount") = False Then
+                            If elt.Attributes("MobileCount") Is Nothing Then
                                 Dim repAtt As Xml.XmlAttribute = xmldoc.CreateAttribute("MobileCount")
                                 Dim curAtt As Xml.XmlAttribute = elt.Attributes("ID")
                                 elt.Attributes.InsertAfter(repAtt, curAtt)
                                 elt.Attributes("MobileCount").Value = ""
                             End If
-                            If element.HasAttribute("MobileDelivery") = False Then
+                            If elt.Attributes("MobileDelivery") Is Nothing Then
                                 Dim repAtt As Xml.XmlAttribute = xmldoc.CreateAttribute("MobileDelivery")
                                 Dim curAtt As Xml.XmlAttribute = elt.Attributes("ID")
                                 elt.Attributes.InsertAfter(repAtt, curAtt)
