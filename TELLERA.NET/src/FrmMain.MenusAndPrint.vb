@@ -118,17 +118,28 @@ Partial Public Class FrmMain
         Dim item As ListViewItem
         Dim subItem As ListViewItem.ListViewSubItem
         Dim y As Integer = 1
-        For Each item In ListViewMain.Items
+        Dim fnt As New Font("Arial", 20, FontStyle.Bold)
+        For r As Integer = CurrRow To listviewfinal.Items.Count - 1
+            item = listviewfinal.Items(r)
+            If y > 1 AndAlso 125 + (y + item.SubItems.Count) * 25 > args.MarginBounds.Bottom Then
+                CurrRow = r
+                args.HasMorePages = True
+                fnt.Dispose()
+                Exit Sub
+            End If
             For Each subItem In item.SubItems
                 args.Graphics.DrawString(subItem.ToString, _
-                    New Font("Arial", 20, FontStyle.Bold), _
+                    fnt, _
                     Brushes.Black, 150, 125 + y * 25)
-
+                y = y + 1
             Next subItem
-        Next item
+        Next r
+        CurrRow = 0
+        fnt.Dispose()
 
         Exit Sub
 Err_M:
+        If fnt IsNot Nothing Then fnt.Dispose()
         MessageBox.Show(Err.Description)
         StoreError("<PrintPageHandler/frmmain> " & Err.Description)
 
