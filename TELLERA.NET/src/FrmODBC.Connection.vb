@@ -203,14 +203,15 @@ errhandler:
             For intI = 0 To dr.FieldCount - 1
                 Listfields.Items.Add(dr.GetName(intI))
             Next
+            dr.Close()
+            dr = Nothing
         End If
-        dr.Close()
-        dr = Nothing
         objOdbcconnect.Close()
         objOdbcCommand = Nothing
 
         Exit Sub
 errhandler:
+        If objOdbcconnect IsNot Nothing Then objOdbcconnect.Close()
         MessageBox.Show(Err.Description)
         StoreError("< cmdshow_Click/FrmODBC> " & Err.Description)
     End Sub
@@ -372,9 +373,9 @@ errhandler:
 firstlistdeleted:
         For intI = 0 To Lstfieldtable.Items.Count - 1
             If Lstfieldtable.Items.Item(intI).Checked = True Then
-                For intJ = 1 To Cmbprimarykey.Items.Count
-                    If Lstfieldtable.Items.Item(intI).Text = Cmbprimarykey.Items.ToString(intJ) Then
-                        Cmbprimarykey.Items.Remove(intI)
+                For intJ = 0 To Cmbprimarykey.Items.Count - 1
+                    If Lstfieldtable.Items.Item(intI).Text = Cmbprimarykey.Items(intJ).ToString() Then
+                        Cmbprimarykey.Items.RemoveAt(intJ)
                         GoTo firstlistdeleted
                     End If
                 Next
@@ -382,11 +383,11 @@ firstlistdeleted:
         Next
 
 secondlistdeleted:
-        For intI = 1 To Lstfieldtable.Items.Count - 1
+        For intI = 0 To Lstfieldtable.Items.Count - 1
             If Lstfieldtable.Items.Item(intI).Checked = True Then
-                For intJ = 1 To Me.cmbvariablefield.Items.Count
-                    If Lstfieldtable.Items.Item(intI).Text = Me.cmbvariablefield.Items.ToString(intJ) Then
-                        Me.cmbvariablefield.Items.Remove(intI)
+                For intJ = 0 To Me.cmbvariablefield.Items.Count - 1
+                    If Lstfieldtable.Items.Item(intI).Text = Me.cmbvariablefield.Items(intJ).ToString() Then
+                        Me.cmbvariablefield.Items.RemoveAt(intJ)
                         GoTo secondlistdeleted
                     End If
                 Next
