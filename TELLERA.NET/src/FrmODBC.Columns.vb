@@ -16,7 +16,7 @@ Partial Public Class FrmODBC
                             If ListViewVariables.Items.Item(i).Text = "Mobile Number" Then
                                 ButtonImport.Enabled = True
                                 strMobileCol = ListViewColumns.Items.Item(J).Text
-                                ButtonOK.Enabled = True
+                                ButtonOK.Enabled = (ListViewVariables.Items.Count = 1)
                             End If
                             Me.ListViewVarcol.Items.Add((ListViewColumns.Items.Item(J).Text))
                             ' The variable name goes into subitem 1, which ButtonBackward2_Click
@@ -27,6 +27,7 @@ Partial Public Class FrmODBC
                             If ListViewVariables.Items.Count = 0 Then
                                 ButtonOK.Enabled = True
                             End If
+                            Exit For
 
                         End If
 
