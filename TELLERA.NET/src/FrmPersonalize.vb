@@ -205,7 +205,7 @@ L0:
                 ' A blank gender uses the male title.
                 strPersonalText = texttitlemale.Text & " " & Trim(strPersonalText)
 
-            ElseIf LCase(FrmSend.ListViewSendToMobiles.Items.Item(i).SubItems(4).Text) = "" Then
+            Else
                 'title notfilled
                 If Chkprefix.Checked = True And FrmSend.ListViewSendToMobiles.Items.Item(i).SubItems(4).Text <> "" Then
                     strPersonalText = strPersonalText & Mid(FrmSend.ListViewSendToMobiles.Items.Item(i).SubItems(4).Text, 1, CInt(FrmSend.Txtprefixe.Text)) & " "
@@ -304,7 +304,12 @@ L0:
 
             mEmt.SetAttribute("ID", intMaxID)
             ' The MessageID is the current time down to ten-millionths of a second.
-            mEmt.SetAttribute("MessageID", Date.Now.ToString("yyyyMMddHHmmssfffffff"))
+            Dim sNewMessageID As String = Date.Now.ToString("yyyyMMddHHmmssfffffff")
+            Do While sNewMessageID = sMessageID
+                sNewMessageID = Date.Now.ToString("yyyyMMddHHmmssfffffff")
+            Loop
+            sMessageID = sNewMessageID
+            mEmt.SetAttribute("MessageID", sMessageID)
             mEmt.SetAttribute("Time", FormatDateTime(Now.Date, DateFormat.ShortDate) & " " & FormatDateTime(TimeOfDay, DateFormat.LongTime))
             mEmt.SetAttribute("Mobile", strMobileNumber)
             mEmt.SetAttribute("Units", strSmscounter)
