@@ -195,7 +195,7 @@ Err_Renamed:
                     ' as text with the number.
                     If strMobile.StartsWith(CStr(CInt(node.GetAttribute("AreaCode").ToString()))) Then
 
-                        If Len(strMobile) = CInt(node.GetAttribute("Length").ToString()) + CInt(node.GetAttribute("AreaCode").ToString()) Then
+                        If Len(strMobile) = CInt(node.GetAttribute("Length").ToString()) + Len(CStr(CInt(node.GetAttribute("AreaCode").ToString()))) Then
                             strMobile = CInt(node.GetAttribute("InternationalCode").ToString()) & strMobile
                         End If
 
@@ -224,9 +224,9 @@ Err_Renamed:
                         End If
                     Next
                 Next
-                ' The raw cell text is stored here, while the duplicate check above compared the
-                ' normalised number.
-                CLSEVENT5.AddXMLContactQuickExclude(CStr(strQuickExclude), DataGridPhonebook.Rows.Item(c).Cells(2).Text, DataGridPhonebook.Rows.Item(c).Cells(0).Text, DataGridPhonebook.Rows.Item(c).Cells(1).Text, "All", "ExcludeList")
+                ' The normalised number is stored here, the same value the duplicate check above
+                ' compared.
+                CLSEVENT5.AddXMLContactQuickExclude(CStr(strQuickExclude), strMobile, DataGridPhonebook.Rows.Item(c).Cells(0).Text, DataGridPhonebook.Rows.Item(c).Cells(1).Text, "All", "ExcludeList")
                 i = i + 1
             End If
         Next
