@@ -35,11 +35,11 @@ restart:
             If Lstfieldtable.Items(k).Checked Then
 
 
-                For y = Cmbprimarykey.Items.Count To 1 Step -1
+                For y = Cmbprimarykey.Items.Count - 1 To 0 Step -1
 
-                    If Lstfieldtable.Items(k).Text = Cmbprimarykey.Items.ToString(y) Then
+                    If Lstfieldtable.Items(k).Text = Cmbprimarykey.Items(y).ToString() Then
 
-                        Cmbprimarykey.Items.Remove(k)
+                        Cmbprimarykey.Items.RemoveAt(y)
 
                         GoTo restart
                     End If
@@ -51,11 +51,11 @@ restart2:
             If Lstfieldtable.Items(k).Checked Then
 
 
-                For y = cmbvariablefield.Items.Count To 1 Step -1
+                For y = cmbvariablefield.Items.Count - 1 To 0 Step -1
 
-                    If Lstfieldtable.Items(k).Text = cmbvariablefield.Items.ToString(y) Then
+                    If Lstfieldtable.Items(k).Text = cmbvariablefield.Items(y).ToString() Then
 
-                        cmbvariablefield.Items.Remove(k)
+                        cmbvariablefield.Items.RemoveAt(y)
 
                         Listfields.Items.Add(Lstfieldtable.Items(k).Text)
 
@@ -178,6 +178,7 @@ restart3:
         da = New SqlDataAdapter(txtquery.Text, objConnection) ' init the SqlDataAdapter
         ds = New Data.DataSet
         da.Fill(ds)
+        objConnection.Close()
 
         Dim intcount As Long
         intcount = ds.Tables(0).Rows.Count
@@ -194,6 +195,7 @@ restart3:
 
         Exit Sub
 5:      Me.Cursor = Cursors.Arrow
+        If objConnection IsNot Nothing Then objConnection.Close()
         MessageBox.Show(Err.Description)
         StoreError("<cmdtest_Click/FrmSQL> " & Err.Description)
     End Sub
@@ -217,7 +219,7 @@ restart3:
                             If ListViewVariables.Items(z).Text = "Mobile Number" Then
                                 ButtonImport.Enabled = True
                                 strMobileCol = ListViewColumns.Items(i).Text
-                                ButtonOK.Enabled = True
+                                ButtonOK.Enabled = (ListViewVariables.Items.Count = 1)
                             End If
 
 
@@ -230,11 +232,12 @@ restart3:
                             h += 1
 
                             ListViewVariables.Items.Item(z).Remove()
-                            ' OK is also enabled once every contact field has been mapped.
+                            ' OK is enabled once every contact field has been mapped.
                             If ListViewVariables.Items.Count = 0 Then
                                 ButtonOK.Enabled = True
 
                             End If
+                            Exit For
                         End If
                     Next
                 End If
