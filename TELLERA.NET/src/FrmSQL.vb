@@ -272,6 +272,8 @@ Err_Handler:
 Err_Handler:
         MessageBox.Show(Err.Description)
         Call StoreError("<cmdrefresh/FrmSQL> " & Err.Description)
+        If rsdb IsNot Nothing Then rsdb.Close()
+        Cnx1.Close()
     End Sub
 
 
@@ -346,6 +348,8 @@ Err_Handler:
 Err_Handler:
         MessageBox.Show(Err.Description)
         Call StoreError("<cmdTestCnx/FrmSQL> " & Err.Description)
+        If rsdb IsNot Nothing Then rsdb.Close()
+        If Cnx1 IsNot Nothing Then Cnx1.Close()
     End Sub
 
     Private Sub cmdshow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdshow.Click
@@ -384,6 +388,8 @@ Err_Handler:
                     For i = 0 To rsDR.FieldCount - 1
                         Listfields.Items.Add(rsDR.GetName(i))
                     Next
+                    rsDR.Close()
+                    Cnx1.Close()
                 End If
                 ' Only the first selected table is read; later selections are ignored.
                 Exit Sub
@@ -458,15 +464,16 @@ Err_Handler:
 
         For Idx = 0 To Lstfieldtable.Items.Count - 1
             If Trim(Lstfieldtable.Items(Idx).SubItems(0).Text) <> "" Then
-                strSelFields = strSelFields & ", " & Lstfieldtable.Items(Idx).Text
+                strSelFields = strSelFields & ", " & QuoteName(Listfields.Columns(0).Text) & "." & QuoteName(Mid(Lstfieldtable.Items(Idx).Text, Len(Listfields.Columns(0).Text) + 2))
 
             End If
         Next
 
-        ' If several tables are selected, the last one in list order becomes the FROM table.
+        ' If several tables are selected, the first one in list order becomes the FROM table.
         For Idx = 0 To lstTables.Items.Count - 1
             If lstTables.Items(Idx).Selected Then
                 SelTables = lstTables.Items(Idx).Text
+                Exit For
             End If
         Next
 
@@ -474,11 +481,11 @@ Err_Handler:
         SelTables = Trim(SelTables)
         ' An empty query is returned when no table is selected or no field is chosen.
         If SelTables <> "" And strSelFields <> "" Then
-            ' Drop the leading ", " left by the loop. For example, ", Tbl.a, Tbl.b" becomes
-            ' "Tbl.a, Tbl.b" and the result is "select Tbl.a, Tbl.b from Tbl".
+            ' Drop the leading ", " left by the loop. For example, ", [Tbl].[a], [Tbl].[b]" becomes
+            ' "[Tbl].[a], [Tbl].[b]" and the result is "select [Tbl].[a], [Tbl].[b] from [Tbl]".
             strSelFields = strSelFields.Substring(2)
 
-            strSelFields = "select " & strSelFields & " from " & SelTables
+            strSelFields = "select " & strSelFields & " from " & QuoteName(SelTables)
             GenerateQuery = strSelFields
         Else
             GenerateQuery = ""
@@ -493,6 +500,10 @@ Err_Handler:
         MessageBox.Show(Err.Description)
         Call StoreError("<GenerateQuery/FrmSQL> " & Err.Description)
 
+    End Function
+
+    Private Function QuoteName(ByVal strName As String) As String
+        QuoteName = "[" & Replace(strName, "]", "]]") & "]"
     End Function
 
     Private Sub txtQuery_Change()
