@@ -86,6 +86,7 @@ Partial Public Class FrmSend
         Panelgr.Visible = True
         Exit Sub
 errhandler:
+        trGroups.EndUpdate()
         MessageBox.Show(Err.Description)
         StoreError("<ToolStripButtonSendtoGroup_Click/frmsend> " & Err.Description)
         Exit Sub
