@@ -87,7 +87,7 @@ addrec:             Dim i As Integer
 
                         If ((CLng(ComboBoxMobperMess.Text) <> ListViewSendToMobiles.Items.Count) And (CountNbreMessages = 1)) Then
 
-                            For i = 0 To CInt(ComboBoxMobperMess.Text) - 1
+                            For i = 0 To Min(CInt(ComboBoxMobperMess.Text), ListViewMobilesBackUp.Items.Count) - 1
                                 strAddress = ListViewMobilesBackUp.Items(i).Text & "," & strAddress
                                 Num = Num + 1
 
