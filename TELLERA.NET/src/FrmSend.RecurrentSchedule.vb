@@ -32,7 +32,7 @@ Partial Public Class FrmSend
                     strto1 = Nothing
                     CntMobinString = 0
                     While True
-                        ' This is the only normal exit. boolOutboxRecurrent is cleared on the way
+                        ' This is the normal exit. boolOutboxRecurrent is cleared on the way
                         ' out, so each call must set it again to write to the outbox.
                         If schedDate <= endDate Then
                             boolwhile = True
@@ -305,8 +305,8 @@ Partial Public Class FrmSend
                                 strto1 = ""
                                 CntMobinString = 0
                                 CountNbreMessages = 1
-                                ' Only these four values move schedDate, and the loop ends only
-                                ' once schedDate passes endDate.
+                                ' Only these four values move schedDate, and the loop ends
+                                ' once schedDate passes endDate; any other value ends it here.
                                 If ComboBoxRecuSend.Text = "Hourly" Then
                                     schedDate = schedDate.AddHours(1)
                                     strSchedDate = schedDate.ToString("yyyy-MM-dd HH:mm")
@@ -321,6 +321,9 @@ Partial Public Class FrmSend
                                     ' 28 or 29 February, and later occurrences stay on that day.
                                     schedDate = schedDate.AddMonths(1)
                                     strSchedDate = schedDate.ToString("yyyy-MM-dd HH:mm")
+                                Else
+                                    boolOutboxRecurrent = False
+                                    Exit Sub
                                 End If
                             End If
                         End If
@@ -431,10 +434,10 @@ error1:
     End Sub
 
     ''' <summary>
-    ''' Same rule as the multi hour check, but keyed on DTPicker's date.
+    ''' Same rule as the multi hour check, but keyed on DTPickerRecuStart's date.
     ''' </summary>
     Private Sub ComboBoxRecuHours_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxRecuHours.SelectedIndexChanged
-        If CDate(DTPicker.Value.Date) = CDate(Now.Date) Then
+        If CDate(DTPickerRecuStart.Value.Date) = CDate(Now.Date) Then
             If CInt(ComboBoxRecuHours.Text) < Hour(Now) Then
                 MsgBox("Hour value must be greater then NOW!", MsgBoxStyle.OkOnly)
                 ComboBoxRecuHours.Text = Now.Hour
@@ -443,7 +446,7 @@ error1:
     End Sub
 
     Private Sub ComboBoxRecuMinutes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxRecuMinutes.SelectedIndexChanged
-        If CDate(DTPicker.Value.Date) = CDate(Now.Date) And CInt(ComboBoxRecuHours.Text) >= Now.Hour Then
+        If CDate(DTPickerRecuStart.Value.Date) = CDate(Now.Date) And CInt(ComboBoxRecuHours.Text) >= Now.Hour Then
             If CInt(ComboBoxRecuMinutes.Text) < Minute(Now) And CInt(ComboBoxRecuHours.Text) = Hour(Now) Then
                 MsgBox("Minutes value must be greater then NOW!", MsgBoxStyle.OkOnly)
                 ComboBoxRecuMinutes.Items.Add(Now.Minute)
