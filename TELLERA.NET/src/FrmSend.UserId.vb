@@ -40,7 +40,7 @@ Partial Public Class FrmSend
             If strCheckCR = "0" Then
                 nc.UserName = strproxyUN
                 nc.Password = strproxyPSW
-                System.Net.WebRequest.DefaultWebProxy.Credentials = nc
+                proxy.Credentials = nc
             Else
                 wpdf.UseDefaultCredentials = True
                 lst.Proxy = wpdf
