@@ -119,16 +119,17 @@ err_ButtonCancelandExit_Click:
         auth.password = TextPassword.Text
 
 
-        If chkProxy.Checked Then
-            Dim proxy As New System.Net.WebProxy("http://" & txtproxyIP.Text & ":" & CInt(txtproxyPort.Text), True)
+        Dim proxyPort As Integer
+        If chkProxy.Checked AndAlso Integer.TryParse(txtproxyPort.Text, proxyPort) Then
+            Dim proxy As New System.Net.WebProxy("http://" & txtproxyIP.Text & ":" & proxyPort, True)
             service.Proxy = proxy
 
-            Dim myproxy As New System.Net.WebProxy(txtproxyIP.Text, CInt(txtproxyPort.Text))
+            Dim myproxy As New System.Net.WebProxy(txtproxyIP.Text, proxyPort)
             Dim cred As New System.Net.NetworkCredential
             If chkProxyCr.Checked = False Then
                 cred.UserName = txtproxyUN.Text
                 cred.Password = txtproxyPWD.Text
-                System.Net.WebRequest.DefaultWebProxy.Credentials = cred
+                proxy.Credentials = cred
             Else
                 myproxy.UseDefaultCredentials = True
                 service.Proxy = myproxy
@@ -142,9 +143,8 @@ err_ButtonCancelandExit_Click:
         levels.Columns.Add("LN")
         levels.Columns.Add("Mobile")
         levels.Columns.Add("SenderId")
-        Dim OptoutResponse As optOut = service.optOutNumbers()
-
         Try
+            Dim OptoutResponse As optOut = service.optOutNumbers()
             Dim levelId As Object
             Dim Xdocuser As XDocument = XDocument.Load(strQuickExclude)
             Dim Items = From xe In Xdocuser.Descendants().<Contact> Where xe.Parent.Name = "ExcludeList" And xe.Attribute("SenderID") <> "All"
