@@ -27,10 +27,11 @@ Partial Public Class FrmSettings
         Dim strResults As String = ""
         System.Net.ServicePointManager.Expect100Continue = False
         Dim proxyObject As WebProxy, proxy As WebProxy, Networkcredent As NetworkCredential
-        If chkProxy.Checked = True Then
-            proxyObject = New WebProxy("http://" + Trim(txtproxyIP.Text) + ":" + CStr(CInt(Trim(txtproxyPort.Text))), True)
+        Dim proxyPort As Integer
+        If chkProxy.Checked = True AndAlso Integer.TryParse(Trim(txtproxyPort.Text), proxyPort) Then
+            proxyObject = New WebProxy("http://" + Trim(txtproxyIP.Text) + ":" + CStr(proxyPort), True)
             MyWebService.Proxy = proxyObject
-            proxy = New WebProxy(Trim(txtproxyIP.Text), CInt(Trim(txtproxyPort.Text)))
+            proxy = New WebProxy(Trim(txtproxyIP.Text), proxyPort)
             Networkcredent = New NetworkCredential
             If chkProxyCr.Checked = True Then
                 proxy.UseDefaultCredentials = True
@@ -38,7 +39,7 @@ Partial Public Class FrmSettings
             Else
                 Networkcredent.UserName = Trim(txtproxyUN.Text)
                 Networkcredent.Password = Trim(txtproxyPWD.Text)
-                System.Net.WebRequest.DefaultWebProxy.Credentials = Networkcredent
+                proxyObject.Credentials = Networkcredent
             End If
         Else
             MyWebService.Proxy = WebProxy.GetDefaultProxy
@@ -84,9 +85,9 @@ Partial Public Class FrmSettings
                     If StrisMajorUpdate = 1 Then
                         If MsgBox(StrErrDescription + ".A major update is available.Kindly click 'OK' to proceed with the installation", MsgBoxStyle.YesNo, "Updating...") = MsgBoxResult.Yes Then
                             If IntPtr.Size = 8 Then
-                                StrDestination = "C:\Users\user\Downloads\" & "\" & "TELLERA.exe"
+                                StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                             ElseIf IntPtr.Size = 4 Then
-                                StrDestination = "C:\Users\user\Downloads\" & "\" & "TELLERA.exe"
+                                StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                             End If
                             WebBrowser1.Navigate(StrUpdateUrl)
                             If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -109,9 +110,9 @@ Partial Public Class FrmSettings
                             If MsgBox(StrErrDescription + ".A minor update is available!! Do you want to proceed with the installation of the newest version ?", MsgBoxStyle.YesNo, "Updating...") = MsgBoxResult.Yes Then
 
                                 If IntPtr.Size = 8 Then
-                                    StrDestination = "C:\Users\user\Downloads\" & "\" & "TELLERA.exe"
+                                    StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                 ElseIf IntPtr.Size = 4 Then
-                                    StrDestination = "C:\Users\user\Downloads\" & "\" & "TELLERA.exe"
+                                    StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                 End If
                                 WebBrowser1.Navigate(StrUpdateUrl)
                                 If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -133,9 +134,10 @@ Partial Public Class FrmSettings
 
             Catch ex As Exception
                 Me.Cursor = Cursors.Arrow
-                MsgBox("Unable to connect to the remote server:" + StrServerProduction)
+                MsgBox(ex.Message)
 
                 StoreError(Err.Description)
+                Return StrSenderID
             End Try
             If StrIsSequential = "0" Then
 
