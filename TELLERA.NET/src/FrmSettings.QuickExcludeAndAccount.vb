@@ -186,9 +186,9 @@ Err_Handler:
             ' CInt drops leading zeros from the rule's area code before the prefix test.
             ' Non-numeric rule text raises an error and goes to Err_handler.
             If strNewMobile.StartsWith(CStr(CInt(ListViewRules.Items(tx2).Text))) Then
-                ' The expected length counts the area code as it is written in the rule, leading
-                ' zeros included.
-                If Len(strNewMobile) = CInt(ListViewRules.Items(tx2).SubItems(1).Text) + Len(ListViewRules.Items(tx2).Text) Then
+                ' The expected length counts the area code without leading zeros, the same way
+                ' the number was stripped.
+                If Len(strNewMobile) = CInt(ListViewRules.Items(tx2).SubItems(1).Text) + Len(CStr(CInt(ListViewRules.Items(tx2).Text))) Then
                     strNewMobile = CInt(ListViewRules.Items(tx2).SubItems(2).Text) & strNewMobile
                 End If
             End If
