@@ -14,10 +14,11 @@ Partial Public Class FrmSettings
 #Region "TxtNbOfTemplte_"
 
     Private Sub TxtNbOfTemplte_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtNbOfTemplte.TextChanged
-        ' The empty-text guard keeps CInt from running on "", including the second TextChanged
+        ' The empty-text guard keeps the parse from running on "", including the second TextChanged
         ' raised when the box is cleared below.
         If TxtNbOfTemplte.Text <> "" Then
-            If CInt(TxtNbOfTemplte.Text) > 5000 Then
+            Dim value As Integer
+            If Integer.TryParse(TxtNbOfTemplte.Text, System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.CurrentCulture, value) AndAlso value > 5000 Then
                 MsgBox("Kindly fill a number less or equal than 5000")
                 TxtNbOfTemplte.Text = ""
             End If
@@ -57,12 +58,12 @@ Partial Public Class FrmSettings
         ElseIf chkProxy.Checked = False Then
             ' Disabling the proxy clears all four fields, so no address, port or credentials stay
             ' behind.
+            chkProxyCr.Checked = False
             txtproxyIP.Enabled = False
             txtproxyPort.Enabled = False
             txtproxyUN.Enabled = False
             txtproxyPWD.Enabled = False
             chkProxyCr.Enabled = False
-            chkProxyCr.Checked = False
             txtproxyIP.Text = ""
             txtproxyPort.Text = ""
             txtproxyUN.Text = ""
