@@ -13,9 +13,9 @@ Partial Public Class FrmTemplate
 
         If page1.Tab.Visible = True Then
             Dim str As String = TextBoxMessageName.Text
-            ' An empty name makes Substring throw, so control jumps to ErrorHandler instead of
-            ' reaching the fill-all-fields message below.
-            Dim ress As String = str.Substring(0, 1)
+            ' An empty name gives an empty first character, so control reaches the
+            ' fill-all-fields message below.
+            Dim ress As String = Mid(str, 1, 1)
 
 
             If IsNumeric(ress) Then
@@ -23,9 +23,9 @@ Partial Public Class FrmTemplate
                 TextBoxMessageName.Text = ""
 
             End If
-            If InStr(TextBoxMessageName.Text, " > ") > 0 Or InStr(TextBoxMessageName.Text, " * ") > 0 _
-              Or InStr(TextBoxMessageName.Text, " < ") > 0 Or InStr(TextBoxMessageName.Text, " ") > 0 _
-                  Or InStr(TextBoxMessageName.Text, ", ") > 0 Or InStr(TextBoxMessageName.Text, ".") > 0 _
+            If InStr(TextBoxMessageName.Text, ">") > 0 Or InStr(TextBoxMessageName.Text, "*") > 0 _
+              Or InStr(TextBoxMessageName.Text, "<") > 0 Or InStr(TextBoxMessageName.Text, " ") > 0 _
+                  Or InStr(TextBoxMessageName.Text, ",") > 0 Or InStr(TextBoxMessageName.Text, ".") > 0 _
                   Or InStr(TextBoxMessageName.Text, "'") > 0 Or InStr(TextBoxMessageName.Text, "!") > 0 _
                   Or InStr(TextBoxMessageName.Text, "?") > 0 Or InStr(TextBoxMessageName.Text, "(") > 0 _
                   Or InStr(TextBoxMessageName.Text, "[") > 0 Or InStr(TextBoxMessageName.Text, "]") > 0 _
@@ -192,7 +192,7 @@ ErrorHandler:
 
             For i As Integer = 0 To ListViewVariables.Items.Count - 1
 
-                If ListViewVariables.Items(i).ToString = Trim(TextBoxVarName.Text) Then
+                If Split(ListViewVariables.Items(i).Text, ";")(1) = "[" & Trim(TextBoxVarName.Text) & "]" Then
                     MsgBox("The variable name already exists in this message!")
                     TextBoxVarName.Text = ""
                     Exit Sub
@@ -273,11 +273,10 @@ ErrorHandler:
                         ListViewLinkVar.Items(j).Remove()
                     End If
                 Next
+                ' This runs once per removed variable, so the message is emptied only when
+                ' something was removed.
+                TextBoxMessage.Clear()
             End If
-
-            ' This runs once per listed variable, selected or not, so the message is emptied
-            ' whenever the list is not empty.
-            TextBoxMessage.Clear()
         Next
 
         Exit Sub
@@ -304,10 +303,10 @@ ErrorHandler:
             If ListViewChooseVar.Items(L).Selected = True Then
 
                 temp = Split(ListViewChooseVar.Items(L).Text, ";")
-                ' The comparison is case-insensitive. A placeholder already in the message ends
-                ' the loop, so each variable is placed at most once.
+                ' The comparison is case-insensitive. A placeholder already in the message is
+                ' skipped, so each variable is placed at most once.
                 If InStr(tmp, temp(1), CompareMethod.Text) > 0 Then
-                    Exit For
+                    Continue For
                 End If
                 ' The space check is skipped while the length label is empty or "0", that is,
                 ' before any text has been counted.
@@ -326,7 +325,7 @@ ErrorHandler:
                     End If
                 End If
 
-                TextBoxMessage.Text = tmp & temp(1)
+                TextBoxMessage.Text = TextBoxMessage.Text & temp(1)
 
             End If
         Next
@@ -365,7 +364,7 @@ ErrorHandler:
                 VariableName = Mid(TextBoxMessage.Text, 1, TextBoxMessage.SelectionStart)
                 ' SelectionStart > 0 ensures there is at least one character before the caret to
                 ' test.
-                If VariableName.ToString.Substring(Len(VariableName.ToString) - 1, 1) = "]" Then
+                If VariableName.ToString.Substring(Len(VariableName.ToString) - 1, 1) = "]" AndAlso InStrRev(VariableName.ToString, "[") > 0 Then
 
                     VariableName = VariableName.ToString.Substring((InStrRev(VariableName.ToString, "[") - 1), Len(VariableName.ToString) - InStrRev(VariableName.ToString, "[") + 1)
                     temp = Split(ListViewChooseVar.Items(i).Text, ";")
@@ -417,9 +416,9 @@ ErrorHandler:
                 End If
 
                 LabelLong.Visible = True
-                ' For example, 161 characters gives Ceiling(160 / 153) = 2 units, and 200
+                ' For example, 161 characters gives Ceiling(161 / 153) = 2 units, and 200
                 ' characters also gives 2.
-                LabelLong.Text = CInt(Math.Ceiling((lenght - 1) / 153)) & " Units"
+                LabelLong.Text = CInt(Math.Ceiling(lenght / 153)) & " Units"
                 smstypeTemplate = "Long"
                 CheckBoxFlash.Checked = False
                 CheckBoxFlash.Enabled = False
@@ -447,15 +446,15 @@ ErrorHandler:
 
 
                 LabelLong.Visible = True
-                LabelLong.Text = CInt(Math.Ceiling((lenght - 1) / 67)) & " Units"
+                LabelLong.Text = CInt(Math.Ceiling(lenght / 67)) & " Units"
                 smstypeTemplate = "LongArabic"
                 CheckBoxFlash.Checked = False
                 CheckBoxFlash.Enabled = False
 
             End If
         End If
-        ' Rewriting Text moves the caret to the start, so it is put back at the end.
-        TextBoxMessage.SelectionStart = TextBoxMessage.TextLength
+        ' Rewriting Text moves the caret to the start, so only then is it put back at the end.
+        If TextBoxMessage.SelectionStart = 0 Then TextBoxMessage.SelectionStart = TextBoxMessage.TextLength
         LenghtofMessageToSend = lenght
 
     End Sub
