@@ -8,6 +8,8 @@ Partial Public Class FrmText
         ListViewColumns.Items.Clear()
         ListViewVarcol.Items.Clear()
         pbText.Value = 0
+        ButtonImport.Enabled = False
+        ButtonOK.Enabled = False
         ' ListViewVarcol was just cleared, so k goes back to zero with it.
         k = 0
         On Error GoTo L0
@@ -24,6 +26,7 @@ Partial Public Class FrmText
         Dim wc As Integer
         Dim sItems As Object
         strline = sr.ReadLine()
+        sr.Close()
 
         ' Clearing the pairs above would otherwise lose the fields that were paired, so the full
         ' fixed field list is rebuilt in import mode.
@@ -59,6 +62,7 @@ Partial Public Class FrmText
         Next
         Exit Sub
 L0:
+        If sr IsNot Nothing Then sr.Close()
         MessageBox.Show(Err.Description)
         StoreError("<ButtonRefresh/frmtext> " & Err.Description)
     End Sub
@@ -227,6 +231,7 @@ L0:
                             If ListViewVariables.Items.Count = 0 Then
                                 ButtonOK.Enabled = True
                             End If
+                            Exit For
                         End If
                     Next
                 End If
@@ -252,8 +257,8 @@ L0:
                         ButtonOK.Enabled = False
                     End If
                     ListViewVarcol.Items(i).Remove()
-                    ' Import is turned off only when the last pair is removed.
-                    If ListViewVarcol.Items.Count = 0 Then
+                    ' Import is turned off when the Mobile Number pair or the last pair is removed.
+                    If ListViewVarcol.Items.Count = 0 Or ListViewVariables.Items(ListViewVariables.Items.Count - 1).Text = "Mobile Number" Then
                         ButtonImport.Enabled = False
                     End If
                     ' Keeps k equal to the row count of ListViewVarcol.
