@@ -344,17 +344,17 @@ ERR_ROUT:
                 Me.ListViewRulesText.Items(z).SubItems.Add(Me.TextBoxLength1.Text)
                 Me.ListViewRulesText.Items(z).SubItems.Add(Me.TextBoxInter1.Text)
                 z = z + 1
+                xmlselcopy.SetAttribute("AreaCode", Me.TextBoxstarting1.Text)
+                xmlselcopy.SetAttribute("Length", Me.TextBoxLength1.Text)
+                xmlselcopy.SetAttribute("InternationalCode", Me.TextBoxInter1.Text)
+                xmltextDoc.DocumentElement.AppendChild(xmlselcopy)
+                xmltextDoc.Save(strRulesTextFile)
+                xmltextDoc = Nothing
+                ' Boxes are cleared only after a successful save; a rejected entry keeps its text.
+                Me.TextBoxInter1.Text = ""
+                Me.TextBoxLength1.Text = ""
+                Me.TextBoxstarting1.Text = ""
             End If
-            xmlselcopy.SetAttribute("AreaCode", Me.TextBoxstarting1.Text)
-            xmlselcopy.SetAttribute("Length", Me.TextBoxLength1.Text)
-            xmlselcopy.SetAttribute("InternationalCode", Me.TextBoxInter1.Text)
-            xmltextDoc.DocumentElement.AppendChild(xmlselcopy)
-            xmltextDoc.Save(strRulesTextFile)
-            xmltextDoc = Nothing
-            ' Boxes are cleared only after a successful save; a rejected entry keeps its text.
-            Me.TextBoxInter1.Text = ""
-            Me.TextBoxLength1.Text = ""
-            Me.TextBoxstarting1.Text = ""
         End If
     End Sub
 
