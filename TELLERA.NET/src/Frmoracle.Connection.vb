@@ -153,7 +153,7 @@ err_handler:
     End Sub
 
     Private Sub txtusername_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtusername.TextChanged
-        If Len(txtquery.Text) > 0 Then
+        If Len(txtusername.Text) > 0 Then
             cmdtest.Enabled = True
         End If
     End Sub
@@ -324,6 +324,7 @@ err_handler:
 err_handler:
         MessageBox.Show(Err.Description)
         StoreError("< cmbDataBase_SelectedIndexChanged/Frmoracle> " & Err.Description)
+        If myConnection IsNot Nothing Then myConnection.Close()
 
     End Sub
 
@@ -343,7 +344,7 @@ err_handler:
                             If Me.ListViewVariables.Items(i).Text = "Mobile Number" Then
                                 ButtonImport.Enabled = True
                                 strMobileCol = ListViewColumns.Items(j).Text
-                                ButtonOK.Enabled = True
+                                ButtonOK.Enabled = (ListViewVariables.Items.Count = 1)
                             End If
 
                             'add Columns item to ListViewVarcol
@@ -361,6 +362,7 @@ err_handler:
                             If Me.ListViewVariables.Items.Count = 0 Then
                                 Me.ButtonOK.Enabled = True
                             End If
+                            Exit For
                         End If
                     Next
                 End If
@@ -531,6 +533,7 @@ err_handler:
 err_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdtest_Click/Frmoracle> " & Err.Description)
+        If myConnection IsNot Nothing Then myConnection.Close()
 
 
     End Sub
