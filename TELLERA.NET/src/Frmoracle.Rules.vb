@@ -134,17 +134,17 @@ error_handler:
                     lstvieworacle.Items(itemcnt).SubItems.Add(TextBoxLength1.Text)
                     lstvieworacle.Items(itemcnt).SubItems.Add(TextBoxInter1.Text)
                     itemcnt = itemcnt + 1
+                    node.SetAttribute("AreaCode", TextBoxstarting1.Text)
+                    node.SetAttribute("Length", TextBoxLength1.Text)
+                    node.SetAttribute("InternationalCode", TextBoxInter1.Text)
+                    doc.DocumentElement.AppendChild(node)
+                    doc.Save(strRulesoracle)
+                    doc = Nothing
+                    ' The fields are cleared only after the rule has been saved.
+                    TextBoxInter1.Text = ""
+                    TextBoxLength1.Text = ""
+                    TextBoxstarting1.Text = ""
                 End If
-                node.SetAttribute("AreaCode", TextBoxstarting1.Text)
-                node.SetAttribute("Length", TextBoxLength1.Text)
-                node.SetAttribute("InternationalCode", TextBoxInter1.Text)
-                doc.DocumentElement.AppendChild(node)
-                doc.Save(strRulesoracle)
-                doc = Nothing
-                ' The fields are cleared only after the rule has been saved.
-                TextBoxInter1.Text = ""
-                TextBoxLength1.Text = ""
-                TextBoxstarting1.Text = ""
             End If
         End If
     End Sub
