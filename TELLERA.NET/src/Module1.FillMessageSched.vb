@@ -65,7 +65,7 @@ Redo1:
             CountNbreMessages = CountNbreMessages + 1
         Else
             If FrmSend.CheckBoxSplitMessagePerMobiles.Checked And FrmSend.ComboBoxNbMobilesPerMessage.Text <> "" And CountNbreMessages = 1 Then
-                For i = 0 To CLng(FrmSend.ComboBoxNbMobilesPerMessage.Text) - 1
+                For i = 0 To Math.Min(CLng(FrmSend.ComboBoxNbMobilesPerMessage.Text), FrmSend.ListViewMobilesBackUp.Items.Count) - 1
 
                     strTo = FrmSend.ListViewMobilesBackUp.Items(i).Text & "," & strTo
                     CntMobinString = CntMobinString + 1
@@ -238,8 +238,8 @@ L:
         End If
         strSchedDate = FrmSend.DTPicker.Value.ToString("yyyy-MM-dd") + " " + FrmSend.ComboHours.Text + ":" + FrmSend.ComboMinutes.Text
 
-        ' FillOutboxWhenConnectionTimedOut compares everything after the first separator. That
-        ' makes the ID the only field left out of its duplicate check.
+        ' FillOutboxWhenConnectionTimedOut compares every field except the ID, the date and the
+        ' millisecond timestamp in its duplicate check.
         strAll = strId & globalSeparator & Today & globalSeparator & strTo & globalSeparator & strUnit & globalSeparator & strNot & globalSeparator & strSenderId & globalSeparator & smstype & globalSeparator & Message & globalSeparator & strSchedDate & globalSeparator & strunicodeMsg & globalSeparator & DateTime.Now.ToString("yyyyMMddHHmmssfff") & CountRounds & globalSeparator & FrmSend.TxtMsgStatus.Text & globalSeparator & "" & globalSeparator & strLabelIdADS & globalSeparator & CntMobinString & globalSeparator & "-"
         FrmSend.ListViewStrAll.Items.Add(strAll)
         ' The non-split path sets nbofmsg to 1 and CountNbreMessages to 2, so it produces exactly
@@ -286,14 +286,15 @@ L1:     MessageBox.Show(Err.Description)
             boolOutboxRecurrent = True
             FrmSend.Fill_Message_sched_Recurrent(strXMLMessageOutboxPath)
         End If
-        ' Rows whose fields after the ID match a backup row are not saved again under a new ID.
+        ' Rows whose fields, apart from the ID, date and timestamp, match a backup row are not
+        ' saved again under a new ID.
         If FrmSend.ListViewstrAllBackup.Items.Count > 0 Then
             For rows = 0 To FrmSend.ListViewStrAll.Items.Count - 1
                 arrSplit1 = Split(FrmSend.ListViewStrAll.Items(rows).Text, globalSeparator, 2)
                 boolStrAllExt = False
                 For i = 0 To FrmSend.ListViewstrAllBackup.Items.Count - 1
                     arrSplit2 = Split(FrmSend.ListViewstrAllBackup.Items(i).Text, globalSeparator, 2)
-                    If (arrSplit1(1).ToString = arrSplit2(1).ToString) Then
+                    If (OutboxCompareKey(FrmSend.ListViewStrAll.Items(rows).Text) = OutboxCompareKey(FrmSend.ListViewstrAllBackup.Items(i).Text)) Then
                         boolStrAllExt = True
                         Exit For
                     End If
@@ -315,6 +316,15 @@ L1:
         MessageBox.Show(Err.Description)
         StoreError("< FillOutboxWhenConnectionTimedOut>" & " " & Err.Description)
     End Sub
+    Private Function OutboxCompareKey(ByVal s As String) As String
+        Dim f() As String = Split(s, globalSeparator)
+        If f.Length > 10 Then
+            f(0) = ""
+            f(1) = ""
+            f(10) = ""
+        End If
+        Return Join(f, globalSeparator)
+    End Function
     ''' <summary>
     ''' A skeleton file is written only when str is not empty and the file does not exist yet. The
     ''' skeleton holds AllCounter with an empty Value, then Group1 to Group8, each with its own
