@@ -16,6 +16,8 @@ Partial Module Module1
         On Error GoTo ErrLabel
         Dim strLine As Object
         Dim I As Integer
+        Dim objOpenWriter As XmlWriter = Nothing
+        Dim strGroupName As String
 
         ' A contact needs at least 14 fields (0 to 13). Fewer make the index reads fail and end in
         ' the error handler.
@@ -115,6 +117,7 @@ Partial Module Module1
                     ObjSettings.Indent = True
                     ObjSettings.NewLineOnAttributes = True
                     Dim objwriter As XmlWriter = XmlWriter.Create(strPath, ObjSettings)
+                    objOpenWriter = objwriter
                     objwriter.WriteStartDocument()
                     objwriter.WriteStartElement("Phonebook")
                     objwriter.WriteStartElement("AllCounter")
@@ -193,12 +196,14 @@ Partial Module Module1
                     objwriter.WriteEndElement()
                     objwriter.WriteEndElement()
                     objwriter.WriteEndElement() 'group
-                    ' The contact's group stands in the first slot, so only Group2 to Group8 are
-                    ' added after it.
+                    ' The contact's group stands in the first slot, so Group2 to Group8 are added
+                    ' after it. Group1 takes the slot of the contact's group if that is one of them.
                     For I = 2 To 8
-                        objwriter.WriteStartElement("Group" & I)
+                        strGroupName = "Group" & I
+                        If CStr(strLine(12)) = strGroupName Then strGroupName = "Group1"
+                        objwriter.WriteStartElement(strGroupName)
 
-                        objwriter.WriteStartElement("Group" & I & "Counter")
+                        objwriter.WriteStartElement(strGroupName & "Counter")
                         objwriter.WriteEndElement()
                         objwriter.WriteEndElement()
                     Next
@@ -208,6 +213,7 @@ Partial Module Module1
                     objwriter.WriteEndDocument()
                     objwriter.Flush()
                     objwriter.Close()
+                    objOpenWriter = Nothing
                 End If
             Else
                 Dim XMLDoc As New XmlDocument
@@ -255,6 +261,10 @@ ErrLabel:
         ' stored.
         MessageBox.Show(Err.Description)
         StoreError("<WriteXMLPhoneBook> " & Err.Description)
+        If objOpenWriter IsNot Nothing Then
+            objOpenWriter.Close()
+            My.Computer.FileSystem.DeleteFile(strPath)
+        End If
     End Sub
     Public Sub CountPhoneBook(ByVal str As String, ByVal strpath As String)
         Dim strLine As Object
@@ -305,9 +315,8 @@ ErrLabel:
                 xmldoc.DocumentElement.Item("Groups").Item(CStr(strLine(12))).Item(CStr(strLine(12) & "Counter")).SetAttribute("Value", lngCounter)
             End If
 
-            ' FreeContactsCounter must already hold a numeric Value, because it is converted to
-            ' Long here.
-            lngMySearch = xmldoc.DocumentElement.Item("FreeContacts").Item("FreeContactsCounter").GetAttribute("Value")
+            ' A missing FreeContactsCounter Value counts as 0 when it is converted to Long here.
+            lngMySearch = Val(xmldoc.DocumentElement.Item("FreeContacts").Item("FreeContactsCounter").GetAttribute("Value"))
             ' Adds each group's stored counter, the first child of each group. Only the group
             ' touched above was recomputed. For example, 3 free contacts plus group totals of 7
             ' and 4 give an AllCounter of 14.
