@@ -39,7 +39,7 @@ Partial Module Module1
         Exit Sub
 hell:
         MessageBox.Show(Err.Description)
-        StoreError("<StoreError> " & Err.Description)
+        If Not strError.StartsWith("<StoreError> ") Then StoreError("<StoreError> " & Err.Description)
     End Sub
 
     ' Date   : 3006 used for sorting in the listview 
@@ -404,6 +404,8 @@ hell:
             boolIncludeInter = False
             Return CheckMobileRules
         Catch ex As Exception
+            boolMobilerules = False
+            boolIncludeInter = False
             StoreError("<CheckMobileRules/ModuleFunctions> " & ex.Message)
         End Try
     End Function
