@@ -257,6 +257,7 @@ Partial Public Class FrmMain
         Exit Sub
 
 ex:
+        Me.Cursor = Cursors.Arrow
         MessageBox.Show(Err.Description)
         StoreError("<UltraExplorerBar1_ItemClick/frmmain> " & Err.Description)
     End Sub
