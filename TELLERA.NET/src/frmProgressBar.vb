@@ -89,12 +89,14 @@ errhand:
                     End If
                     ' A switch happens only when the current domain is one of the first two
                     ' entries in the decrypted list.
-                    If strDomain = arrDomain(0) Then
-                        ListBoxProgressbar.Items.Add("Switching Server Retry # " & intInternetErrors.ToString)
-                        SwitchDomain()
-                    ElseIf strDomain = arrDomain(1) Then
-                        ListBoxProgressbar.Items.Add("Switching Server Retry # " & intInternetErrors.ToString)
-                        SwitchDomain()
+                    If arrDomain IsNot Nothing Then
+                        If strDomain = arrDomain(0) Then
+                            ListBoxProgressbar.Items.Add("Switching Server Retry # " & intInternetErrors.ToString)
+                            SwitchDomain()
+                        ElseIf strDomain = arrDomain(1) Then
+                            ListBoxProgressbar.Items.Add("Switching Server Retry # " & intInternetErrors.ToString)
+                            SwitchDomain()
+                        End If
                     End If
 
                 Else
@@ -103,7 +105,7 @@ errhand:
                     ' 7 is the No button: stop sending and keep the messages in the outbox.
                     If intPopup = 7 Then
                         ButtonStop_Click(sender, e)
-                        ListBoxProgressbar.Items.Add("TELLERA Could Not Connect To Valsano Severs " & Err.Description & " , Messages Will be Stored in Outbox")
+                        ListBoxProgressbar.Items.Add("TELLERA Could Not Connect To Valsano Severs, Messages Will be Stored in Outbox")
                         intInternetErrors = 0
                         ButtonClose.Enabled = True
                     Else
