@@ -172,6 +172,7 @@ err_err:
                 FrmSend.labidcamp.Text = ""
                 FrmSend.txtoutboxid.Text = ""
                 FrmSend.TxtMsgStatus.Text = ""
+                FrmSend.ListViewSendToMobiles.Items.Clear()
 
                 ' intIDdeleteRecordFromOutbox is an Integer, so the first column must be numeric.
                 ' This handler has no error trap.
