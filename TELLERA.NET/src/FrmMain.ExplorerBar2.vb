@@ -117,12 +117,11 @@ Dim counter As Integer
 
                                                 ' When the first Message lacks any of the three,
                                                 ' this loop walks every child of Messages and adds
-                                                ' each missing attribute with an empty value. It
-                                                ' still tests for presence on the first Message. On
-                                                ' the next pass of the outer loop, the following
-                                                ' Message has all three and the loop exits.
+                                                ' each missing attribute with an empty value. On the
+                                                ' next pass of the outer loop, the following Message
+                                                ' has all three and the loop exits.
                                                 For Each xmlNode In node.ParentNode
-                                                    If Not node.HasAttribute("CampaignID") Then
+                                                    If xmlNode.Attributes("CampaignID") Is Nothing Then
                                                         Dim newatt_CampaignID As XmlAttribute = xmlDoc_Out.CreateAttribute("CampaignID")
                                                         ' Each new attribute is inserted directly after ID.
                                                         ' Added in this order, they end up as ID,
@@ -133,12 +132,12 @@ Dim counter As Integer
                                                         xmlNode.Attributes.InsertAfter(newatt_CampaignID, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("CampaignID").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileCount") Then
+                                                    If xmlNode.Attributes("MobileCount") Is Nothing Then
                                                         Dim newatt_MobileCount As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileCount")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileCount, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileCount").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileDelivery") Then
+                                                    If xmlNode.Attributes("MobileDelivery") Is Nothing Then
                                                         Dim newatt_MobileDelivery As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileDelivery")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileDelivery, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileDelivery").Value = ""
@@ -245,17 +244,17 @@ Dim counter As Integer
                                                 Dim xmlNode As XmlNode
 
                                                 For Each xmlNode In node.ParentNode
-                                                    If Not node.HasAttribute("CampaignID") Then
+                                                    If xmlNode.Attributes("CampaignID") Is Nothing Then
                                                         Dim newatt_CampaignID As XmlAttribute = xmlDoc_Out.CreateAttribute("CampaignID")
                                                         xmlNode.Attributes.InsertAfter(newatt_CampaignID, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("CampaignID").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileCount") Then
+                                                    If xmlNode.Attributes("MobileCount") Is Nothing Then
                                                         Dim newatt_MobileCount As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileCount")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileCount, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileCount").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileDelivery") Then
+                                                    If xmlNode.Attributes("MobileDelivery") Is Nothing Then
                                                         Dim newatt_MobileDelivery As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileDelivery")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileDelivery, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileDelivery").Value = ""
@@ -355,17 +354,17 @@ Dim counter As Integer
                                                 Dim xmlNode As XmlNode
 
                                                 For Each xmlNode In node.ParentNode
-                                                    If Not node.HasAttribute("CampaignID") Then
+                                                    If xmlNode.Attributes("CampaignID") Is Nothing Then
                                                         Dim newatt_CampaignID As XmlAttribute = xmlDoc_Out.CreateAttribute("CampaignID")
                                                         xmlNode.Attributes.InsertAfter(newatt_CampaignID, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("CampaignID").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileCount") Then
+                                                    If xmlNode.Attributes("MobileCount") Is Nothing Then
                                                         Dim newatt_MobileCount As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileCount")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileCount, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileCount").Value = ""
                                                     End If
-                                                    If Not node.HasAttribute("MobileDelivery") Then
+                                                    If xmlNode.Attributes("MobileDelivery") Is Nothing Then
                                                         Dim newatt_MobileDelivery As XmlAttribute = xmlDoc_Out.CreateAttribute("MobileDelivery")
                                                         xmlNode.Attributes.InsertAfter(newatt_MobileDelivery, xmlNode.Attributes("ID"))
                                                         xmlNode.Attributes("MobileDelivery").Value = ""
@@ -538,6 +537,7 @@ Dim counter As Integer
             ' then logged with the handler name.
             MessageBox.Show(Err.Description)
             StoreError("<UltraExplorerBar1_ItemClick/frmmain> " & Err.Description)
+            Me.Cursor = Cursors.Arrow
         End Try
     End Sub
 
