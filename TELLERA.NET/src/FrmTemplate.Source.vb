@@ -6,10 +6,11 @@ Partial Public Class FrmTemplate
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' CheckedChanged fires both when a button is checked and when it is cleared. Either change
-    ''' opens the text-source setup form and hides the source panel.
+    ''' CheckedChanged fires both when a button is checked and when it is cleared. Only the change
+    ''' to checked opens the text-source setup form and hides the source panel.
     ''' </summary>
     Private Sub RadioButtonText_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonText.CheckedChanged, RadioButton8.CheckedChanged, RadioButton16.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With FrmText
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(647, 452)
@@ -20,7 +21,7 @@ Partial Public Class FrmTemplate
 
     Private Sub ListViewLinkVar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListViewLinkVar.Click, ListView8.Click, ListView3.Click
         ' Each cleared button that was checked raises its CheckedChanged handler. That handler
-        ' shows the setup form for that source.
+        ' returns at once when its button is cleared.
         PanelDB.Visible = True
         RadioButtonExcel.Checked = False
         RadioButtonAccess.Checked = False
@@ -33,16 +34,17 @@ Partial Public Class FrmTemplate
 
     Private Sub TextBoxMaxLenght_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxMaxLenght.TextChanged, TextBox5.TextChanged, TextBox1.TextChanged
 
-        ' MaxLength 3 limits typing to three digits. The segment cap on the next lines can still
+        ' MaxLength 3 limits typing to three characters. The segment cap on the next lines can still
         ' lower the value.
         TextBoxMaxLenght.MaxLength = 3
-        If TextBoxMaxLenght.Text = "" Then Exit Sub
+        If TextBoxMaxLenght.Text = "" OrElse Not IsNumeric(TextBoxMaxLenght.Text) Then Exit Sub
         ' The cap is IntMaxNoOfSeq segments of 153 characters each. If IntMaxNoOfSeq is 3, any
         ' entry above 459 is reset to 459.
         If CInt(TextBoxMaxLenght.Text) > (IntMaxNoOfSeq * 153) Then TextBoxMaxLenght.Text = IntMaxNoOfSeq * 153
     End Sub
 
     Private Sub RadioButtonSQL_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonSQL.CheckedChanged, RadioButton13.CheckedChanged, RadioButton5.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With FrmSQL
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(690, 695)
@@ -51,6 +53,7 @@ Partial Public Class FrmTemplate
         PanelDB.Visible = False
     End Sub
     Private Sub RadioButtonOracle_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonOracle.CheckedChanged, RadioButton12.CheckedChanged, RadioButton4.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With Frmoracle
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(656, 525)
@@ -59,6 +62,7 @@ Partial Public Class FrmTemplate
         PanelDB.Visible = False
     End Sub
     Private Sub RadioButtonODBC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonODBC.CheckedChanged, RadioButton11.CheckedChanged, RadioButton3.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With FrmODBC
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(705, 630)
@@ -67,6 +71,7 @@ Partial Public Class FrmTemplate
         PanelDB.Visible = False
     End Sub
     Private Sub RadioButtonExcel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonExcel.CheckedChanged, RadioButton15.CheckedChanged, RadioButton7.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With Frmexcel
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(658, 500)
@@ -75,6 +80,7 @@ Partial Public Class FrmTemplate
         PanelDB.Visible = False
     End Sub
     Private Sub RadioButtonAccess_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonAccess.CheckedChanged, RadioButton14.CheckedChanged, RadioButton6.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
         With FrmAccess
             .GroupBox1.Visible = False
             .Size = New System.Drawing.Size(688, 590)
@@ -96,7 +102,7 @@ Partial Public Class FrmTemplate
             If booleditTemplate = True Then
                 Dim xmlElem As XmlElement
                 For Each xmlElem In xmlDocTemplate.DocumentElement
-                    If xmlElem.LocalName = Trim(TextBoxMessageName.Text) Then
+                    If xmlElem.LocalName = Replace(Trim(TextBoxMessageName.Text), " ", "_") Then
                         xmlElem.ParentNode.RemoveChild(xmlElem)
                     End If
                 Next
@@ -105,7 +111,7 @@ Partial Public Class FrmTemplate
             If booleditTemplateschedule = True Then
                 Dim xmlElem As XmlElement
                 For Each xmlElem In xmlDocTemplate.DocumentElement
-                    If xmlElem.LocalName = Trim(TextBoxMessageName.Text) Then
+                    If xmlElem.LocalName = Replace(Trim(TextBoxMessageName.Text), " ", "_") Then
                         xmlElem.ParentNode.RemoveChild(xmlElem)
                     End If
                 Next
@@ -120,7 +126,7 @@ Partial Public Class FrmTemplate
                 smstype = "ArabicFlash"
             End If
 
-            If CheckBoxFlash.Checked = False And RadioButtonLatin.Checked = True And LenghtofMessageToSend < 160 Then
+            If CheckBoxFlash.Checked = False And RadioButtonLatin.Checked = True And LenghtofMessageToSend <= 160 Then
                 smstype = "Normal"
             End If
 
@@ -128,7 +134,7 @@ Partial Public Class FrmTemplate
                 smstype = "Long"
             End If
 
-            If CheckBoxFlash.Checked = False And RadioButtonArabic.Checked = True And LenghtofMessageToSend < 70 Then
+            If CheckBoxFlash.Checked = False And RadioButtonArabic.Checked = True And LenghtofMessageToSend <= 70 Then
                 smstype = "Arabic"
             End If
             If CheckBoxFlash.Checked = False And RadioButtonArabic.Checked = True And LenghtofMessageToSend > 70 Then
@@ -240,8 +246,8 @@ L0:
 
         Dim xDoc As XmlDocument = New XmlDocument
         xDoc.XmlResolver = Nothing
-        xDoc.Load(strXMLAccountPath)
         If My.Computer.FileSystem.FileExists(strXMLAccountPath) Then
+            xDoc.Load(strXMLAccountPath)
             For Each xnod As XmlNode In xDoc.DocumentElement
                 If xnod.LocalName = "SenderIDs" Then
                     If xnod.InnerText <> Nothing Then
@@ -295,6 +301,7 @@ L0:
     Private Sub ComboMin_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboMin.SelectedIndexChanged
         ' The minute check applies only for today at the current hour. An earlier minute is added
         ' to the list and selected as the current minute.
+        If ComboHour.Text = "" Then Exit Sub
         If DTPicker.Value.Date = Now.Date And CInt(ComboHour.Text) >= Now.Hour Then
             If CInt(ComboMin.Text) < Minute(Now) And CInt(ComboHour.Text) = Hour(Now) Then
                 MsgBox("Minutes value must be greater then NOW!")
