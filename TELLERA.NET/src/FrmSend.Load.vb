@@ -83,12 +83,12 @@ Partial Public Class FrmSend
                 Webserv.Proxy = myProxy
                 Dim myProxy1 As New WebProxy(strproxyIP, CInt(strproxyPort))
                 Dim Credentials As New NetworkCredential
-                ' With "0" the explicit user name and password go on the default web proxy.
+                ' With "0" the explicit user name and password go on the service's proxy.
                 ' Otherwise the service uses a proxy that sends the logged-on user's credentials.
                 If strCheckCR = "0" Then
                     Credentials.UserName = strproxyUN
                     Credentials.Password = strproxyPSW
-                    WebRequest.DefaultWebProxy.Credentials = Credentials
+                    myProxy.Credentials = Credentials
                 Else
                     myProxy1.UseDefaultCredentials = True
                     Webserv.Proxy = myProxy1
