@@ -35,13 +35,12 @@ Partial Public Class FrmPhonebook
                 Dim proxyWithPort As New System.Net.WebProxy(strproxyIP, CInt(strproxyPort))
                 Dim proxyCredentials As New System.Net.NetworkCredential
                 ' With "0", the service keeps the URL-built proxy and the explicit credentials go
-                ' on WebRequest.DefaultWebProxy, which is shared by the whole process. Otherwise
-                ' the service switches to the host/port proxy with the logged-on user's
-                ' credentials.
+                ' on it. Otherwise the service switches to the host/port proxy with the logged-on
+                ' user's credentials.
                 If strCheckCR = "0" Then
                     proxyCredentials.UserName = strproxyUN
                     proxyCredentials.Password = strproxyPSW
-                    System.Net.WebRequest.DefaultWebProxy.Credentials = proxyCredentials
+                    proxyWithUrl.Credentials = proxyCredentials
                 Else
                     proxyWithPort.UseDefaultCredentials = True
                     optOutService.Proxy = proxyWithPort
