@@ -124,7 +124,7 @@ Partial Public Class FrmMain
                     If strCheckCR = "0" Then
                         netCred.UserName = strproxyUN
                         netCred.Password = strproxyPSW
-                        System.Net.WebRequest.DefaultWebProxy.Credentials = netCred
+                        webProxy.Credentials = netCred
                     Else
                         proxyObject.UseDefaultCredentials = True
                         vb.Proxy = proxyObject
@@ -165,9 +165,9 @@ Partial Public Class FrmMain
                                 If MsgBox(StrErrDescription & ".A major update is available.Kindly click 'OK' to proceed with the installation", MsgBoxStyle.YesNo,
                                     "Updating...") = MsgBoxResult.Yes Then
                                     If IntPtr.Size = 8 Then
-                                        StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                        StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                     ElseIf IntPtr.Size = 4 Then
-                                        StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                        StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                     End If
                                     WebBrowser1.Navigate(StrUpdateUrl)
                                     If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -195,9 +195,9 @@ Partial Public Class FrmMain
                                         "Do you want to proceed with the installation of the newest version ?", MsgBoxStyle.YesNo,
                                         "Updating...") = MsgBoxResult.Yes Then
                                         If IntPtr.Size = 8 Then
-                                            StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                            StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                         ElseIf IntPtr.Size = 4 Then
-                                            StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                            StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                         End If
                                         WebBrowser1.Navigate(StrUpdateUrl)
                                         If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -296,9 +296,9 @@ Partial Public Class FrmMain
                                     If MsgBox(StrErrDescription & ".A major update is available.Kindly click 'OK' to proceed with the installation", MsgBoxStyle.YesNo,
                                         "Updating...") = MsgBoxResult.Yes Then
                                         If IntPtr.Size = 8 Then
-                                            StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                            StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                         ElseIf IntPtr.Size = 4 Then
-                                            StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                            StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                         End If
                                         WebBrowser1.Navigate(StrUpdateUrl)
                                         If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -326,9 +326,9 @@ Partial Public Class FrmMain
                                             "Do you want to proceed with the installation of the newest version ?", MsgBoxStyle.YesNo,
                                             "Updating...") = MsgBoxResult.Yes Then
                                             If IntPtr.Size = 8 Then
-                                                StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                                StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                             ElseIf IntPtr.Size = 4 Then
-                                                StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                                StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                             End If
                                             WebBrowser1.Navigate(StrUpdateUrl)
                                             If My.Computer.FileSystem.FileExists(StrDestination) Then
