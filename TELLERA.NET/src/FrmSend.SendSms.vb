@@ -47,7 +47,7 @@ Partial Public Class FrmSend
                 If strCheckCR = "0" Then
                     credential.UserName = strproxyUN 'setting up the credentials with NetworkCredentials Domain\\UserName
                     credential.Password = strproxyPSW 'setting up the credentials with NetworkCredentials Password
-                    WebRequest.DefaultWebProxy.Credentials = credential 'setting up the credentials to  the default proxy object.
+                    proxyObject.Credentials = credential 'setting up the credentials to the service's proxy object.
                 Else
                     proxy.UseDefaultCredentials = True
                     refElba.Proxy = proxy
@@ -90,9 +90,9 @@ Partial Public Class FrmSend
                         If StrMajorUpdate = 1 Then
                             If MsgBox(StrErrDesc & ".A major update is available.Kindly click 'OK' to proceed with the installation", MsgBoxStyle.YesNo, "Updating...") = MsgBoxResult.Yes Then
                                 If IntPtr.Size = 8 Then
-                                    StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                    StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                 ElseIf IntPtr.Size = 4 Then
-                                    StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                    StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                 End If
                                 WebBrowser1.Navigate(StrUrlupdate)
                                 If My.Computer.FileSystem.FileExists(StrDestination) Then
@@ -112,9 +112,9 @@ Partial Public Class FrmSend
                             If Not BoolCheckforMinorUpdate Then
                                 If MsgBox(StrErrDesc & ".A minor update is available!! Do you want to proceed with the installation of the newest version ?", MsgBoxStyle.YesNo, "Updating...") = MsgBoxResult.Yes Then
                                     If IntPtr.Size = 8 Then
-                                        StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                        StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                     ElseIf IntPtr.Size = 4 Then
-                                        StrDestination = "C:\Users\user\Downloads\" & "\TELLERA.exe"
+                                        StrDestination = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "TELLERA.exe")
                                     End If
                                     WebBrowser1.Navigate(StrUrlupdate)
                                     If My.Computer.FileSystem.FileExists(StrDestination) Then
