@@ -407,4 +407,71 @@ Public Class SettingsTests
         Assert.Equal({"10", "Text", data, ";", "Amount"}, {"Length", "Source", "Connection", "Command", "LinkField"}.Select(Function(a) CStr(promo.Element("Amount").Attribute(a))))
         Assert.Equal("Phone", promo.Element("Mobile").@LinkField)
     End Sub
+
+    <Fact>
+    Public Sub Options_CommaInTemplatesPerBatch()
+        Program.Value.ToString()
+        Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
+        ' The key filter lets a comma through; alone it is no number and is let be.
+        Run(Sub() M(Of TextBox)(s, "TxtNbOfTemplte").Text = ",")
+        Assert.Contains("Kindly fill a number less or equal than 5000", Run(Sub() M(Of TextBox)(s, "TxtNbOfTemplte").Text = "6,000"))
+        Run(AddressOf s.CancelExit)
+    End Sub
+
+    <Fact>
+    Public Sub Proxy_CheckedWithoutPort_SaveAndExitAsksForThePort()
+        EnsureSignedIn()
+        Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
+        Run(Sub()
+                M(Of TextBox)(s, "TextUserName").Text = "test"
+                M(Of TextBox)(s, "TextPassword").Text = "test123"
+                s.ComboBoxDefaultSenderID_Click(M(Of ComboBox)(s, "ComboBoxDefaultSenderID"), EventArgs.Empty)
+            End Sub)
+        Assert.Contains("Please Provide the PORT.", Run(Sub()
+                                                           M(Of ComboBox)(s, "ComboBoxDefaultSenderID").Text = "TESTSENDER"
+                                                           M(Of CheckBox)(s, "CheckSave").Checked = True
+                                                           M(Of CheckBox)(s, "chkProxy").Checked = True
+                                                           M(Of TextBox)(s, "txtproxyIP").Text = "127.0.0.1"
+                                                           Click(M(Of Button)(s, "ButtonSaveandExit"))
+                                                       End Sub))
+        Run(AddressOf s.CancelExit)
+    End Sub
+
+    <Fact>
+    Public Sub TemplateMessage_LatinOf307CharactersIsThreeUnits()
+        EnsureSignedIn()
+        Dim t As FrmTemplate = Open(Of FrmTemplate)(Function(f) M(Of ToolStripItem)(f, "CreateTemplateMessageToolStripMenuItem"))
+        Run(Sub()
+                SetGlobal("IntMaxNoOfSeq", 4)
+                M(Of TextBox)(t, "TextBoxMessage").Text = New String("a"c, 307)
+            End Sub)
+        Assert.Equal("3 Units", Ui(Function() M(Of Label)(t, "LabelLong").Text))
+        Run(AddressOf t.Close)
+    End Sub
+
+    <Fact>
+    Public Sub TemplateMessage_BackspaceAfterABracketWithNoOpeningOne()
+        EnsureSignedIn()
+        Dim t As FrmTemplate = Open(Of FrmTemplate)(Function(f) M(Of ToolStripItem)(f, "CreateTemplateMessageToolStripMenuItem"))
+        Run(Sub()
+                M(Of TextBox)(t, "TextBoxVarName").Text = "Amount"
+                M(Of TextBox)(t, "TextBoxMaxLenght").Text = "10"
+                Click(M(Of Button)(t, "ButtonAdd"))
+                Dim box As TextBox = M(Of TextBox)(t, "TextBoxMessage")
+                box.Text = "Total]"
+                box.SelectionStart = box.TextLength
+                GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {New KeyPressEventArgs(ControlChars.Back)})
+            End Sub)
+        Assert.Equal("Total]", Ui(Function() M(Of TextBox)(t, "TextBoxMessage").Text))
+        Run(AddressOf t.Close)
+    End Sub
+
+    <Fact>
+    Public Sub TemplateSchedule_MinuteBeforeHour()
+        EnsureSignedIn()
+        Dim t As FrmTemplate = Open(Of FrmTemplate)(Function(f) M(Of ToolStripItem)(f, "CreateTemplateMessageToolStripMenuItem"))
+        Run(Sub() M(Of ComboBox)(t, "ComboMin").SelectedIndex = 30)
+        Assert.Equal("", Ui(Function() M(Of ComboBox)(t, "ComboHour").Text))
+        Run(AddressOf t.Close)
+    End Sub
 End Class
