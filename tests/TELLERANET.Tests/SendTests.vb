@@ -450,4 +450,44 @@ Public Class SendTests
              End Function)
         Assert.Equal(2, before - CLng(vb.testAccount("test")))
     End Sub
+
+    ' Fewer numbers than the chosen count per message (10): one message with them all.
+    <Fact>
+    Public Sub SingleSchedule_SplitTenPerMessageWithTwoNumbers_SendsOneMessage()
+        Dim s As FrmSend = OpenSend()
+        Dim before As Integer = Messages("SmsHistory.xml").Count
+        OnUi(Function()
+                 TypeNumbers(s, "70121212,70131313")
+                 s.TextBoxMsg.Text = "Few"
+                 s.CheckBoxSplitMessagePerMobiles.Checked = True : s.ComboBoxNbMobilesPerMessage.Text = "10"
+                 s.OptionSendLater.Checked = True
+                 s.DTPicker.Value = Today.AddDays(1) : s.ComboHours.Text = "10" : s.ComboMinutes.Text = "30"
+                 s.ToolStripButtonSend.PerformClick()
+                 Return 0
+             End Function)
+        Assert.Equal({"96170131313,96170121212"}, Messages("SmsHistory.xml").Skip(before).Select(Function(m) m.@Mobile))
+    End Sub
+
+    <Fact>
+    Public Sub Personalize_OtherGenderWithTitle_GetsTheTitleAndName()
+        Dim s As FrmSend = OpenSend()
+        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""1""/><FreeContacts><Contact FN=""Cy"" LN=""Ng"" Mobile=""71666777"" Gender=""unknown"" Title=""Dr""/></FreeContacts><Groups/></Phonebook>")
+        Dim before As Integer = Messages("SmsOutbox.xml").Count
+        OnUi(Function()
+                 s.ToolStripButtonSendtoGroup.PerformClick()
+                 s.chkGroups.Checked = True
+                 s.ButtonOK.PerformClick()
+                 s.TextBoxMsg.Text = "welcome"
+                 s.ToolStripButtonPersonalize.PerformClick()
+                 s.Txtprefixe.Text = "3" : s.Txtfstname.Text = "10" : s.Txtlstname.Text = "10"
+                 s.btnok.PerformClick()
+                 Dim p As FrmPersonalize = Global.TELLERA.NET.My.MyProject.Forms.FrmPersonalize
+                 p.texttitlemale.Text = "Dear" : p.texttitlefemale.Text = "Hello"
+                 Click(p.Chkprefix) : Click(p.Chekfirstname)
+                 p.cmdok.PerformClick()
+                 p.Buttonsave.PerformClick()
+                 Return 0
+             End Function)
+        Assert.Equal({"Dear Dr Cy welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
+    End Sub
 End Class
