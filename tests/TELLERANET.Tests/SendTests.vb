@@ -490,4 +490,34 @@ Public Class SendTests
              End Function)
         Assert.Equal({"Dear Dr Cy welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
     End Sub
+
+    <Fact>
+    Public Sub GreekMessage_AccentedLatinCurrencyAndTatweelKeepTheirCodes()
+        Dim s As FrmSend = OpenSend()
+        Dim text As String = "Γεια σου café £5 ـ"
+        Dim row As String() = OnUi(Function()
+                                       TypeNumbers(s, "70123456")
+                                       s.TextBoxMsg.Text = text
+                                       Fill_Message(strXMLMessagePath)
+                                       Return Split(s.ListViewStrAll.Items(0).Text, globalSeparator)
+                                   End Function)
+        Assert.Equal("Arabic", row(6))
+        Assert.Equal(New ClassEvents().GetUnicode(text), row(9))
+    End Sub
+
+    <Fact>
+    Public Sub NewContact_SavedTwiceIsKeptOnce()
+        Start()
+        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""0""/><FreeContacts/><Groups/></Phonebook>")
+        OnUi(Function()
+                 For Each time As Integer In {1, 2}
+                     main.NewContactToolStripMenuItem.PerformClick()
+                     Dim c As FrmCreateContact = Global.TELLERA.NET.My.MyProject.Forms.FrmCreateContact
+                     c.TextBoxFN.Text = "Ann" : c.TextBoxMobile.Text = "70454545"
+                     c.ButtonSave.PerformClick()
+                 Next
+                 Return 0
+             End Function)
+        Assert.Single(XDocument.Load(Path.Combine(Files, "PhoneBook.xml")).Descendants("Contact"))
+    End Sub
 End Class
