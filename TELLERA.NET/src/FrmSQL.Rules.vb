@@ -149,18 +149,18 @@ ButtonOKERR:
             End While
 
             ' A value made only of zeros, such as "000", is empty after stripping. In that case no
-            ' row is listed, but the node below is still saved.
+            ' row is listed and no node is saved.
             If Not TextBoxstarting1.Text = "" And Not TextBoxLength1.Text = "" And Not TextBoxInter1.Text = "" Then
                 Me.lstviewsql.Items.Add(TextBoxstarting1.Text)
                 lstviewsql.Items(i).SubItems.Add(TextBoxLength1.Text)
                 lstviewsql.Items(i).SubItems.Add(TextBoxInter1.Text)
                 i = i + 1
+                mynode.SetAttribute("AreaCode", TextBoxstarting1.Text)
+                mynode.SetAttribute("Length", TextBoxLength1.Text)
+                mynode.SetAttribute("InternationalCode", TextBoxInter1.Text)
+                xmlDoc.DocumentElement.AppendChild(mynode)
+                xmlDoc.Save(strRulessql)
             End If
-            mynode.SetAttribute("AreaCode", TextBoxstarting1.Text)
-            mynode.SetAttribute("Length", TextBoxLength1.Text)
-            mynode.SetAttribute("InternationalCode", TextBoxInter1.Text)
-            xmlDoc.DocumentElement.AppendChild(mynode)
-            xmlDoc.Save(strRulessql)
             xmlDoc = Nothing
             TextBoxInter1.Text = ""
             TextBoxLength1.Text = ""
