@@ -914,12 +914,12 @@ err_Renamed:
                     ListViewOutlook.Items(cpt).SubItems.Add(TextBoxLength1.Text)
                     ListViewOutlook.Items(cpt).SubItems.Add(TextBoxInter1.Text)
                     cpt = cpt + 1
+                    newRule.SetAttribute("AreaCode", Me.TextBoxstarting1.Text)
+                    newRule.SetAttribute("Length", Me.TextBoxLength1.Text)
+                    newRule.SetAttribute("InternationalCode", Me.TextBoxInter1.Text)
+                    xmlDoc.DocumentElement.AppendChild(newRule)
+                    xmlDoc.Save(strRulesOutlook)
                 End If
-                newRule.SetAttribute("AreaCode", Me.TextBoxstarting1.Text)
-                newRule.SetAttribute("Length", Me.TextBoxLength1.Text)
-                newRule.SetAttribute("InternationalCode", Me.TextBoxInter1.Text)
-                xmlDoc.DocumentElement.AppendChild(newRule)
-                xmlDoc.Save(strRulesOutlook)
                 xmlDoc = Nothing
                 TextBoxInter1.Text = ""
                 TextBoxLength1.Text = ""
