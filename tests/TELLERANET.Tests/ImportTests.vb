@@ -227,4 +227,18 @@ Public Class ImportTests
         Assert.Equal("", rule("12345"))
         Assert.Equal("44123456789", rule("0044 1234 56789"))
     End Sub
+
+    <Fact>
+    Public Sub Imports_SaveNoRuleWhoseAreaCodeIsAllZeros()
+        NewFiles()
+        RunUi(Sub(shown)
+                  AddRule(Open("AccessDBToolStripMenuItem", "FrmAccess"), "ButtonAdd", "000", "6", "961")
+                  AddRule(Open("MSSQLToolStripMenuItem", "FrmSQL"), "btnaddrules", "000", "6", "961")
+                  AddRule(Open("OracleToolStripMenuItem", "Frmoracle"), "btnaddrules", "000", "6", "961")
+                  AddRule(Open("OutlookToolStripMenuItem", "FrmOutlook"), "ButtonAdd", "000", "6", "961")
+              End Sub)
+        For Each rules As String In {"RulesAccess.xml", "Rulessql.xml", "RulesOracle.xml", "RulesOutlook.xml"}
+            Assert.Empty(XDocument.Load(Path.Combine(Files, rules)).Root.Elements())
+        Next
+    End Sub
 End Class
