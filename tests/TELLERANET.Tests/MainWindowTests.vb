@@ -393,6 +393,41 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub DoubleClick_SecondMessage_ReplacesTheNumbersInTheOpenSendForm()
+        Save(outbox, {Msg(81, "96171000081"), Msg(82, "96171000082")})
+        fx.Run(Sub()
+                   Item(main.UltraExplorerBar2, "Outbox")
+                   For Each i As Integer In {0, 1}
+                       C(main, "ListViewMain").Items(1 - i).Selected = False
+                       C(main, "ListViewMain").Items(i).Selected = True
+                       Raise(C(main, "ListViewMain"), "OnDoubleClick", EventArgs.Empty)
+                   Next
+               End Sub)
+        fx.Run(Sub()
+                   Assert.Equal({"96171000082"}, Texts(C(D("FrmSend"), "ListViewSendToMobiles")))
+                   D("FrmSend").Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MixedOldHistoryFile_KeepsTheStoredCampaign()
+        For Each show As Action In {Sub() Item(main.UltraExplorerBar2, "Sent Messages"),
+                                    Sub()
+                                        C(main, "HistoryReportToolStripMenuItem").PerformClick()
+                                        C(D("FrmHistoryFiles"), "LstviewHistory").Items(0).Checked = True
+                                        C(D("FrmHistoryFiles"), "BtnDisplay").PerformClick()
+                                    End Sub}
+            ' Messages stored by two older versions: the first lacks MobileDelivery, the second CampaignID.
+            Dim first As XElement = Msg(91, "96171000091", campaign:="C91"), second As XElement = Msg(92, "96171000092")
+            first.Attribute("MobileDelivery").Remove()
+            second.Attribute("CampaignID").Remove()
+            Save(history, {first, second})
+            fx.Run(show)
+            Assert.Equal({"C91", ""}, XDocument.Load(history).Descendants("Message").Select(Function(m) CStr(m.Attribute("CampaignID"))))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ExplorerBar_UnitsSenderAndQuickList()
         File.WriteAllText(Path.Combine(fx.Files, "QuickExclude.xml"), "<List><QuickList><Contact FN=""Ann"" LN=""Lee"" Mobile=""96171000051"" /></QuickList><ExcludeList /></List>")
         Dim boxes = fx.Run(Sub()
