@@ -276,6 +276,9 @@ errCategory:
 
 
         Next
+        If Not e.HasMorePages Then CurrRow = 0
+        Headerfont.Dispose()
+        titleFont.Dispose()
     End Sub
 
 
