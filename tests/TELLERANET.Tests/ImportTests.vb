@@ -236,9 +236,34 @@ Public Class ImportTests
                   AddRule(Open("MSSQLToolStripMenuItem", "FrmSQL"), "btnaddrules", "000", "6", "961")
                   AddRule(Open("OracleToolStripMenuItem", "Frmoracle"), "btnaddrules", "000", "6", "961")
                   AddRule(Open("OutlookToolStripMenuItem", "FrmOutlook"), "ButtonAdd", "000", "6", "961")
+                  AddRule(Open("TextToolStripMenuItem", "FrmText"), "ButtonAddRule", "000", "6", "961")
+                  AddRule(Open("ODBCConnectionToolStripMenuItem", "FrmODBC"), "ButtonAdd", "000", "6", "961")
               End Sub)
-        For Each rules As String In {"RulesAccess.xml", "Rulessql.xml", "RulesOracle.xml", "RulesOutlook.xml"}
+        For Each rules As String In {"RulesAccess.xml", "Rulessql.xml", "RulesOracle.xml", "RulesOutlook.xml", "RulesTextfile.xml", "RulesODBC.xml"}
             Assert.Empty(XDocument.Load(Path.Combine(Files, rules)).Root.Elements())
         Next
+    End Sub
+
+    <Fact>
+    Public Sub TextFile_ImportTurnsOffWhenTheMobilePairIsGone()
+        NewFiles()
+        Dim csv As String = Path.Combine(Temp, "tellera-pairs.csv")
+        File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456"})
+        Dim enabled As New List(Of Boolean)
+        RunUi(Sub(shown)
+                  Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
+                  Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
+                  Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
+                  Click(form, "ButtonRefresh")
+                  Map(form, "First Name", "Name", "ButtonForward")
+                  Map(form, "Mobile Number", "Phone", "ButtonForward")
+                  Part(Of ListView)(form, "ListViewVarcol").Items(1).Selected = True
+                  Click(form, "ButtonBackward")
+                  enabled.Add(Part(Of Button)(form, "ButtonImport").Enabled)
+                  Map(form, "Mobile Number", "Phone", "ButtonForward")
+                  Click(form, "ButtonRefresh")
+                  enabled.Add(Part(Of Button)(form, "ButtonImport").Enabled)
+              End Sub)
+        Assert.Equal({False, False}, enabled)
     End Sub
 End Class
