@@ -445,4 +445,19 @@ Public Class PhonebookTests
         Assert.Equal({"Ann", "Eve", "Ann", "Ben"}, Where("Group1", "Friends"))
         Assert.Empty(bottom.Rows)
     End Sub
+
+    <Fact>
+    Public Sub ExcludeList_StoresTheNumberAfterTheRulesOnce()
+        WriteFiles(Contact("Hal", "070123456"))
+        Dim pb As Form = OpenPhonebook()
+        Dim grid As UltraGrid = Display(pb, False)
+        For Each time As Integer In {1, 2}
+            Ui(Sub()
+                   grid.Rows(2).Selected = True
+                   Part(pb, "ExcludeListToolStripMenuItem").PerformClick()
+               End Sub)
+        Next
+        Assert.Equal("This number is duplicated", Boxes.Last())
+        Assert.Equal({"96170123456"}, XDocument.Load(Path.Combine(Files, "QuickExclude.xml")).Root.Element("ExcludeList").Elements("Contact").Select(Function(c) c.@Mobile))
+    End Sub
 End Class
