@@ -330,16 +330,16 @@ err_sub:
                 ListViewODBC.Items(i).SubItems.Add(TextBoxLength1.Text)
                 ListViewODBC.Items(i).SubItems.Add(TextBoxInter1.Text)
                 i = i + 1
+                Xnode.SetAttribute("AreaCode", TextBoxstarting1.Text)
+                Xnode.SetAttribute("Length", TextBoxLength1.Text)
+                Xnode.SetAttribute("InternationalCode", TextBoxInter1.Text)
+                XmlDoc.DocumentElement.AppendChild(Xnode)
+                XmlDoc.Save(strRulesODBC)
+                XmlDoc = Nothing
+                TextBoxInter1.Text = ""
+                TextBoxLength1.Text = ""
+                TextBoxstarting1.Text = ""
             End If
-            Xnode.SetAttribute("AreaCode", TextBoxstarting1.Text)
-            Xnode.SetAttribute("Length", TextBoxLength1.Text)
-            Xnode.SetAttribute("InternationalCode", TextBoxInter1.Text)
-            XmlDoc.DocumentElement.AppendChild(Xnode)
-            XmlDoc.Save(strRulesODBC)
-            XmlDoc = Nothing
-            TextBoxInter1.Text = ""
-            TextBoxLength1.Text = ""
-            TextBoxstarting1.Text = ""
         End If
     End Sub
 
