@@ -191,7 +191,7 @@ Partial Public Class FrmTemplate
 
                 If ListViewLinkVar.Items(iCount).Text <> "Mobile" Then
                     ' Non-Mobile rows look like "length;<name>" with one wrapper character on each
-                    ' side of the name. For example, "20;{Amount}" gives Length "20" and the
+                    ' side of the name. For example, "20;[Amount]" gives Length "20" and the
                     ' element name "Amount".
                     strTemp = Split(ListViewLinkVar.Items(iCount).Text, ";")
                     strName = strTemp(1)
