@@ -261,7 +261,6 @@ L1:     MessageBox.Show(Err.Description)
     Public Sub FillOutboxWhenConnectionTimedOut()
 
         Dim rows, i As Integer
-        Dim arrSplit1, arrSplit2 As Object
         Dim boolStrAllExt As Boolean
 
 
@@ -290,10 +289,8 @@ L1:     MessageBox.Show(Err.Description)
         ' saved again under a new ID.
         If FrmSend.ListViewstrAllBackup.Items.Count > 0 Then
             For rows = 0 To FrmSend.ListViewStrAll.Items.Count - 1
-                arrSplit1 = Split(FrmSend.ListViewStrAll.Items(rows).Text, globalSeparator, 2)
                 boolStrAllExt = False
                 For i = 0 To FrmSend.ListViewstrAllBackup.Items.Count - 1
-                    arrSplit2 = Split(FrmSend.ListViewstrAllBackup.Items(i).Text, globalSeparator, 2)
                     If (OutboxCompareKey(FrmSend.ListViewStrAll.Items(rows).Text) = OutboxCompareKey(FrmSend.ListViewstrAllBackup.Items(i).Text)) Then
                         boolStrAllExt = True
                         Exit For
@@ -316,14 +313,14 @@ L1:
         MessageBox.Show(Err.Description)
         StoreError("< FillOutboxWhenConnectionTimedOut>" & " " & Err.Description)
     End Sub
-    Private Function OutboxCompareKey(ByVal s As String) As String
-        Dim f() As String = Split(s, globalSeparator)
-        If f.Length > 10 Then
-            f(0) = ""
-            f(1) = ""
-            f(10) = ""
+    Private Function OutboxCompareKey(ByVal strRecord As String) As String
+        Dim arrFields() As String = Split(strRecord, globalSeparator)
+        If arrFields.Length > 10 Then
+            arrFields(0) = ""
+            arrFields(1) = ""
+            arrFields(10) = ""
         End If
-        Return Join(f, globalSeparator)
+        Return Join(arrFields, globalSeparator)
     End Function
     ''' <summary>
     ''' A skeleton file is written only when str is not empty and the file does not exist yet. The
