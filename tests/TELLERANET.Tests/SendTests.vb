@@ -71,13 +71,18 @@ Public Class SendTests
         ' Message boxes are answered (OK / Yes) and kept, whatever thread shows them.
         Dim closer As New Thread(Sub()
                                      Do
-                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                             If f.GetType().Name.Contains("MessageBox") Then
-                                                 Dim t As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                                 SyncLock Boxes : Boxes.Add(CStr(t.GetValue(f))) : End SyncLock
-                                                 f.BeginInvoke(New MethodInvoker(Sub() CType(f.AcceptButton, Button).PerformClick()))
-                                             End If
-                                         Next
+                                         ' A box whose window is not made yet, or a form list that changes while it
+                                         ' is read, is left to the next pass instead of ending this thread.
+                                         Try
+                                             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                 If f.GetType().Name.Contains("MessageBox") Then
+                                                     Dim t As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                                     f.BeginInvoke(New MethodInvoker(Sub() CType(f.AcceptButton, Button).PerformClick()))
+                                                     SyncLock Boxes : Boxes.Add(CStr(t.GetValue(f))) : End SyncLock
+                                                 End If
+                                             Next
+                                         Catch ex As InvalidOperationException
+                                         End Try
                                          Thread.Sleep(150)
                                      Loop
                                  End Sub)
