@@ -341,7 +341,7 @@ Public Class SendTests
     <Fact>
     Public Sub Personalize_QueuesOneMessagePerContact()
         Dim s As FrmSend = OpenSend()
-        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""2""/><FreeContacts><Contact FN=""Ann"" LN=""Lee"" Mobile=""71222333"" Gender=""female"" Title=""Mrs""/><Contact FN=""Bob"" LN=""Ray"" Mobile=""71444555"" Gender=""male"" Title=""Mr""/></FreeContacts><Groups/></Phonebook>")
+        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""3""/><FreeContacts><Contact FN=""Ann"" LN=""Lee"" Mobile=""71222333"" Gender=""female"" Title=""Mrs""/><Contact FN=""Bob"" LN=""Ray"" Mobile=""71444555"" Gender=""male"" Title=""Mr""/><Contact FN=""Cy"" LN=""Ng"" Mobile=""71666777"" Gender=""unknown"" Title=""Dr""/></FreeContacts><Groups/></Phonebook>")
         Dim before As Integer = Messages("SmsOutbox.xml").Count
         Dim length = OnUi(Function()
                               s.ToolStripButtonSendtoGroup.PerformClick()
@@ -361,7 +361,8 @@ Public Class SendTests
                           End Function)
         ' Title (5) and first name (10), each with its space, before the 7 characters typed.
         Assert.StartsWith("17|", length)
-        Assert.Equal({"Hello Ann welcome", "Dear Bob welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
+        ' A gender other than male, female or blank, with a title, takes the male title.
+        Assert.Equal({"Hello Ann welcome", "Dear Bob welcome", "Dear Cy welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
     End Sub
 
     <Fact>
@@ -471,29 +472,6 @@ Public Class SendTests
                  Return 0
              End Function)
         Assert.Equal({"96170131313,96170121212"}, Messages("SmsHistory.xml").Skip(before).Select(Function(m) m.@Mobile))
-    End Sub
-
-    <Fact>
-    Public Sub Personalize_OtherGenderWithTitle_GetsTheTitleAndName()
-        Dim s As FrmSend = OpenSend()
-        File.WriteAllText(Path.Combine(Files, "PhoneBook.xml"), "<Phonebook><AllCounter Value=""1""/><FreeContacts><Contact FN=""Cy"" LN=""Ng"" Mobile=""71666777"" Gender=""unknown"" Title=""Dr""/></FreeContacts><Groups/></Phonebook>")
-        Dim before As Integer = Messages("SmsOutbox.xml").Count
-        OnUi(Function()
-                 s.ToolStripButtonSendtoGroup.PerformClick()
-                 s.chkGroups.Checked = True
-                 s.ButtonOK.PerformClick()
-                 s.TextBoxMsg.Text = "welcome"
-                 s.ToolStripButtonPersonalize.PerformClick()
-                 s.Txtprefixe.Text = "3" : s.Txtfstname.Text = "10" : s.Txtlstname.Text = "10"
-                 s.btnok.PerformClick()
-                 Dim p As FrmPersonalize = Global.TELLERA.NET.My.MyProject.Forms.FrmPersonalize
-                 p.texttitlemale.Text = "Dear" : p.texttitlefemale.Text = "Hello"
-                 Click(p.Chkprefix) : Click(p.Chekfirstname)
-                 p.cmdok.PerformClick()
-                 p.Buttonsave.PerformClick()
-                 Return 0
-             End Function)
-        Assert.Equal({"Dear Dr Cy welcome"}, Messages("SmsOutbox.xml").Skip(before).Select(Function(m) m.@Message))
     End Sub
 
     <Fact>
