@@ -1091,8 +1091,8 @@ namespace AlviMex
                 }
             }
             // This runs after the host's TaskListDragOver handler, so the Effect set here replaces
-            // any the host chose.
-            if (AllowReorder)
+            // any the host chose. With reordering off only a task item is refused.
+            if (AllowReorder || !e.Data.GetDataPresent(typeof(aiTaskItem)))
             {
                 e.Effect = DragDropEffects.All;
             }

@@ -123,6 +123,30 @@ namespace AlviMex.Tests
         }
 
         [Fact]
+        public void WithReorderOffAnOutsideObjectIsStillDroppedButATaskItemIsNot()
+        {
+            aiTaskList list = NewList("a", "b", "c");
+            list.AllowReorder = false;
+            aiTaskItem a = list.GetTaskItem(0), c = list.GetTaskItem(2);
+            Panel taskPanel = (Panel)a.Parent;
+            AITaskListDragEventArgs got = null;
+            list.TaskListDragDrop += (s, e, args) => got = args;
+            System.Drawing.Point p = taskPanel.PointToScreen(new System.Drawing.Point(1, a.Top - 1));
+            DragEventArgs outside = new DragEventArgs(new DataObject("a file"), 0, p.X, p.Y, DragDropEffects.All, DragDropEffects.None);
+            DragEventArgs item = new DragEventArgs(new DataObject(c), 0, p.X, p.Y, DragDropEffects.All, DragDropEffects.None);
+
+            Host.Raise(taskPanel, "OnDragOver", outside);
+            Host.Raise(taskPanel, "OnDragOver", item);
+            Assert.NotEqual(DragDropEffects.None, outside.Effect);
+            Assert.Equal(DragDropEffects.None, item.Effect);
+
+            Host.Raise(taskPanel, "OnDragDrop", outside);
+            Assert.Same(a, got.ClosestTaskItem);
+            Host.Raise(taskPanel, "OnDragDrop", item);
+            Assert.Equal("a,b,c", Order(list));
+        }
+
+        [Fact]
         public void DeleteAsksTaskListItemDeleteAndOnlyADoneDeleteIsReported()
         {
             aiTaskList list = NewList("a", "b", "c");
