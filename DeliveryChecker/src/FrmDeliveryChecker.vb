@@ -51,7 +51,7 @@ Public Class FrmDeliveryChecker
                 If DB.strUserCredentials = "false" Then
                     cred.UserName = DB.strProxyUN
                     cred.Password = DB.strProxyPSW
-                    WebRequest.DefaultWebProxy.Credentials = cred
+                    service.Proxy.Credentials = cred
                 Else
                     ' Supply your credentials, if required.
                     myProxy.UseDefaultCredentials = True

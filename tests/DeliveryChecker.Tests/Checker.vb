@@ -40,15 +40,16 @@ Public NotInheritable Class Checker
     End Property
 
     ''' <summary>A copy of the program whose setting points at this port; dbType is the Database
-    ''' element of Files\DBType.xml (Nothing keeps the shipped one).</summary>
-    Public Sub New(Optional dbType As String = Nothing, Optional accountPassword As String = Password)
+    ''' element of Files\DBType.xml (Nothing keeps the shipped one); gatewayHost is the host the setting
+    ''' names (a proxy is passed by for a loopback address, so a run through one names another).</summary>
+    Public Sub New(Optional dbType As String = Nothing, Optional accountPassword As String = Password, Optional gatewayHost As String = "127.0.0.1")
         Dim built As String = AppDomain.CurrentDomain.BaseDirectory
         Directory.CreateDirectory(Path.Combine(Folder, "Files"))
         For Each f As String In Directory.GetFiles(built, "*.dll").Concat({Path.Combine(built, "DeliveryChecker.exe")})
             File.Copy(f, Path.Combine(Folder, Path.GetFileName(f)))
         Next
         File.WriteAllText(Path.Combine(Folder, "DeliveryChecker.exe.config"),
-            File.ReadAllText(Path.Combine(built, "DeliveryChecker.exe.config")).Replace("http://127.0.0.1:8090/Soap/service/gateway", Url))
+            File.ReadAllText(Path.Combine(built, "DeliveryChecker.exe.config")).Replace("http://127.0.0.1:8090/Soap/service/gateway", Url.Replace("127.0.0.1", gatewayHost)))
         If dbType Is Nothing Then
             File.Copy(Path.Combine(built, "Files", "DBType.xml"), Path.Combine(Folder, "Files", "DBType.xml"))
         Else
@@ -163,5 +164,103 @@ Public NotInheritable Class Checker
             Directory.Delete(Folder, True)
         Catch ex As IOException
         End Try
+    End Sub
+End Class
+
+' An HTTP proxy on a free loopback port that asks for Basic credentials (407) and passes each request
+' that brings them on to the loopback address at the port the request names, whatever its host.
+Public NotInheritable Class AuthProxy
+    Implements IDisposable
+
+    Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
+    Private ReadOnly expected As String
+    ''' <summary>Requests that brought the credentials and were passed on.</summary>
+    Public Passed As Integer
+
+    Public Sub New(user As String, pwd As String)
+        expected = "Basic " & Convert.ToBase64String(System.Text.Encoding.ASCII.GetBytes(user & ":" & pwd))
+        listener.Start()
+        Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Public ReadOnly Property Port As Integer
+        Get
+            Return CType(listener.LocalEndpoint, IPEndPoint).Port
+        End Get
+    End Property
+
+    Private Sub Serve()
+        Try
+            Do
+                Dim client As TcpClient = listener.AcceptTcpClient()
+                ThreadPool.QueueUserWorkItem(Sub() Handle(client))
+            Loop
+        Catch ex As SocketException
+        Catch ex As ObjectDisposedException
+        End Try
+    End Sub
+
+    ' One request a connection, answered with Connection: close.
+    Private Sub Handle(client As TcpClient)
+        Using client
+            Dim s As NetworkStream = client.GetStream()
+            Dim head As New List(Of String)
+            Dim line As String = ReadLine(s)
+            Do While Not String.IsNullOrEmpty(line)
+                head.Add(line)
+                line = ReadLine(s)
+            Loop
+            If head.Count = 0 Then Return
+            Dim parts() As String = head(0).Split(" "c)
+            Dim target As New Uri(parts(1))
+            Dim passOn As New List(Of String) From {parts(0) & " " & target.PathAndQuery & " " & parts(2)}
+            Dim length As Integer = 0
+            Dim auth As String = Nothing
+            For Each h As String In head.Skip(1)
+                Dim name As String = h.Split(":"c)(0).Trim().ToLowerInvariant()
+                Dim value As String = h.Substring(h.IndexOf(":"c) + 1).Trim()
+                If name = "content-length" Then length = CInt(value)
+                If name = "proxy-authorization" Then auth = value
+                If name <> "host" AndAlso name <> "connection" AndAlso Not name.StartsWith("proxy-") Then passOn.Add(h)
+            Next
+            Dim body(length - 1) As Byte
+            Dim got As Integer = 0
+            Do While got < length
+                Dim n As Integer = s.Read(body, got, length - got)
+                If n = 0 Then Return
+                got += n
+            Loop
+            If auth <> expected Then
+                Dim refuse() As Byte = System.Text.Encoding.ASCII.GetBytes("HTTP/1.1 407 Proxy Authentication Required" & vbCrLf &
+                    "Proxy-Authenticate: Basic realm=""proxy""" & vbCrLf & "Content-Length: 0" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                s.Write(refuse, 0, refuse.Length)
+                Return
+            End If
+            Interlocked.Increment(Passed)
+            passOn.Add("Host: 127.0.0.1:" & target.Port)
+            passOn.Add("Connection: close")
+            Using g As New TcpClient("127.0.0.1", target.Port)
+                Dim gs As NetworkStream = g.GetStream()
+                Dim request() As Byte = System.Text.Encoding.ASCII.GetBytes(String.Join(vbCrLf, passOn) & vbCrLf & vbCrLf)
+                gs.Write(request, 0, request.Length)
+                gs.Write(body, 0, length)
+                gs.CopyTo(s)
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function ReadLine(s As NetworkStream) As String
+        Dim line As New System.Text.StringBuilder()
+        Do
+            Dim b As Integer = s.ReadByte()
+            If b < 0 Then Return line.ToString()
+            If b = 10 Then Return line.ToString().TrimEnd(ChrW(13))
+            line.Append(ChrW(b))
+        Loop
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        listener.Stop()
     End Sub
 End Class

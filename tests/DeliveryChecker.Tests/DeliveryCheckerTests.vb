@@ -21,6 +21,22 @@ Public Class DeliveryCheckerTests
         End Using
     End Sub
 
+    ' The gateway is reached through a proxy that asks for the user name and password of the
+    ' Proxy element (UsedefaultCredentials="0").
+    <Fact>
+    Public Sub XmlMode_ReportsAreCollectedThroughAProxyWithExplicitCredentials()
+        Using proxy As New AuthProxy("proxyuser", "proxypw"),
+              c As New Checker("<Database Source=""XML"" /><Proxy CheckProxy=""1"" UsedefaultCredentials=""0"" ProxyIP=""127.0.0.1"" ProxyPort=""" & proxy.Port & """ ProxyUN=""proxyuser"" ProxyPSW=""proxypw"" />", gatewayHost:="gateway.test")
+            c.StartGateway()
+            Assert.Equal("0", c.Send("9611111111"))
+            c.StartProgram()
+
+            Assert.True(Checker.WaitFor(Function() c.Records().Count = 1, 30), c.ErrorLog())
+            Assert.True(proxy.Passed > 0)
+            Assert.Equal("", c.ErrorLog())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub XmlMode_StoppedGatewayIsLoggedToTheFileAndTickingGoesOn()
         Using c As New Checker()
