@@ -164,6 +164,8 @@ Partial Public Class FrmText
                             Dim aNew1 As XElement = addnew
 
                             For Each line In list2
+                                ' Each number gets its own copy of the blank contact.
+                                aNew1 = New XElement(addnew)
                                 aNew1.SetAttributeValue("FN", "")
                                 aNew1.SetAttributeValue("LN", "")
                                 aNew1.SetAttributeValue("Mobile", line)

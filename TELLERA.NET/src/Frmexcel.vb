@@ -671,6 +671,8 @@ L0:
                         Newcontact.Add("")
                         Dim XNcontact = Newcontact
                         For Each itm In listofnumberToaddToThePhonebook1
+                            ' Each number gets its own copy of the blank contact.
+                            XNcontact = New XElement(Newcontact)
                             XNcontact.SetAttributeValue("FN", "")
                             XNcontact.SetAttributeValue("LN", "")
                             XNcontact.SetAttributeValue("Mobile", itm)
