@@ -672,18 +672,21 @@ err_Renamed:
                 instr2 = File.OpenText(strPhoneBookPathTemp)
                 ' Opened for appending, so strPhoneBookPathTemp1 must not exist beforehand.
                 outstr = New StreamWriter(strPhoneBookPathTemp1, True)
-                Dim boolcontinued As Boolean
+                Dim boolcontinued, boolingroup As Boolean
                 tcounter = ""
                 tcounter1 = ""
                 tcounter = instr.ReadLine
 
                 ' Splices the deduplicated subgroup into the saved phone book line by line. When a
-                ' line equals the subgroup's start tag, the matching block from the temp file
-                ' replaces everything up to the end tag. Matching uses the whole trimmed line, so
-                ' both tags must sit alone on their lines with no attributes, which is how
+                ' line between the group's own tags equals the subgroup's start tag, the matching
+                ' block from the temp file replaces everything up to the end tag; another group
+                ' may hold a subgroup of the same name. Matching uses the whole trimmed line, so
+                ' the tags must sit alone on their lines with no attributes, which is how
                 ' XDocument.Save indents a non-empty element.
                 Do Until tcounter Is Nothing
-                    If Trim(tcounter) = "<" & tblsplit(13).ToString & ">" Then
+                    If Trim(tcounter) = "<" & tblsplit(12).ToString & ">" Then boolingroup = True
+                    If Trim(tcounter) = "</" & tblsplit(12).ToString & ">" Then boolingroup = False
+                    If boolingroup And Trim(tcounter) = "<" & tblsplit(13).ToString & ">" Then
                         tcounter1 = instr2.ReadLine
                         Do Until tcounter1 Is Nothing
                             If Trim(tcounter1) = "<" & tblsplit(13).ToString & ">" Then

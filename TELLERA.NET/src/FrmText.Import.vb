@@ -439,19 +439,22 @@ Partial Public Class FrmText
                 test2 = Nothing
 
                 ' The subgroup is merged back line by line. The full saved file is copied, and at
-                ' the line that is exactly "<subgroup>" the deduplicated contacts from the temp
-                ' file are written in place of the old ones. Matching uses the trimmed tag text,
-                ' so the opening and closing subgroup tags must each sit alone on a line with no
-                ' attributes, as XDocument.Save writes them.
+                ' the line that is exactly "<subgroup>" between the target group's own tags the
+                ' deduplicated contacts from the temp file are written in place of the old ones;
+                ' another group may hold a subgroup of the same name. Matching uses the trimmed
+                ' tag text, so the opening and closing group and subgroup tags must each sit alone
+                ' on a line with no attributes, as XDocument.Save writes them.
                 Dim reader2 As StreamReader = File.OpenText(strPhoneBookPath)
                 Dim reader1 As StreamReader = File.OpenText(strPhoneBookPathTemp)
                 Dim writer As StreamWriter = New StreamWriter(strPhoneBookPathTemp1, True)
                 Dim strLine As String = ""
                 Dim strLine1 As String = ""
                 strLine = reader2.ReadLine()
-                Dim blnExit As Boolean
+                Dim blnExit, blnInGroup As Boolean
                 Do Until strLine Is Nothing
-                    If Trim(strLine) = "<" & strImportRule(13).ToString & ">" Then
+                    If Trim(strLine) = "<" & strImportRule(12).ToString & ">" Then blnInGroup = True
+                    If Trim(strLine) = "</" & strImportRule(12).ToString & ">" Then blnInGroup = False
+                    If blnInGroup = True And Trim(strLine) = "<" & strImportRule(13).ToString & ">" Then
                         strLine1 = reader1.ReadLine()
                         Do Until strLine1 Is Nothing
                             If Trim(strLine1) = "<" & strImportRule(13).ToString & ">" Then

@@ -1007,15 +1007,18 @@ ReleaseSource:
 
                 Dim recordTemp As String = ""
                 Dim record1 As String = ""
+                Dim ingroup As Boolean = False
                 recordTemp = objStreamReader.ReadLine()
                 ' The merge copies the phonebook line by line. At the first line equal to the
-                ' subgroup opening tag it writes the deduplicated block from the temp file
-                ' instead, skips the old contacts up to the closing tag and writes that tag.
-                ' Matching is by trimmed line text only, so the tag must stand alone on its line
-                ' without attributes. The first subgroup with that name anywhere in the file is
-                ' the one replaced, whichever group it belongs to.
+                ' subgroup opening tag between the group's own tags it writes the deduplicated
+                ' block from the temp file instead, skips the old contacts up to the closing tag
+                ' and writes that tag. Matching is by trimmed line text only, so the tags must
+                ' stand alone on their lines without attributes. Another group may hold a
+                ' subgroup of the same name; that one is left as it is.
                 While Not (recordTemp Is Nothing)
-                    If Trim(recordTemp) = "<" + collapsedecryption(13).ToString + ">" Then
+                    If Trim(recordTemp) = "<" + collapsedecryption(12).ToString + ">" Then ingroup = True
+                    If Trim(recordTemp) = "</" + collapsedecryption(12).ToString + ">" Then ingroup = False
+                    If ingroup And Trim(recordTemp) = "<" + collapsedecryption(13).ToString + ">" Then
                         record1 = objStreamReader1.ReadLine()
                         While Not (record1 Is Nothing)
                             If Trim(record1) = "<" + collapsedecryption(13).ToString + ">" Then

@@ -485,7 +485,7 @@ jumpup:
                 ' this starts.
                 Dim FILE_NAMEW As IO.StreamWriter = New IO.StreamWriter(strPhoneBookPathTemp1, True)
                 Dim INPUT, INPUT1 As String
-                Dim done1 As Boolean
+                Dim done1, ingroup1 As Boolean
                 INPUT = ""
                 INPUT1 = ""
                 INPUT = FILE_NAME.ReadLine
@@ -495,8 +495,11 @@ jumpup:
                     ' Line-based splice of the rebuilt subgroup into the saved phone book. The
                     ' subgroup's opening tag must sit alone on a line as exactly "<name>", with no
                     ' attributes. Its closing tag must sit alone on a line as "</name>".
-                    ' Everywhere else, a trimmed line must never equal that opening tag.
-                    If Trim(INPUT) = "<" & ob(13).ToString & ">" Then
+                    ' It is looked for only between the target group's own tags, which sit
+                    ' alone on their lines too: another group may hold a subgroup of the same name.
+                    If Trim(INPUT) = "<" & ob(12).ToString & ">" Then ingroup1 = True
+                    If Trim(INPUT) = "</" & ob(12).ToString & ">" Then ingroup1 = False
+                    If ingroup1 And Trim(INPUT) = "<" & ob(13).ToString & ">" Then
 
                         INPUT1 = FILE_NAME1.ReadLine
                         Do Until INPUT1 Is Nothing

@@ -104,6 +104,18 @@ Public Class ImportTests
         XDocument.Parse("<Rules><Rule AreaCode=""3"" Length=""6"" InternationalCode=""961""/></Rules>").Save(Path.Combine(Files, "Rules.xml"))
     End Sub
 
+    ''' <summary>
+    ''' As NewFiles, with a group Family before Friends whose own subgroup Work holds contact Kin
+    ''' (96170888888), or, given a kin without a number, Kin with no Mobile attribute.
+    ''' </summary>
+    Private Shared Sub NewFilesWithFamily(Optional kin As String = Nothing)
+        NewFiles()
+        If kin Is Nothing Then kin = Contact("Kin", "96170888888")
+        XDocument.Parse("<Phonebook><AllCounter/><FreeContacts><FreeContactsCounter/>" & Contact("Old", "96170999999") & "</FreeContacts><Groups><Family><FamilyCounter/><Work>" & kin &
+                        "</Work></Family><Friends><FriendsCounter/><Work/></Friends></Groups></Phonebook>").Save(Path.Combine(Files, "PhoneBook.xml"))
+        XDocument.Parse("<Groupsname><AllCounter Value=""""/><Groups><Family><FamilyCounter/><Work/></Family><Friends><FriendsCounter/><Work/></Friends></Groups></Groupsname>").Save(Path.Combine(Files, "groups.xml"))
+    End Sub
+
     Private Shared Function Mobiles(section As String) As List(Of String)
         Return XDocument.Load(Path.Combine(Files, "PhoneBook.xml")).Root.Element(section).Descendants("Contact").Select(Function(c) c.Attribute("FN").Value & ":" & c.Attribute("Mobile").Value).OrderBy(Function(s) s).ToList()
     End Function
@@ -135,7 +147,7 @@ Public Class ImportTests
 
     <Fact>
     Public Sub Odbc_ImportsATableIntoTheChosenSubgroup()
-        NewFiles()
+        NewFilesWithFamily()
         Using con As New OdbcConnection("DSN=TelleraMariaDB;Uid=tellera;Pwd=tellera")
             con.Open()
             For Each sql As String In {"DROP TABLE IF EXISTS ImportContacts", "CREATE TABLE ImportContacts (Name VARCHAR(40), Phone VARCHAR(20))"}
@@ -166,7 +178,7 @@ Public Class ImportTests
                               records = Part(Of Label)(Application.OpenForms.OfType(Of TELLERA.NET.FrmDiplayquery)().Single(), "LabelCountlvquery").Text
                               Map(form, "First Name", "Name", "ButtonForward2")
                               Map(form, "Mobile Number", "Phone", "ButtonForward2")
-                              Part(Of ComboBox)(form, "ComboBox1").SelectedItem = "Work"
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
                               AddRule(form, "ButtonAdd", "70", "6", "961")
                               Click(form, "ButtonImport")
                           End Sub)
@@ -174,7 +186,8 @@ Public Class ImportTests
         Assert.Contains("Please link variables list to columns list then press Import!", boxes)
         Assert.Equal("3  Record(s)", records)
         Assert.Contains("1 contacts have been imported successfully!" & vbCrLf & "2 duplicated contacts skipped!", boxes)
-        Assert.Equal({"Eve:96170111222"}, Mobiles("Groups"))
+        ' Family's own Work keeps Kin.
+        Assert.Equal({"Eve:96170111222", "Kin:96170888888"}, Mobiles("Groups"))
         Assert.Equal(1, Mobiles("FreeContacts").Count)
     End Sub
 
@@ -195,6 +208,23 @@ Public Class ImportTests
         Assert.Equal({"Ivy Moss", "Kim Bad"}, listed)
         Assert.Contains("1 contacts have been imported successfully!", boxes)
         Assert.Equal({"Ivy:96170222333", "Old:96170999999"}, Mobiles("FreeContacts"))
+    End Sub
+
+    <Fact>
+    Public Sub Outlook_ImportsIntoTheChosenSubgroupOnly()
+        NewFilesWithFamily()
+        Dim csv As String = Path.Combine(Temp, "tellera-outlook-work.csv")
+        File.WriteAllLines(csv, {"FullName,FirstName,LastName,MobileTelephoneNumber,Email1Address", "Ivy Moss,Ivy,Moss,+961 70 222 333,ivy@x.example"})
+        Environment.SetEnvironmentVariable("OUTLOOK_CONTACTS", csv)
+        Dim boxes = RunUi(Sub(shown)
+                              Dim form As Form = Open("OutlookToolStripMenuItem", "FrmOutlook")
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
+                              Click(form, "ButtonImport")
+                          End Sub)
+        Environment.SetEnvironmentVariable("OUTLOOK_CONTACTS", Nothing)
+        Assert.Contains("1 contacts have been imported successfully!", boxes)
+        ' Family's own Work keeps Kin.
+        Assert.Equal({"Ivy:96170222333", "Kin:96170888888"}, Mobiles("Groups"))
     End Sub
 
     <Fact>
