@@ -212,7 +212,8 @@ Partial Public Class FrmAccess
                             lstunik = lstdup
                         End If
                     Catch ex As Exception
-
+                        ' The error goes on to the handler below, so nothing is saved.
+                        Throw
                     End Try
                 End If
 

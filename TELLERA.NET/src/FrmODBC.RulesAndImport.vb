@@ -542,7 +542,8 @@ err_sub:
 
                         lstunik = lstdup
                     Catch ex As Exception
-
+                        ' The error goes on to the handler below, so nothing is saved.
+                        Throw
                     End Try
                 End If
 

@@ -202,7 +202,8 @@ Partial Public Class FrmText
                             list2 = list1
                         End If
                     Catch ex As Exception
-
+                        ' The error goes on to the handler below, so nothing is saved.
+                        Throw
                     End Try
 
                 End If

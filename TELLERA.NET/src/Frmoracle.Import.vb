@@ -207,7 +207,8 @@ Partial Public Class Frmoracle
                             lstunik = lstdup
                         End If
                     Catch ex As Exception
-
+                        ' The error goes on to the handler below, so nothing is saved.
+                        Throw
                     End Try
                 End If
 

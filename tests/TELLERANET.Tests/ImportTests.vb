@@ -146,6 +146,37 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub TextFile_RemovingDuplicates_AddsEachNewNumberToItsSubgroup_OrReportsTheError()
+        NewFilesWithFamily()
+        Dim csv As String = Path.Combine(Temp, "tellera-dedupe.csv")
+        File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456", "Bob,70654321", "Oldie,70999999"})
+        Dim imported As XElement = Nothing
+        Dim boxes = RunUi(Sub(shown)
+                              Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
+                              Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
+                              Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
+                              Click(form, "ButtonRefresh")
+                              Map(form, "First Name", "Name", "ButtonForward")
+                              Map(form, "Mobile Number", "Phone", "ButtonForward")
+                              Part(Of CheckBox)(form, "CheckBox1").Checked = True
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
+                              AddRule(form, "ButtonAddRule", "70", "6", "+961")
+                              Click(form, "ButtonImport")
+                              imported = XDocument.Load(Path.Combine(Files, "PhoneBook.xml")).Root.Element("Groups")
+                              ' A contact with no Mobile attribute fails the duplicate check of a
+                              ' free-contacts import.
+                              NewFilesWithFamily("<Contact FN=""Kin"" />")
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "None"
+                              Click(form, "ButtonImport")
+                          End Sub)
+        Dim work = Function(group As String) imported.Element(group).Element("Work").Elements("Contact").Select(Function(c) c.Attribute("FN").Value & ":" & c.Attribute("Mobile").Value).OrderBy(Function(m) m).ToList()
+        ' Only the numbers are imported; Oldie's is already there.
+        Assert.Equal({":96170123456", ":96170654321"}, work("Friends"))
+        Assert.Equal({"Kin:96170888888"}, work("Family"))
+        Assert.Equal({"2 contacts have been imported successfully!" & vbNewLine & "1 duplicated contacts skipped!"}, boxes.Where(Function(b) b.Contains("imported successfully")))
+    End Sub
+
+    <Fact>
     Public Sub Odbc_ImportsATableIntoTheChosenSubgroup()
         NewFilesWithFamily()
         Using con As New OdbcConnection("DSN=TelleraMariaDB;Uid=tellera;Pwd=tellera")
