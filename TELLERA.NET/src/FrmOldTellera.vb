@@ -76,14 +76,16 @@ error_handler:
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "PhoneBook.xml"
                 ' File.Delete does not throw when the file is absent. Deleting first is needed
                 ' because CopyFile without the overwrite flag throws if the destination exists.
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                ' The current file is deleted only when the old one is there to replace it, here
+                ' and in the handlers below.
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strPathOld2) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 ' Throws when the source file is missing, and error_handler then shows and logs
                 ' Err.Description.
                 My.Computer.FileSystem.CopyFile(strPathOld2, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "PhoneBook.xml")
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "groups.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "groups.xml")
@@ -113,7 +115,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "SmsOutbox.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "SmsOutbox.xml")
@@ -145,7 +147,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "SmsHistory.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "SmsHistory.xml")
@@ -193,7 +195,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "QuickExclude.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "QuickExclude.xml")
@@ -223,7 +225,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "Account.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "Account.xml")
@@ -254,7 +256,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "TemplateMessage.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "TemplateMessage.xml")
@@ -286,7 +288,7 @@ error_handler:
             strDest2 = TextBoxFullPath.Text & "\Files"
             If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest2))) Then
                 strDest5 = System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "Rules.xml"
-                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) Then
+                If (System.IO.Directory.Exists(System.IO.Path.GetDirectoryName(strDest5))) And System.IO.File.Exists(strOldFile) Then
                     System.IO.File.Delete(strDest5)
                 End If
                 My.Computer.FileSystem.CopyFile(strOldFile, System.Windows.Forms.Application.StartupPath & "\Files" & "\" & "Rules.xml")

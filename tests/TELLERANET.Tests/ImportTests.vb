@@ -274,6 +274,22 @@ Public Class ImportTests
         Assert.Contains("Data Imported Successfully!", boxes)
         Assert.Equal({"PhoneBook.xml"}, Directory.GetFiles(Files).Select(Function(f) Path.GetFileName(f)).Where(Function(n) n.ToLower() = "phonebook.xml"))
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
+        ' An old installation without PhoneBook.xml and SmsOutbox.xml leaves the current ones in place.
+        Dim bare As String = Path.Combine(Temp, "tellera-old-bare")
+        Directory.CreateDirectory(Path.Combine(bare, "Files"))
+        File.Copy(Path.Combine(Files, "groups.xml"), Path.Combine(bare, "Files", "groups.xml"), True)
+        File.WriteAllText(Path.Combine(Files, "SmsOutbox.xml"), "<SmsOutbox />")
+        boxes = RunUi(Sub(shown)
+                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
+                          Part(Of TextBox)(form, "TextBoxFullPath").Text = bare
+                          Part(Of CheckBox)(form, "chkPhonebook").Checked = True
+                          Part(Of CheckBox)(form, "chkOutbox").Checked = True
+                          Click(form, "butImportOldData")
+                      End Sub)
+        Assert.Contains(boxes, Function(b) b.Contains("PhoneBook.xml"))
+        Assert.Contains(boxes, Function(b) b.Contains("SmsOutbox.xml"))
+        Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
+        Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
     End Sub
 
     <Fact>
