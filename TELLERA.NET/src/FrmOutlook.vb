@@ -50,12 +50,12 @@ Public Class FrmOutlook
         Dim i As Integer
 
         ' Outlook collections are 1-based. Contacts with an empty full name are left out of the
-        ' picker.
+        ' picker, and so are items that are not contacts, such as distribution lists.
         For i = 1 To oitems.Count
             ' Get the ContactItem.
-            ocontact = oitems.Item(i)
+            ocontact = TryCast(oitems.Item(i), Outlook.ContactItem)
 
-            If ocontact.FullName <> "" Then
+            If ocontact IsNot Nothing AndAlso ocontact.FullName <> "" Then
                 ComboBox11.Items.Add(ocontact.FullName)
             End If
         Next i
@@ -276,7 +276,9 @@ err_Renamed:
                 End If
                 Dim strcopied As String
                 strcopied = strString
-                ocontact = oitems.Item(k)
+                ' A distribution list or other item that is not a contact is skipped.
+                ocontact = TryCast(oitems.Item(k), Outlook.ContactItem)
+                If ocontact Is Nothing Then Continue For
                 ' Only these four fields come from Outlook. The others keep their placeholder text
                 ' and are stored as "" below.
                 strcopied = Replace(strcopied, "First Name", ocontact.FirstName)
