@@ -1243,8 +1243,10 @@ SubGroupCopied:
         sourceexcel = "SElECT top 1 * FROM [" & sheetName & "]"
         Dim OleDbConnection1 As New OleDb.OleDbConnection(ConnectionString)
         ' Opening this connection first makes a bad path or provider fail before the adapter runs.
+        ' It is closed again at once so the workbook is not left open.
         Dim OleDbCommand1 As New OleDb.OleDbCommand(txtquery.Text, OleDbConnection1)
         OleDbConnection1.Open()
+        OleDbConnection1.Close()
         ' The adapter opens and closes its own connection for Fill.
         Dim oleDataAdapter1 As OleDbDataAdapter = New OleDbDataAdapter(txtquery.Text, ConnectionStringTemplate)
         Dim ds1 As DataSet = New DataSet()
