@@ -36,8 +36,8 @@ Partial Public Class FrmPhonebook
         Dim d() As String  'declare an array array that will store the totalcsv file
 
         ' Any runtime error from here jumps to err_, which reports it and leaves without
-        ' refreshing the grid. The phonebook file changes only at the Save calls and at the
-        ' Kill in the display-all rebuild, so the disk keeps the state of the last of these.
+        ' refreshing the grid. The phonebook file changes only at the Save calls, so the disk
+        ' keeps the state of the last of these.
         On Error GoTo err_
 
         If boolSMSlistDelete = True Then
@@ -77,18 +77,17 @@ Partial Public Class FrmPhonebook
                 If Me.CheckBoxDisplayAll.Checked Then
 
                     ' Above 400 selected rows, the file is rebuilt from the unselected rows
-                    ' instead of being searched once per selected row. Exactly 400 still takes
-                    ' the per-row path.
-                    If selected > 400 Then
+                    ' instead of being searched once per selected row, when the grid lists every
+                    ' contact of the file (a search lists fewer). Exactly 400 still takes the
+                    ' per-row path.
+                    If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Descendants("Contact").Count Then
 
-                        'write all groups to file phonebook with empty subgroups
-                        Kill(strPhoneBookPath) 'delete and rewrite
-                        ' This call must follow the Kill above and precede the Load on the
-                        ' next line, which needs the phonebook file to exist again. Contacts
-                        ' come back only from unselected grid rows, so any contact of the file
-                        ' that the grid does not list is not restored.
-                        WriteGroupsToPhoneBook()
+                        'all groups of the phonebook with empty subgroups, saved only once the
+                        'kept rows are back in them
                         xmlRootDoc.Load(strPhoneBookPath)
+                        For Each contact As XmlNode In xmlRootDoc.SelectNodes("//Contact").Cast(Of XmlNode).ToList
+                            contact.ParentNode.RemoveChild(contact)
+                        Next
 
                         myWriter = Nothing
                         ' This overwrites any Text.txt left from an earlier run.
@@ -137,10 +136,6 @@ Partial Public Class FrmPhonebook
                         i = CountWordInString(strRead, ",")
                         'Split everything just after the comma
                         varArray = Split(strRead, ",", i + 1)
-
-                        ' The new Contact elements are appended to this copy of the recreated
-                        ' file and saved once after the loop.
-                        xmlRootDoc.Load(strPhoneBookPath)
 
                         Dim phrase, buffer As String
                         phrase = ""
@@ -300,11 +295,9 @@ Partial Public Class FrmPhonebook
 
                                 ' Item(name) gives the first child element of that name, or
                                 ' Nothing. A group or subgroup with no element makes
-                                ' AppendChild fail and jump to err_. The old phonebook file
-                                ' has already been deleted by then, and Save below is never
-                                ' reached, so the file on disk stays as it was before this
-                                ' loop. Cell 13 was trimmed when written, so the subgroup name
-                                ' has no outer spaces.
+                                ' AppendChild fail and jump to err_. Save below is then never
+                                ' reached, so the file on disk keeps every contact. Cell 13 was
+                                ' trimmed when written, so the subgroup name has no outer spaces.
                                 xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                             End If
@@ -393,10 +386,10 @@ Partial Public Class FrmPhonebook
                     ' is off.
                     If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                        ' A large delete here empties FreeContacts, saves, and then writes
-                        ' back the unselected grid rows. Contacts of that section that the
-                        ' grid does not list are not restored.
-                        If selected > 400 Then
+                        ' A large delete here empties FreeContacts and writes back the
+                        ' unselected grid rows, when the grid lists every free contact. The
+                        ' file is saved once they are all back.
+                        If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("FreeContacts").Elements("Contact").Count Then
                             xmlRootDoc.Load(strPhoneBookPath)
 
                             Dim RemoveAllNodes As XmlNode
@@ -408,11 +401,6 @@ Partial Public Class FrmPhonebook
                                 RemoveAllNodes.RemoveAll()
                             End If
 
-                            'Save updated XML file
-                            xmlRootDoc.Save(strPhoneBookPath)
-
-                            ' The emptied section is already saved before the rows are written
-                            ' back, so an error during the rebuild leaves it empty on disk.
                             myWriter = Nothing
                             myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -446,8 +434,6 @@ Partial Public Class FrmPhonebook
                             i = CountWordInString(strRead, ",")
                             'Split everything just after the comma
                             varArray = Split(strRead, ",", i + 1)
-
-                            xmlRootDoc.Load(strPhoneBookPath)
 
                             Dim phrase, buffer As String
                             phrase = ""
@@ -570,8 +556,8 @@ Partial Public Class FrmPhonebook
 
                                 Else
 
-                                    ' A group or subgroup with no element jumps to err_,
-                                    ' leaving the section emptied on disk.
+                                    ' A group or subgroup with no element jumps to err_
+                                    ' before Save, so the section is not emptied on disk.
                                     xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                 End If
@@ -635,7 +621,7 @@ Partial Public Class FrmPhonebook
                         ' and below it the one named by ComboBox2.
                         If ComboBox1.Text = "None" And ComboBox2.Text <> "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                            If selected > 400 Then
+                            If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp2.Text)).Element(Trim(ComboBox2.Text)).Elements("Contact").Count Then
                                 xmlRootDoc.Load(strPhoneBookPath)
 
                                 Dim RemoveAllNodes As XmlNode
@@ -647,11 +633,6 @@ Partial Public Class FrmPhonebook
                                     RemoveAllNodes.RemoveAll()
                                 End If
 
-                                'Save updated XML file
-                                xmlRootDoc.Save(strPhoneBookPath)
-
-                                ' The cleared subgroup is already saved at this point, so an
-                                ' error while rows are written back leaves it empty on disk.
                                 myWriter = Nothing
                                 myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -683,8 +664,6 @@ Partial Public Class FrmPhonebook
                                 i = CountWordInString(strRead, ",")
                                 'Split everything just after the comma
                                 varArray = Split(strRead, ",", i + 1)
-
-                                xmlRootDoc.Load(strPhoneBookPath)
 
                                 Dim phrase, buffer As String
                                 phrase = ""
@@ -809,7 +788,7 @@ Partial Public Class FrmPhonebook
                                     Else
 
                                         ' A group or subgroup with no element jumps to err_
-                                        ' after the subgroup was cleared and saved.
+                                        ' before Save, so the subgroup is not cleared on disk.
                                         xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                     End If
@@ -881,7 +860,7 @@ Partial Public Class FrmPhonebook
                             ' "None". The section is named by LabelGrp1 and ComboBox1.
                             If ComboBox1.Text <> "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                If selected > 400 Then
+                                If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp1.Text)).Element(Trim(ComboBox1.Text)).Elements("Contact").Count Then
                                     xmlRootDoc.Load(strPhoneBookPath)
 
                                     Dim RemoveAllNodes As XmlNode
@@ -892,11 +871,6 @@ Partial Public Class FrmPhonebook
                                         RemoveAllNodes.RemoveAll()
                                     End If
 
-                                    'Save updated XML file
-                                    xmlRootDoc.Save(strPhoneBookPath)
-
-                                    ' The cleared subgroup is already saved, so an error while
-                                    ' rows are written back leaves it empty on disk.
                                     myWriter = Nothing
                                     myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -928,8 +902,6 @@ Partial Public Class FrmPhonebook
                                     i = CountWordInString(strRead, ",")
                                     'Split everything just after the comma
                                     varArray = Split(strRead, ",", i + 1)
-
-                                    xmlRootDoc.Load(strPhoneBookPath)
 
                                     Dim phrase, buffer As String
                                     phrase = ""
@@ -1049,7 +1021,7 @@ Partial Public Class FrmPhonebook
                                         Else
 
                                             ' A missing group or subgroup element jumps to err_
-                                            ' with the cleared subgroup already on disk.
+                                            ' before Save, so the subgroup is not cleared on disk.
                                             xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                         End If
@@ -1120,7 +1092,7 @@ Partial Public Class FrmPhonebook
                                 ' "None". The section is named by LabelGrp3 and ComboBox3.
                                 If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text <> "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                    If selected > 400 Then
+                                    If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp3.Text)).Element(Trim(ComboBox3.Text)).Elements("Contact").Count Then
 
                                         xmlRootDoc.Load(strPhoneBookPath)
 
@@ -1132,11 +1104,6 @@ Partial Public Class FrmPhonebook
                                             RemoveAllNodes.RemoveAll()
                                         End If
 
-                                        'Save updated XML file
-                                        xmlRootDoc.Save(strPhoneBookPath)
-
-                                        ' The cleared subgroup is already saved, so an error
-                                        ' while rows are written back leaves it empty on disk.
                                         myWriter = Nothing
                                         myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -1168,8 +1135,6 @@ Partial Public Class FrmPhonebook
                                         i = CountWordInString(strRead, ",")
                                         'Split everything just after the comma
                                         varArray = Split(strRead, ",", i + 1)
-
-                                        xmlRootDoc.Load(strPhoneBookPath)
 
                                         Dim phrase, buffer As String
                                         phrase = ""
@@ -1289,7 +1254,7 @@ Partial Public Class FrmPhonebook
                                             Else
 
                                                 ' A missing group or subgroup element jumps to err_
-                                                ' with the cleared subgroup already on disk.
+                                                ' before Save, so the subgroup is not cleared on disk.
                                                 xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                             End If
@@ -1361,7 +1326,7 @@ Partial Public Class FrmPhonebook
                                     ' ComboBox4.
                                     If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text <> "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                        If selected > 400 Then
+                                        If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp4.Text)).Element(Trim(ComboBox4.Text)).Elements("Contact").Count Then
 
                                             xmlRootDoc.Load(strPhoneBookPath)
 
@@ -1373,12 +1338,6 @@ Partial Public Class FrmPhonebook
                                                 RemoveAllNodes.RemoveAll()
                                             End If
 
-                                            'Save updated XML file
-                                            xmlRootDoc.Save(strPhoneBookPath)
-
-                                            ' The cleared subgroup is already saved, so an error
-                                            ' while rows are written back leaves it empty on
-                                            ' disk.
                                             myWriter = Nothing
                                             myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -1410,8 +1369,6 @@ Partial Public Class FrmPhonebook
                                             i = CountWordInString(strRead, ",")
                                             'Split everything just after the comma
                                             varArray = Split(strRead, ",", i + 1)
-
-                                            xmlRootDoc.Load(strPhoneBookPath)
 
                                             Dim phrase, buffer As String
                                             phrase = ""
@@ -1531,7 +1488,7 @@ Partial Public Class FrmPhonebook
                                                 Else
 
                                                     ' A missing group or subgroup element jumps to err_
-                                                    ' with the cleared subgroup already on disk.
+                                                    ' before Save, so the subgroup is not cleared on disk.
                                                     xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                                 End If
@@ -1602,7 +1559,7 @@ Partial Public Class FrmPhonebook
                                         ' LabelGrp5 and ComboBox5.
                                         If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text <> "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                            If selected > 400 Then
+                                            If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp5.Text)).Element(Trim(ComboBox5.Text)).Elements("Contact").Count Then
                                                 xmlRootDoc.Load(strPhoneBookPath)
 
                                                 Dim RemoveAllNodes As XmlNode
@@ -1613,12 +1570,6 @@ Partial Public Class FrmPhonebook
                                                     RemoveAllNodes.RemoveAll()
                                                 End If
 
-                                                'Save updated XML file
-                                                xmlRootDoc.Save(strPhoneBookPath)
-
-                                                ' The cleared subgroup is already saved, so an error
-                                                ' while rows are written back leaves it empty on
-                                                ' disk.
                                                 myWriter = Nothing
                                                 myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -1650,8 +1601,6 @@ Partial Public Class FrmPhonebook
                                                 i = CountWordInString(strRead, ",")
                                                 'Split everything just after the comma
                                                 varArray = Split(strRead, ",", i + 1)
-
-                                                xmlRootDoc.Load(strPhoneBookPath)
 
                                                 Dim phrase, buffer As String
                                                 phrase = ""
@@ -1771,7 +1720,7 @@ Partial Public Class FrmPhonebook
                                                     Else
 
                                                         ' A missing group or subgroup element jumps to err_
-                                                        ' with the cleared subgroup already on disk.
+                                                        ' before Save, so the subgroup is not cleared on disk.
                                                         xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                                     End If
@@ -1842,7 +1791,7 @@ Partial Public Class FrmPhonebook
                                             ' LabelGrp6 and ComboBox6.
                                             If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text <> "None" And ComboBox7.Text = "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                                If selected > 400 Then
+                                                If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp6.Text)).Element(Trim(ComboBox6.Text)).Elements("Contact").Count Then
                                                     xmlRootDoc.Load(strPhoneBookPath)
 
                                                     Dim RemoveAllNodes As XmlNode
@@ -1853,12 +1802,6 @@ Partial Public Class FrmPhonebook
                                                         RemoveAllNodes.RemoveAll()
                                                     End If
 
-                                                    'Save updated XML file
-                                                    xmlRootDoc.Save(strPhoneBookPath)
-
-                                                    ' The cleared subgroup is already saved, so an error
-                                                    ' while rows are written back leaves it empty on
-                                                    ' disk.
                                                     myWriter = Nothing
                                                     myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -1890,8 +1833,6 @@ Partial Public Class FrmPhonebook
                                                     i = CountWordInString(strRead, ",")
                                                     'Split everything just after the comma
                                                     varArray = Split(strRead, ",", i + 1)
-
-                                                    xmlRootDoc.Load(strPhoneBookPath)
 
                                                     Dim phrase, buffer As String
                                                     phrase = ""
@@ -2011,7 +1952,7 @@ Partial Public Class FrmPhonebook
                                                         Else
 
                                                             ' A missing group or subgroup element jumps to err_
-                                                            ' with the cleared subgroup already on disk.
+                                                            ' before Save, so the subgroup is not cleared on disk.
                                                             xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                                         End If
@@ -2083,7 +2024,7 @@ Partial Public Class FrmPhonebook
                                                 ' LabelGrp7 and ComboBox7.
                                                 If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text <> "None" And ComboBox8.Text = "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                                    If selected > 400 Then
+                                                    If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp7.Text)).Element(Trim(ComboBox7.Text)).Elements("Contact").Count Then
                                                         xmlRootDoc.Load(strPhoneBookPath)
 
                                                         Dim RemoveAllNodes As XmlNode
@@ -2094,12 +2035,6 @@ Partial Public Class FrmPhonebook
                                                             RemoveAllNodes.RemoveAll()
                                                         End If
 
-                                                        'Save updated XML file
-                                                        xmlRootDoc.Save(strPhoneBookPath)
-
-                                                        ' The cleared subgroup is already saved, so an error
-                                                        ' while rows are written back leaves it empty on
-                                                        ' disk.
                                                         myWriter = Nothing
                                                         myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -2131,8 +2066,6 @@ Partial Public Class FrmPhonebook
                                                         i = CountWordInString(strRead, ",")
                                                         'Split everything just after the comma
                                                         varArray = Split(strRead, ",", i + 1)
-
-                                                        xmlRootDoc.Load(strPhoneBookPath)
 
                                                         Dim phrase, buffer As String
                                                         phrase = ""
@@ -2252,7 +2185,7 @@ Partial Public Class FrmPhonebook
                                                             Else
 
                                                                 ' A missing group or subgroup element jumps to err_
-                                                                ' with the cleared subgroup already on disk.
+                                                                ' before Save, so the subgroup is not cleared on disk.
                                                                 xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                                             End If
@@ -2324,7 +2257,7 @@ Partial Public Class FrmPhonebook
                                                     ' tested; any other mix of filters deletes nothing.
                                                     If ComboBox1.Text = "None" And ComboBox2.Text = "None" And ComboBox3.Text = "None" And ComboBox4.Text = "None" And ComboBox5.Text = "None" And ComboBox6.Text = "None" And ComboBox7.Text = "None" And ComboBox8.Text <> "None" And Me.CheckBoxDisplayAll.Checked = False Then
 
-                                                        If selected > 400 Then
+                                                        If selected > 400 AndAlso DataGridPhonebook.Rows.Count = XDocument.Load(strPhoneBookPath).Root.Element("Groups").Element(Trim(LabelGrp8.Text)).Element(Trim(ComboBox8.Text)).Elements("Contact").Count Then
                                                             xmlRootDoc.Load(strPhoneBookPath)
 
                                                             Dim RemoveAllNodes As XmlNode
@@ -2335,12 +2268,6 @@ Partial Public Class FrmPhonebook
                                                                 RemoveAllNodes.RemoveAll()
                                                             End If
 
-                                                            'Save updated XML file
-                                                            xmlRootDoc.Save(strPhoneBookPath)
-
-                                                            ' The cleared subgroup is already saved, so an error
-                                                            ' while rows are written back leaves it empty on
-                                                            ' disk.
                                                             myWriter = Nothing
                                                             myWriter = New System.IO.StreamWriter(fileSent)
 
@@ -2372,8 +2299,6 @@ Partial Public Class FrmPhonebook
                                                             i = CountWordInString(strRead, ",")
                                                             'Split everything just after the comma
                                                             varArray = Split(strRead, ",", i + 1)
-
-                                                            xmlRootDoc.Load(strPhoneBookPath)
 
                                                             Dim phrase, buffer As String
                                                             phrase = ""
@@ -2493,7 +2418,7 @@ Partial Public Class FrmPhonebook
                                                                 Else
 
                                                                     ' A missing group or subgroup element jumps to err_
-                                                                    ' with the cleared subgroup already on disk.
+                                                                    ' before Save, so the subgroup is not cleared on disk.
                                                                     xmlRootDoc.DocumentElement("Groups").Item(autostring(12)).Item(autostring(13)).AppendChild(xmlEle)
 
                                                                 End If

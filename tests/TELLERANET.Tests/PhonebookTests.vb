@@ -313,6 +313,65 @@ Public Class PhonebookTests
         Assert.Equal({"Ben", "Ann"}, Where("Group1", "Friends"))
         Assert.Equal({"Eve", "Ann"}, Where("Group2", "Work"))
         Assert.Equal(9, grid.Rows.Count)
+
+        ' A search lists only the rows holding its text: the contacts it leaves out (Gus, Work's Ann
+        ' and Eve) stay in the phonebook.
+        WriteFiles(Enumerable.Range(0, 450).Select(Function(i) Contact("F" & i, (96171000000L + i).ToString())).ToArray())
+        grid = Display(pb, True)
+        Ui(Sub()
+               Part(pb, "chkCaseSensitive").Checked = True
+               Part(pb, "TextBox1").Text = "F"
+               Raise(Part(pb, "TextBox1"), "OnKeyPress", Enter())
+               Part(pb, "TextBoxSelectFrom").Text = "1"
+               Part(pb, "TextBoxTo").Text = "450"
+               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
+               Part(pb, "ToolStripButtonDelete").PerformClick()
+           End Sub, Function(text) "Yes")
+        Assert.Equal({"Gus", "F449"}, Where("NO", "NO"))
+        Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
+        Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
+
+        ' A comma in a kept contact's address stops the rebuild with an error: the phonebook keeps
+        ' every contact.
+        Dim hal As XElement = Contact("Hal", "96170000051")
+        hal.@Address = "1, Main Street"
+        WriteFiles(Enumerable.Range(0, 450).Select(Function(i) Contact("F" & i, (96171000000L + i).ToString())).Concat({hal}).ToArray())
+        Ui(Sub() Part(pb, "TextBox1").Text = "")
+        grid = Display(pb, True)
+        Boxes.Clear()
+        Ui(Sub()
+               Part(pb, "TextBoxSelectFrom").Text = "3"
+               Part(pb, "TextBoxTo").Text = "450"
+               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
+               Part(pb, "ToolStripButtonDelete").PerformClick()
+           End Sub, Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        Assert.Equal(2, Boxes.Count)
+        Assert.Equal(453, Where("NO", "NO").Length)
+        Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
+        Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
+    End Sub
+
+    <Fact>
+    Public Sub DeletePast400RowsOfASubgroup_KeepsTheSubgroupWhenTheRebuildFails()
+        Dim book As XDocument = Phonebook()
+        Dim work As XElement = book.Root.Element("Groups").Element("Group2").Element("Work")
+        work.Add(Enumerable.Range(0, 450).Select(Function(i) Contact("W" & i, (96172000000L + i).ToString(), "Group2", "Work")))
+        Dim hal As XElement = Contact("Hal", "96170000051", "Group2", "Work")
+        hal.@Address = "1, Main Street"
+        work.Add(hal)
+        book.Save(Path.Combine(Files, "PhoneBook.xml"))
+        Dim pb As Form = OpenPhonebook()
+        Dim grid As UltraGrid = Display(pb, False, Nothing, "Work")
+        Ui(Sub()
+               Part(pb, "TextBoxSelectFrom").Text = "3"
+               Part(pb, "TextBoxTo").Text = "450"
+               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
+               Part(pb, "ToolStripButtonDelete").PerformClick()
+           End Sub, Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        Assert.Equal("Are you sure you want to delete these 448 selected record(s) from the list?", Boxes.First())
+        ' The comma in Hal's address fails the rebuild of the kept rows; the subgroup keeps them all.
+        Assert.Equal(2, Boxes.Count)
+        Assert.Equal(453, Where("Group2", "Work").Length)
     End Sub
 
     <Fact>
