@@ -178,9 +178,6 @@ errorHandler:
 
                         boolcountphonebookafterdeletesubgrp = True
                         boolcountphonebookafterdeletesubgrp = False
-                        ' groupclick is cleared after a deletion, so another group click is needed
-                        ' before the next subgroup action.
-                        groupclick = ""
                     End If
                 Next
             End If

@@ -248,18 +248,25 @@ Public Class SettingsTests
 
         Run(Sub()
                 pick(M(Of ListView)(s, "ListViewGroups"), "Friends")
-                M(Of TextBox)(s, "TextBoxNewSub").Text = "Family"
-                Click(M(Of Button)(s, "ButtonAddSub"))
+                For Each name As String In {"Family", "Kids"}
+                    M(Of TextBox)(s, "TextBoxNewSub").Text = name
+                    Click(M(Of Button)(s, "ButtonAddSub"))
+                Next
             End Sub)
         Assert.True(inBoth("Friends/Family"))
+        Assert.True(inBoth("Friends/Kids"))
 
+        ' Two subgroups deleted one after the other, the group picked once.
         Run(Sub()
                 M(Of ListView)(s, "ListViewGroups").SelectedItems.Clear()
                 pick(M(Of ListView)(s, "ListViewGroups"), "Friends")
                 pick(M(Of ListView)(s, "ListViewSubgroups"), "Family")
                 Click(M(Of Button)(s, "ButtonDeleteSub"))
+                pick(M(Of ListView)(s, "ListViewSubgroups"), "Kids")
+                Click(M(Of Button)(s, "ButtonDeleteSub"))
             End Sub)
         Assert.False(inBoth("Friends/Family"))
+        Assert.False(inBoth("Friends/Kids"))
 
         ' A deleted group gives its place back to a GroupN placeholder.
         Run(Sub()
