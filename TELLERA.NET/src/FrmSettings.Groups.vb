@@ -127,6 +127,7 @@ errorHandler:
                 Next
             Next
             xmlcontact.Save(strPhoneBookPath)
+            groupclick = newGroupText
             boolG = False
         End If
         If boolS Then
@@ -134,7 +135,7 @@ errorHandler:
             xmlcontact.XmlResolver = Nothing
             xmlcontact.Load(strPhoneBookPath)
             ' groupclick names the parent group; it is set by the group list's click and selection
-            ' handlers.
+            ' handlers, and by a group rename.
             For Each xel As Xml.XmlElement In xmlcontact.DocumentElement.Item("Groups").Item(groupclick).Item(newGroupText)
                 If xel.GetAttribute("InSubGroup") <> "" Then
                     xel.SetAttribute("InSubGroup", newGroupText)

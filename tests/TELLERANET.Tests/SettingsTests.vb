@@ -312,6 +312,19 @@ Public Class SettingsTests
         For Each f As String In {"groups.xml", "PhoneBook.xml"}
             Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
         Next
+
+        ' The group renamed, the subgroup still listed is deleted from the group under its new name.
+        Run(Sub()
+                pick("ListViewGroups", "Sports")
+                Click(M(Of Button)(s, "ButtonRenameGroup"))
+                M(Of TextBox)(s, "TextBoxNewName").Text = "Games"
+                Click(M(Of Button)(s, "ButtonOk"))
+                pick("ListViewSubgroups", "Teens")
+                Click(M(Of Button)(s, "ButtonDeleteSub"))
+            End Sub)
+        For Each f As String In {"groups.xml", "PhoneBook.xml"}
+            Assert.Empty(Doc(f).Element("Groups").Element("Games").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
+        Next
         Run(Sub() Click(M(Of Button)(s, "ButtonCancel2")))
     End Sub
 
