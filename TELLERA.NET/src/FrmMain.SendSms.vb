@@ -1726,9 +1726,6 @@ Partial Public Class FrmMain
                                     FrmProgressBar.ListBoxProgressbar.Items.Add("Message Not sent! It will be kept in your outbox!")
                                     StoreError("Message Not sent! It will be kept in your outbox! for broadcast messages")
                                     FlagNotSentMsgs(strID, strXMLMessageOutboxPath)
-                                    CLSEVENT2.SaveXMLMessage(strALLMESSAGES, strXMLMessagePath)
-                                    CLSEVENT2.DeleteXMLNode(strXMLMessageOutboxPath, CInt(strID))
-                                    FlagIpdown(strID, strXMLMessagePath, StrServerReference)
                                     FrmProgressBar.ProgressBarBrowser.Value = 6
                                     FrmProgressBar.ProgressBarBrowser.Value = 8
                                     FrmProgressBar.LabelRemainingUnits.Text = "N/A"
@@ -1800,8 +1797,8 @@ Partial Public Class FrmMain
 
                 boolSendfromOutbox = True
 
-                'going through all the items of the listview to check if they are all sent or not
-                If ListViewMain.Items.Count = ListViewMain.SelectedItems.Count Then
+                'going through all the items of the listview and the outbox to check if they are all sent or not
+                If ListViewMain.Items.Count = ListViewMain.SelectedItems.Count AndAlso XDocument.Load(CStr(strXMLMessageOutboxPath)).Descendants("Message").All(Function(xe) xe.Attribute("Personalize").Value = "Sent") Then
                     boolftotally = True
                 End If
 

@@ -308,6 +308,20 @@ Public Class MainWindowTests
         Assert.Matches("Wrong Password", send())
         fx.Account("poor", "poor123")
         Assert.Matches("You don't have enough units", send())
+        ' A broadcast is not weighed against the units first: the gateway refuses it, and again on the
+        ' agreed retry. It stays in the outbox, sent with another row left unselected or as the only row.
+        For Each rows As XElement() In {New XElement() {Msg(21, "96171000021"), Msg(23, "96171000023,96171000024")}, New XElement() {Msg(23, "96171000023,96171000024")}}
+            Save(outbox, rows)
+            Dim boxes = fx.Run(Sub()
+                                   Item(main.UltraExplorerBar2, "Outbox")
+                                   CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "23").Selected = True
+                                   C(main, "ToolStripSplitButtonSendSmS").PerformButtonClick()
+                                   D("FrmProgressBar").Close()
+                               End Sub)
+            Assert.Equal({"Are you sure you want this message(s) to be sent ?", "1 message(s) Not sent!Do you want to resend them ?"}, boxes)
+            Assert.True(Ids(outbox, "NotSent").Contains("2026000023"), String.Join(" | ", boxes))
+            Assert.DoesNotContain("2026000023", Directory.GetFiles(fx.Files, "SmsHistory*").SelectMany(Function(f) Ids(f)))
+        Next
         fx.Account("test", "test123")
         fx.StopGateway()
         Try
