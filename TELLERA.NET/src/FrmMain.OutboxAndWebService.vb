@@ -464,6 +464,8 @@ errCategory:
                 GoTo 1
             ElseIf UCase(strStatus) = "READY" Then
                 System.Threading.Thread.Sleep(5000)
+                i += 1
+                If i > 3 Then GoTo end_
                 GoTo 1
 
             Else
