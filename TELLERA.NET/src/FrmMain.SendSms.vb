@@ -1694,8 +1694,6 @@ Partial Public Class FrmMain
                                     FrmProgressBar.ListBoxProgressbar.Items.Add("Messages were moved from outbox to your sent messages!")
                                     FrmProgressBar.ProgressBarBrowser.Value = 8
                                     boolSubmissionFailed = False
-                                    CLSEVENT2.SaveXMLMessage(strALLMESSAGES, strXMLMessagePath)
-                                    CLSEVENT2.DeleteXMLNode(strXMLMessageOutboxPath, CInt(strID))
                                 Else
                                     If broadcastResult(0).ToString = "1" Then
                                         FrmProgressBar.LabelProgressBar.Text = "Error Unknown!"
