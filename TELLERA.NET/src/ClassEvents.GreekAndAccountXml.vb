@@ -317,8 +317,7 @@ Err_Renamed:
                 sw.WriteLine("<CheckSave>" & text(3) & "</CheckSave>")
                 sw.WriteLine("<SenderIDs>" & text(4) & "</SenderIDs>")
                 sw.WriteLine("<DefaultCountry>" & text(5) & "</DefaultCountry>")
-                ' The backup element is filled from the same field as SenderIDs.
-                sw.WriteLine("<SenderIDsBackup>" & text(4) & "</SenderIDsBackup>")
+                sw.WriteLine("<SenderIDsBackup>" & text(6) & "</SenderIDsBackup>")
                 sw.WriteLine("<DisplayBy>" & text(7) & "</DisplayBy>")
                 sw.WriteLine("<CloseSendingWindow>" & text(8) & "</CloseSendingWindow>")
                 sw.WriteLine("<strDomain>" & text(9) & "</strDomain>")

@@ -201,6 +201,22 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub Account_SaveWritesTheBackupSenderIDsFromTheirOwnField()
+        ' The account record's 20 fields, the backup sender IDs (field 6) other than the list (field 4).
+        Dim f As String() = {"test", "", "TESTSENDER", "1", "INFO!|!TESTSENDER", "", "TESTSENDER", "Numbers", "False", "", "", "0", "", "", "0", "", "", "Qwerty", "10", "500"}
+        Dim saved As String = Path.GetTempFileName()
+        Try
+            Call New ClassEvents().SaveXMLAccount(String.Join("#?#", f), saved)
+            Dim account As XElement = XDocument.Load(saved).Root
+            Assert.Equal("INFO!|!TESTSENDER", account.Element("SenderIDs").Value)
+            Assert.Equal("TESTSENDER", account.Element("SenderIDsBackup").Value)
+            Assert.Equal("Numbers", account.Element("DisplayBy").Value)
+        Finally
+            File.Delete(saved)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MobileRules_AddRuleOpensRules_DeleteRule()
         Program.Value.ToString()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
