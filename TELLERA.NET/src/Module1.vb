@@ -270,6 +270,9 @@ Module Module1
         Dim arrDomain
         Dim strDomains As String
         Dim EncryptDomain As New ClassEncryption(1290700)
+        If strDomainParameter <> "" Then
+            strDomains = EncryptDomain.DecryptData(strDomainParameter)
+        End If
         If InStr(strDomains, "|", CompareMethod.Text) Then
             arrDomain = Split(strDomains, "|")
         End If

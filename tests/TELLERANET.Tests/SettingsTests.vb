@@ -217,6 +217,24 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub Account_StoredDomainListSwitchesTheDomainBothWays()
+        Program.Value.ToString()
+        ' The account's domain list (its strDomain element), encrypted as the account file keeps it.
+        Dim stored As Object = GetGlobal("strDomainParameter")
+        Try
+            SetGlobal("strDomainParameter", New ClassEncryption(1290700).EncryptData("first.example|second.example"))
+            SetGlobal("strDomain", "first.example")
+            Run(AddressOf SwitchDomain)
+            Assert.Equal("second.example", GetGlobal("strDomain"))
+            Run(AddressOf SwitchDomain)
+            Assert.Equal("first.example", GetGlobal("strDomain"))
+        Finally
+            SetGlobal("strDomainParameter", stored)
+            SetGlobal("strDomain", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MobileRules_AddRuleOpensRules_DeleteRule()
         Program.Value.ToString()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
