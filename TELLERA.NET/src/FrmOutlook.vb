@@ -50,12 +50,12 @@ Public Class FrmOutlook
         Dim i As Integer
 
         ' Outlook collections are 1-based. Contacts with an empty full name are left out of the
-        ' picker.
+        ' picker, and so are items that are not contacts, such as distribution lists.
         For i = 1 To oitems.Count
             ' Get the ContactItem.
-            ocontact = oitems.Item(i)
+            ocontact = TryCast(oitems.Item(i), Outlook.ContactItem)
 
-            If ocontact.FullName <> "" Then
+            If ocontact IsNot Nothing AndAlso ocontact.FullName <> "" Then
                 ComboBox11.Items.Add(ocontact.FullName)
             End If
         Next i
@@ -276,7 +276,9 @@ err_Renamed:
                 End If
                 Dim strcopied As String
                 strcopied = strString
-                ocontact = oitems.Item(k)
+                ' A distribution list or other item that is not a contact is skipped.
+                ocontact = TryCast(oitems.Item(k), Outlook.ContactItem)
+                If ocontact Is Nothing Then Continue For
                 ' Only these four fields come from Outlook. The others keep their placeholder text
                 ' and are stored as "" below.
                 strcopied = Replace(strcopied, "First Name", ocontact.FirstName)
@@ -672,18 +674,21 @@ err_Renamed:
                 instr2 = File.OpenText(strPhoneBookPathTemp)
                 ' Opened for appending, so strPhoneBookPathTemp1 must not exist beforehand.
                 outstr = New StreamWriter(strPhoneBookPathTemp1, True)
-                Dim boolcontinued As Boolean
+                Dim boolcontinued, boolingroup As Boolean
                 tcounter = ""
                 tcounter1 = ""
                 tcounter = instr.ReadLine
 
                 ' Splices the deduplicated subgroup into the saved phone book line by line. When a
-                ' line equals the subgroup's start tag, the matching block from the temp file
-                ' replaces everything up to the end tag. Matching uses the whole trimmed line, so
-                ' both tags must sit alone on their lines with no attributes, which is how
+                ' line between the group's own tags equals the subgroup's start tag, the matching
+                ' block from the temp file replaces everything up to the end tag; another group
+                ' may hold a subgroup of the same name. Matching uses the whole trimmed line, so
+                ' the tags must sit alone on their lines with no attributes, which is how
                 ' XDocument.Save indents a non-empty element.
                 Do Until tcounter Is Nothing
-                    If Trim(tcounter) = "<" & tblsplit(13).ToString & ">" Then
+                    If Trim(tcounter) = "<" & tblsplit(12).ToString & ">" Then boolingroup = True
+                    If Trim(tcounter) = "</" & tblsplit(12).ToString & ">" Then boolingroup = False
+                    If boolingroup And Trim(tcounter) = "<" & tblsplit(13).ToString & ">" Then
                         tcounter1 = instr2.ReadLine
                         Do Until tcounter1 Is Nothing
                             If Trim(tcounter1) = "<" & tblsplit(13).ToString & ">" Then

@@ -104,6 +104,18 @@ Public Class ImportTests
         XDocument.Parse("<Rules><Rule AreaCode=""3"" Length=""6"" InternationalCode=""961""/></Rules>").Save(Path.Combine(Files, "Rules.xml"))
     End Sub
 
+    ''' <summary>
+    ''' As NewFiles, with a group Family before Friends whose own subgroup Work holds contact Kin
+    ''' (96170888888), or, given a kin without a number, Kin with no Mobile attribute.
+    ''' </summary>
+    Private Shared Sub NewFilesWithFamily(Optional kin As String = Nothing)
+        NewFiles()
+        If kin Is Nothing Then kin = Contact("Kin", "96170888888")
+        XDocument.Parse("<Phonebook><AllCounter/><FreeContacts><FreeContactsCounter/>" & Contact("Old", "96170999999") & "</FreeContacts><Groups><Family><FamilyCounter/><Work>" & kin &
+                        "</Work></Family><Friends><FriendsCounter/><Work/></Friends></Groups></Phonebook>").Save(Path.Combine(Files, "PhoneBook.xml"))
+        XDocument.Parse("<Groupsname><AllCounter Value=""""/><Groups><Family><FamilyCounter/><Work/></Family><Friends><FriendsCounter/><Work/></Friends></Groups></Groupsname>").Save(Path.Combine(Files, "groups.xml"))
+    End Sub
+
     Private Shared Function Mobiles(section As String) As List(Of String)
         Return XDocument.Load(Path.Combine(Files, "PhoneBook.xml")).Root.Element(section).Descendants("Contact").Select(Function(c) c.Attribute("FN").Value & ":" & c.Attribute("Mobile").Value).OrderBy(Function(s) s).ToList()
     End Function
@@ -134,8 +146,39 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub TextFile_RemovingDuplicates_AddsEachNewNumberToItsSubgroup_OrReportsTheError()
+        NewFilesWithFamily()
+        Dim csv As String = Path.Combine(Temp, "tellera-dedupe.csv")
+        File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456", "Bob,70654321", "Oldie,70999999"})
+        Dim imported As XElement = Nothing
+        Dim boxes = RunUi(Sub(shown)
+                              Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
+                              Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
+                              Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
+                              Click(form, "ButtonRefresh")
+                              Map(form, "First Name", "Name", "ButtonForward")
+                              Map(form, "Mobile Number", "Phone", "ButtonForward")
+                              Part(Of CheckBox)(form, "CheckBox1").Checked = True
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
+                              AddRule(form, "ButtonAddRule", "70", "6", "+961")
+                              Click(form, "ButtonImport")
+                              imported = XDocument.Load(Path.Combine(Files, "PhoneBook.xml")).Root.Element("Groups")
+                              ' A contact with no Mobile attribute fails the duplicate check of a
+                              ' free-contacts import.
+                              NewFilesWithFamily("<Contact FN=""Kin"" />")
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "None"
+                              Click(form, "ButtonImport")
+                          End Sub)
+        Dim work = Function(group As String) imported.Element(group).Element("Work").Elements("Contact").Select(Function(c) c.Attribute("FN").Value & ":" & c.Attribute("Mobile").Value).OrderBy(Function(m) m).ToList()
+        ' Only the numbers are imported; Oldie's is already there.
+        Assert.Equal({":96170123456", ":96170654321"}, work("Friends"))
+        Assert.Equal({"Kin:96170888888"}, work("Family"))
+        Assert.Equal({"2 contacts have been imported successfully!" & vbNewLine & "1 duplicated contacts skipped!"}, boxes.Where(Function(b) b.Contains("imported successfully")))
+    End Sub
+
+    <Fact>
     Public Sub Odbc_ImportsATableIntoTheChosenSubgroup()
-        NewFiles()
+        NewFilesWithFamily()
         Using con As New OdbcConnection("DSN=TelleraMariaDB;Uid=tellera;Pwd=tellera")
             con.Open()
             For Each sql As String In {"DROP TABLE IF EXISTS ImportContacts", "CREATE TABLE ImportContacts (Name VARCHAR(40), Phone VARCHAR(20))"}
@@ -166,7 +209,7 @@ Public Class ImportTests
                               records = Part(Of Label)(Application.OpenForms.OfType(Of TELLERA.NET.FrmDiplayquery)().Single(), "LabelCountlvquery").Text
                               Map(form, "First Name", "Name", "ButtonForward2")
                               Map(form, "Mobile Number", "Phone", "ButtonForward2")
-                              Part(Of ComboBox)(form, "ComboBox1").SelectedItem = "Work"
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
                               AddRule(form, "ButtonAdd", "70", "6", "961")
                               Click(form, "ButtonImport")
                           End Sub)
@@ -174,7 +217,8 @@ Public Class ImportTests
         Assert.Contains("Please link variables list to columns list then press Import!", boxes)
         Assert.Equal("3  Record(s)", records)
         Assert.Contains("1 contacts have been imported successfully!" & vbCrLf & "2 duplicated contacts skipped!", boxes)
-        Assert.Equal({"Eve:96170111222"}, Mobiles("Groups"))
+        ' Family's own Work keeps Kin.
+        Assert.Equal({"Eve:96170111222", "Kin:96170888888"}, Mobiles("Groups"))
         Assert.Equal(1, Mobiles("FreeContacts").Count)
     End Sub
 
@@ -198,6 +242,23 @@ Public Class ImportTests
     End Sub
 
     <Fact>
+    Public Sub Outlook_ImportsIntoTheChosenSubgroupOnly()
+        NewFilesWithFamily()
+        Dim csv As String = Path.Combine(Temp, "tellera-outlook-work.csv")
+        File.WriteAllLines(csv, {"FullName,FirstName,LastName,MobileTelephoneNumber,Email1Address", "Ivy Moss,Ivy,Moss,+961 70 222 333,ivy@x.example"})
+        Environment.SetEnvironmentVariable("OUTLOOK_CONTACTS", csv)
+        Dim boxes = RunUi(Sub(shown)
+                              Dim form As Form = Open("OutlookToolStripMenuItem", "FrmOutlook")
+                              Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
+                              Click(form, "ButtonImport")
+                          End Sub)
+        Environment.SetEnvironmentVariable("OUTLOOK_CONTACTS", Nothing)
+        Assert.Contains("1 contacts have been imported successfully!", boxes)
+        ' Family's own Work keeps Kin.
+        Assert.Equal({"Ivy:96170222333", "Kin:96170888888"}, Mobiles("Groups"))
+    End Sub
+
+    <Fact>
     Public Sub OldVersion_ReplacesPhoneBookXml()
         NewFiles()
         Dim old As String = Path.Combine(Temp, "tellera-old")
@@ -213,6 +274,22 @@ Public Class ImportTests
         Assert.Contains("Data Imported Successfully!", boxes)
         Assert.Equal({"PhoneBook.xml"}, Directory.GetFiles(Files).Select(Function(f) Path.GetFileName(f)).Where(Function(n) n.ToLower() = "phonebook.xml"))
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
+        ' An old installation without PhoneBook.xml and SmsOutbox.xml leaves the current ones in place.
+        Dim bare As String = Path.Combine(Temp, "tellera-old-bare")
+        Directory.CreateDirectory(Path.Combine(bare, "Files"))
+        File.Copy(Path.Combine(Files, "groups.xml"), Path.Combine(bare, "Files", "groups.xml"), True)
+        File.WriteAllText(Path.Combine(Files, "SmsOutbox.xml"), "<SmsOutbox />")
+        boxes = RunUi(Sub(shown)
+                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
+                          Part(Of TextBox)(form, "TextBoxFullPath").Text = bare
+                          Part(Of CheckBox)(form, "chkPhonebook").Checked = True
+                          Part(Of CheckBox)(form, "chkOutbox").Checked = True
+                          Click(form, "butImportOldData")
+                      End Sub)
+        Assert.Contains(boxes, Function(b) b.Contains("PhoneBook.xml"))
+        Assert.Contains(boxes, Function(b) b.Contains("SmsOutbox.xml"))
+        Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
+        Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
     End Sub
 
     <Fact>

@@ -201,6 +201,40 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub Account_SaveWritesTheBackupSenderIDsFromTheirOwnField()
+        ' The account record's 20 fields, the backup sender IDs (field 6) other than the list (field 4).
+        Dim f As String() = {"test", "", "TESTSENDER", "1", "INFO!|!TESTSENDER", "", "TESTSENDER", "Numbers", "False", "", "", "0", "", "", "0", "", "", "Qwerty", "10", "500"}
+        Dim saved As String = Path.GetTempFileName()
+        Try
+            Call New ClassEvents().SaveXMLAccount(String.Join("#?#", f), saved)
+            Dim account As XElement = XDocument.Load(saved).Root
+            Assert.Equal("INFO!|!TESTSENDER", account.Element("SenderIDs").Value)
+            Assert.Equal("TESTSENDER", account.Element("SenderIDsBackup").Value)
+            Assert.Equal("Numbers", account.Element("DisplayBy").Value)
+        Finally
+            File.Delete(saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Account_StoredDomainListSwitchesTheDomainBothWays()
+        Program.Value.ToString()
+        ' The account's domain list (its strDomain element), encrypted as the account file keeps it.
+        Dim stored As Object = GetGlobal("strDomainParameter")
+        Try
+            SetGlobal("strDomainParameter", New ClassEncryption(1290700).EncryptData("first.example|second.example"))
+            SetGlobal("strDomain", "first.example")
+            Run(AddressOf SwitchDomain)
+            Assert.Equal("second.example", GetGlobal("strDomain"))
+            Run(AddressOf SwitchDomain)
+            Assert.Equal("first.example", GetGlobal("strDomain"))
+        Finally
+            SetGlobal("strDomainParameter", stored)
+            SetGlobal("strDomain", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MobileRules_AddRuleOpensRules_DeleteRule()
         Program.Value.ToString()
         Dim s As FrmSettings = Open(Of FrmSettings)(Function(f) M(Of ToolStripItem)(f, "SettingsToolStripMenuItem"))
@@ -248,18 +282,25 @@ Public Class SettingsTests
 
         Run(Sub()
                 pick(M(Of ListView)(s, "ListViewGroups"), "Friends")
-                M(Of TextBox)(s, "TextBoxNewSub").Text = "Family"
-                Click(M(Of Button)(s, "ButtonAddSub"))
+                For Each name As String In {"Family", "Kids"}
+                    M(Of TextBox)(s, "TextBoxNewSub").Text = name
+                    Click(M(Of Button)(s, "ButtonAddSub"))
+                Next
             End Sub)
         Assert.True(inBoth("Friends/Family"))
+        Assert.True(inBoth("Friends/Kids"))
 
+        ' Two subgroups deleted one after the other, the group picked once.
         Run(Sub()
                 M(Of ListView)(s, "ListViewGroups").SelectedItems.Clear()
                 pick(M(Of ListView)(s, "ListViewGroups"), "Friends")
                 pick(M(Of ListView)(s, "ListViewSubgroups"), "Family")
                 Click(M(Of Button)(s, "ButtonDeleteSub"))
+                pick(M(Of ListView)(s, "ListViewSubgroups"), "Kids")
+                Click(M(Of Button)(s, "ButtonDeleteSub"))
             End Sub)
         Assert.False(inBoth("Friends/Family"))
+        Assert.False(inBoth("Friends/Kids"))
 
         ' A deleted group gives its place back to a GroupN placeholder.
         Run(Sub()
@@ -304,6 +345,19 @@ Public Class SettingsTests
             End Sub)
         For Each f As String In {"groups.xml", "PhoneBook.xml"}
             Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
+        Next
+
+        ' The group renamed, the subgroup still listed is deleted from the group under its new name.
+        Run(Sub()
+                pick("ListViewGroups", "Sports")
+                Click(M(Of Button)(s, "ButtonRenameGroup"))
+                M(Of TextBox)(s, "TextBoxNewName").Text = "Games"
+                Click(M(Of Button)(s, "ButtonOk"))
+                pick("ListViewSubgroups", "Teens")
+                Click(M(Of Button)(s, "ButtonDeleteSub"))
+            End Sub)
+        For Each f As String In {"groups.xml", "PhoneBook.xml"}
+            Assert.Empty(Doc(f).Element("Groups").Element("Games").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
         Next
         Run(Sub() Click(M(Of Button)(s, "ButtonCancel2")))
     End Sub
