@@ -20,6 +20,7 @@ Public Class FrmOldTellera
     Dim cntcontacts As Long
     Dim strFormat As String
     Dim strF As String
+    Dim boolImportFailed As Boolean
 
 #Region "buttons behaviors"
 
@@ -96,6 +97,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdimportphonebook_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
     ''' <summary>
@@ -126,6 +128,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdimportoutbox_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
     ''' <summary>
@@ -158,6 +161,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdimportsmshistory_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
 #End Region
@@ -206,6 +210,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdquicklist_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
     ''' <summary>
@@ -236,6 +241,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdaccount_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
     ''' <summary>
@@ -267,6 +273,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdtemplate_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
 
     ''' <summary>
@@ -299,6 +306,7 @@ error_handler:
 error_handler:
         MessageBox.Show(Err.Description)
         StoreError("<cmdRules_Click/frmoldems> " & Err.Description)
+        boolImportFailed = True
     End Sub
      
 
@@ -313,7 +321,9 @@ error_handler:
             pbOldTELLERA.Value = 0
             Label1.Visible = True
             ' Each handler has its own error_handler, so a failed item does not stop the later
-            ' ones.
+            ' ones. A handler that fails marks the import failed, and the success message is then
+            ' left out.
+            boolImportFailed = False
             If chkPhonebook.Checked Then
                 ' The handlers do not read sender or e. Passing them through only satisfies the
                 ' signatures.
@@ -343,7 +353,7 @@ error_handler:
             Label1.Visible = False
             ' The progress bar is set only here and at the start. The handlers do not advance it.
             pbOldTELLERA.Value = 100
-            MsgBox("Data Imported Successfully!")
+            If boolImportFailed = False Then MsgBox("Data Imported Successfully!")
             ' This flag is cleared before Dispose, so it is False once the form is gone. The
             ' message path above leaves it unchanged.
             boololdTelleraOpened = False

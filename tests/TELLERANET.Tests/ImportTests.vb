@@ -288,6 +288,7 @@ Public Class ImportTests
                       End Sub)
         Assert.Contains(boxes, Function(b) b.Contains("PhoneBook.xml"))
         Assert.Contains(boxes, Function(b) b.Contains("SmsOutbox.xml"))
+        Assert.DoesNotContain("Data Imported Successfully!", boxes)
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
         Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
     End Sub
