@@ -293,14 +293,15 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ReplyCodes_WrongAccountTooFewUnitsStoppedGateway_LeaveTheMessageInTheOutbox()
+        Dim sendRow = Function(id As String) fx.Run(Sub()
+                                                        Item(main.UltraExplorerBar2, "Outbox")
+                                                        CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = id).Selected = True
+                                                        C(main, "ToolStripSplitButtonSendSmS").PerformButtonClick()
+                                                        D("FrmProgressBar").Close()
+                                                    End Sub)
         Dim send = Function() As String
                        Save(outbox, {Msg(21, "96171000021"), Msg(22, "96171000022")})
-                       Dim boxes = fx.Run(Sub()
-                                              Item(main.UltraExplorerBar2, "Outbox")
-                                              CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "21").Selected = True
-                                              C(main, "ToolStripSplitButtonSendSmS").PerformButtonClick()
-                                              D("FrmProgressBar").Close()
-                                          End Sub)
+                       Dim boxes = sendRow("21")
                        Assert.True(Ids(outbox, "NotSent").Contains("2026000021"), String.Join(" | ", boxes) & File.ReadAllText(outbox))
                        Return String.Join(" | ", boxes)
                    End Function
@@ -312,12 +313,7 @@ Public Class MainWindowTests
         ' agreed retry. It stays in the outbox, sent with another row left unselected or as the only row.
         For Each rows As XElement() In {New XElement() {Msg(21, "96171000021"), Msg(23, "96171000023,96171000024")}, New XElement() {Msg(23, "96171000023,96171000024")}}
             Save(outbox, rows)
-            Dim boxes = fx.Run(Sub()
-                                   Item(main.UltraExplorerBar2, "Outbox")
-                                   CType(C(main, "ListViewMain"), ListView).Items.Cast(Of ListViewItem)().First(Function(i) i.Text = "23").Selected = True
-                                   C(main, "ToolStripSplitButtonSendSmS").PerformButtonClick()
-                                   D("FrmProgressBar").Close()
-                               End Sub)
+            Dim boxes = sendRow("23")
             Assert.Equal({"Are you sure you want this message(s) to be sent ?", "1 message(s) Not sent!Do you want to resend them ?"}, boxes)
             Assert.True(Ids(outbox, "NotSent").Contains("2026000023"), String.Join(" | ", boxes))
             Assert.DoesNotContain("2026000023", Directory.GetFiles(fx.Files, "SmsHistory*").SelectMany(Function(f) Ids(f)))

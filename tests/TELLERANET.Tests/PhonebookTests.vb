@@ -175,6 +175,16 @@ Public Class PhonebookTests
         Return CType(Part(pb, "DataGridPhonebook"), UltraGrid)
     End Function
 
+    ''' <summary>Selects rows from-upTo with the From/To boxes and presses Delete; answer answers the boxes.</summary>
+    Private Sub DeleteRange(pb As Form, from As String, upTo As String, answer As Func(Of String, String))
+        Ui(Sub()
+               Part(pb, "TextBoxSelectFrom").Text = from
+               Part(pb, "TextBoxTo").Text = upTo
+               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
+               Part(pb, "ToolStripButtonDelete").PerformClick()
+           End Sub, answer)
+    End Sub
+
     Private Shared Function Column(grid As UltraGrid, index As Integer) As String()
         Return grid.Rows.Select(Function(r) r.Cells(index).Text).ToArray()
     End Function
@@ -301,12 +311,7 @@ Public Class PhonebookTests
         WriteFiles(Enumerable.Range(0, 450).Select(Function(i) Contact("F" & i, (96171000000L + i).ToString())).ToArray())
         Dim pb As Form = OpenPhonebook()
         Dim grid As UltraGrid = Display(pb, True)
-        Ui(Sub()
-               Part(pb, "TextBoxSelectFrom").Text = "3"
-               Part(pb, "TextBoxTo").Text = "450"
-               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
-               Part(pb, "ToolStripButtonDelete").PerformClick()
-           End Sub, Function(text) "Yes")
+        DeleteRange(pb, "3", "450", Function(text) "Yes")
         Assert.Equal("Are you sure you want to delete these 448 selected record(s) from the list?", Boxes.Single())
         ' Fay and Gus, the last two free rows and every group contact are written back in their places.
         Assert.Equal({"F449", "F448", "Gus", "Fay"}, Where("NO", "NO"))
@@ -322,11 +327,8 @@ Public Class PhonebookTests
                Part(pb, "chkCaseSensitive").Checked = True
                Part(pb, "TextBox1").Text = "F"
                Raise(Part(pb, "TextBox1"), "OnKeyPress", Enter())
-               Part(pb, "TextBoxSelectFrom").Text = "1"
-               Part(pb, "TextBoxTo").Text = "450"
-               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
-               Part(pb, "ToolStripButtonDelete").PerformClick()
-           End Sub, Function(text) "Yes")
+           End Sub)
+        DeleteRange(pb, "1", "450", Function(text) "Yes")
         Assert.Equal({"Gus", "F449"}, Where("NO", "NO"))
         Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
         Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
@@ -339,12 +341,7 @@ Public Class PhonebookTests
         Ui(Sub() Part(pb, "TextBox1").Text = "")
         grid = Display(pb, True)
         Boxes.Clear()
-        Ui(Sub()
-               Part(pb, "TextBoxSelectFrom").Text = "3"
-               Part(pb, "TextBoxTo").Text = "450"
-               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
-               Part(pb, "ToolStripButtonDelete").PerformClick()
-           End Sub, Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
         Assert.Equal(2, Boxes.Count)
         Assert.Equal(453, Where("NO", "NO").Length)
         Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
@@ -361,13 +358,8 @@ Public Class PhonebookTests
         work.Add(hal)
         book.Save(Path.Combine(Files, "PhoneBook.xml"))
         Dim pb As Form = OpenPhonebook()
-        Dim grid As UltraGrid = Display(pb, False, Nothing, "Work")
-        Ui(Sub()
-               Part(pb, "TextBoxSelectFrom").Text = "3"
-               Part(pb, "TextBoxTo").Text = "450"
-               Raise(Part(pb, "TextBoxTo"), "OnKeyPress", Enter())
-               Part(pb, "ToolStripButtonDelete").PerformClick()
-           End Sub, Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        Display(pb, False, Nothing, "Work")
+        DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
         Assert.Equal("Are you sure you want to delete these 448 selected record(s) from the list?", Boxes.First())
         ' The comma in Hal's address fails the rebuild of the kept rows; the subgroup keeps them all.
         Assert.Equal(2, Boxes.Count)
