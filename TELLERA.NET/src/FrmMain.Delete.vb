@@ -108,9 +108,8 @@ Partial Public Class FrmMain
                             node = oDoc.CreateElement("Message")
                             node.SetAttribute("ID", strMsgDetails(0))
                             node.SetAttribute("MessageID", strMsgDetails(1))
-                            ' The stored time is today's date in short format, a space, then the
-                            ' list's time column.
-                            node.SetAttribute("Time", FormatDateTime(Now.Date, vbShortDate) & " " & strMsgDetails(2))
+                            ' The list's time column holds the stored date and time unchanged.
+                            node.SetAttribute("Time", strMsgDetails(2))
                             node.SetAttribute("Mobile", strMsgDetails(3))
                             node.SetAttribute("Units", strMsgDetails(4))
                             node.SetAttribute("Notify", strMsgDetails(5))
@@ -256,9 +255,8 @@ exitif:     Next
                                 node = oDoc.CreateElement("Message")
                                 node.SetAttribute("ID", strMsgDetails(0))
                                 node.SetAttribute("MessageID", strMsgDetails(1))
-                                ' The stored time is today's short date, a space, then the list's
-                                ' time column.
-                                node.SetAttribute("Time", FormatDateTime(Now.Date, vbShortDate) & " " & strMsgDetails(2))
+                                ' The list's time column holds the stored date and time unchanged.
+                                node.SetAttribute("Time", strMsgDetails(2))
                                 node.SetAttribute("Mobile", strMsgDetails(3))
                                 node.SetAttribute("Units", strMsgDetails(4))
                                 node.SetAttribute("Notify", strMsgDetails(5))

@@ -329,7 +329,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Delete_Over500Rows_RebuildsTheOutboxWithTheRest()
-        Save(outbox, Enumerable.Range(1, 502).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))))
+        Save(outbox, Enumerable.Range(1, 503).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))))
         fx.Run(Sub()
                    Item(main.UltraExplorerBar2, "Outbox")
                    For Each i As ListViewItem In C(main, "ListViewMain").Items
@@ -338,7 +338,7 @@ Public Class MainWindowTests
                    C(main, "ToolStripButtonDelete").PerformClick()
                End Sub)
         Dim rest = XDocument.Load(outbox).Descendants("Message").ToList()
-        Assert.Equal({"2026000007|C7", "2026000008|"}, rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value).OrderBy(Function(x) x))
+        Assert.Equal({"2026000007|C7|12/15/2026 10:00:00", "2026000008||12/15/2026 10:00:00"}, rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value).OrderBy(Function(x) x))
         Assert.Equal(2, C(main, "ListViewMain").Items.Count)
     End Sub
 
