@@ -182,7 +182,8 @@ error_handler:
     End Sub
 
     ''' <summary>
-    ''' Copies Files\QuickExclude.xml. This runs when the Quick List box is ticked.
+    ''' Copies Files\QuickExclude.xml, which holds the quick list and the exclude list. This runs
+    ''' when the Quick List or the Exclude box is ticked.
     ''' </summary>
     Private Sub cmdquicklist_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdquicklist.Click
         On Error GoTo error_handler
@@ -338,7 +339,7 @@ error_handler:
             If chkOutbox.Checked Then
                 Call cmdimportoutbox_Click(sender, e)
             End If
-            If chkQuickList.Checked Then
+            If chkQuickList.Checked Or chkExclude.Checked Then
                 Call cmdquicklist_Click(sender, e)
             End If
             If template.Checked Then

@@ -291,6 +291,16 @@ Public Class ImportTests
         Assert.DoesNotContain("Data Imported Successfully!", boxes)
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
         Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
+        ' The exclude list is kept in QuickExclude.xml with the quick list.
+        File.WriteAllText(Path.Combine(old, "Files", "QuickExclude.xml"), "<QuickExclude><ExcludeList /></QuickExclude>")
+        boxes = RunUi(Sub(shown)
+                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
+                          Part(Of TextBox)(form, "TextBoxFullPath").Text = old
+                          Part(Of CheckBox)(form, "chkExclude").Checked = True
+                          Click(form, "butImportOldData")
+                      End Sub)
+        Assert.Contains("Data Imported Successfully!", boxes)
+        Assert.Equal("<QuickExclude><ExcludeList /></QuickExclude>", File.ReadAllText(Path.Combine(Files, "QuickExclude.xml")))
     End Sub
 
     <Fact>
