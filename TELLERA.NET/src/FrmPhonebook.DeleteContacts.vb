@@ -103,10 +103,9 @@ Partial Public Class FrmPhonebook
                                 ' Cells go out in the order 0,1,2,9,7,8,11,3,5,6,4,10,12,13.
                                 ' Position k pairs with placeholder k of the template below,
                                 ' so cell 9 fills "Email" and cell 12 fills the group slot.
-                                ' Cell text is written unchanged, so a comma inside a value
-                                ' becomes one more piece when the line is split again. Only
-                                ' cell 13 is trimmed.
-                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                ' Fields are joined by globalSeparator, so a comma inside a
+                                ' value stays in its field. Only cell 13 is trimmed.
+                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                 myWriter.WriteLine(recordfound)
 
@@ -133,9 +132,9 @@ Partial Public Class FrmPhonebook
                         Dim i As Integer, varArray
                         Dim autostring
                         'Counts how many fields to parse
-                        i = CountWordInString(strRead, ",")
-                        'Split everything just after the comma
-                        varArray = Split(strRead, ",", i + 1)
+                        i = CountWordInString(strRead, globalSeparator)
+                        'Split everything just after the separator
+                        varArray = Split(strRead, globalSeparator, i + 1)
 
                         Dim phrase, buffer As String
                         phrase = ""
@@ -152,11 +151,10 @@ Partial Public Class FrmPhonebook
                         Do While Not strRead Is Nothing
 
                             ' A limit of i + 1 returns at most i + 1 pieces and leaves any
-                            ' further commas inside the last one. With i = 13, a line ending
-                            ' "sub,x" gives piece 13 = "sub,x". A line with fewer pieces than
+                            ' further separators inside the last one. A line with fewer pieces than
                             ' i + 1 makes BufferString(itemIndex) below raise an index error,
                             ' which jumps to err_.
-                            BufferString = Split(strRead, ",", i + 1)
+                            BufferString = Split(strRead, globalSeparator, i + 1)
 
                             phrase = buffer
 
@@ -410,7 +408,7 @@ Partial Public Class FrmPhonebook
 
                                 If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                     myWriter.WriteLine(recordfound)
 
@@ -431,9 +429,9 @@ Partial Public Class FrmPhonebook
                             Dim i As Integer, varArray
                             Dim autostring
                             'Counts how many fields to parse
-                            i = CountWordInString(strRead, ",")
-                            'Split everything just after the comma
-                            varArray = Split(strRead, ",", i + 1)
+                            i = CountWordInString(strRead, globalSeparator)
+                            'Split everything just after the separator
+                            varArray = Split(strRead, globalSeparator, i + 1)
 
                             Dim phrase, buffer As String
                             phrase = ""
@@ -445,7 +443,7 @@ Partial Public Class FrmPhonebook
 
                             Do While Not strRead Is Nothing
 
-                                BufferString = Split(strRead, ",", i + 1)
+                                BufferString = Split(strRead, globalSeparator, i + 1)
 
                                 phrase = buffer
 
@@ -640,7 +638,7 @@ Partial Public Class FrmPhonebook
 
                                     If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                         myWriter.WriteLine(recordfound)
 
@@ -661,9 +659,9 @@ Partial Public Class FrmPhonebook
                                 Dim i As Integer, varArray
                                 Dim autostring
                                 'Counts how many fields to parse
-                                i = CountWordInString(strRead, ",")
-                                'Split everything just after the comma
-                                varArray = Split(strRead, ",", i + 1)
+                                i = CountWordInString(strRead, globalSeparator)
+                                'Split everything just after the separator
+                                varArray = Split(strRead, globalSeparator, i + 1)
 
                                 Dim phrase, buffer As String
                                 phrase = ""
@@ -678,9 +676,9 @@ Partial Public Class FrmPhonebook
 
                                 Do While Not strRead Is Nothing
 
-                                    ' Split with limit i + 1 keeps any extra commas inside the
-                                    ' last piece.
-                                    BufferString = Split(strRead, ",", i + 1)
+                                    ' Split with limit i + 1 keeps any extra separators inside
+                                    ' the last piece.
+                                    BufferString = Split(strRead, globalSeparator, i + 1)
 
                                     phrase = buffer
 
@@ -878,7 +876,7 @@ Partial Public Class FrmPhonebook
 
                                         If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                             myWriter.WriteLine(recordfound)
 
@@ -899,9 +897,9 @@ Partial Public Class FrmPhonebook
                                     Dim i As Integer, varArray
                                     Dim autostring
                                     'Counts how many fields to parse
-                                    i = CountWordInString(strRead, ",")
-                                    'Split everything just after the comma
-                                    varArray = Split(strRead, ",", i + 1)
+                                    i = CountWordInString(strRead, globalSeparator)
+                                    'Split everything just after the separator
+                                    varArray = Split(strRead, globalSeparator, i + 1)
 
                                     Dim phrase, buffer As String
                                     phrase = ""
@@ -913,7 +911,7 @@ Partial Public Class FrmPhonebook
 
                                     Do While Not strRead Is Nothing
 
-                                        BufferString = Split(strRead, ",", i + 1)
+                                        BufferString = Split(strRead, globalSeparator, i + 1)
 
                                         phrase = buffer
 
@@ -1111,7 +1109,7 @@ Partial Public Class FrmPhonebook
 
                                             If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                 myWriter.WriteLine(recordfound)
 
@@ -1132,9 +1130,9 @@ Partial Public Class FrmPhonebook
                                         Dim i As Integer, varArray
                                         Dim autostring
                                         'Counts how many fields to parse
-                                        i = CountWordInString(strRead, ",")
-                                        'Split everything just after the comma
-                                        varArray = Split(strRead, ",", i + 1)
+                                        i = CountWordInString(strRead, globalSeparator)
+                                        'Split everything just after the separator
+                                        varArray = Split(strRead, globalSeparator, i + 1)
 
                                         Dim phrase, buffer As String
                                         phrase = ""
@@ -1146,7 +1144,7 @@ Partial Public Class FrmPhonebook
 
                                         Do While Not strRead Is Nothing
 
-                                            BufferString = Split(strRead, ",", i + 1)
+                                            BufferString = Split(strRead, globalSeparator, i + 1)
 
                                             phrase = buffer
 
@@ -1345,7 +1343,7 @@ Partial Public Class FrmPhonebook
 
                                                 If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                     myWriter.WriteLine(recordfound)
 
@@ -1366,9 +1364,9 @@ Partial Public Class FrmPhonebook
                                             Dim i As Integer, varArray
                                             Dim autostring
                                             'Counts how many fields to parse
-                                            i = CountWordInString(strRead, ",")
-                                            'Split everything just after the comma
-                                            varArray = Split(strRead, ",", i + 1)
+                                            i = CountWordInString(strRead, globalSeparator)
+                                            'Split everything just after the separator
+                                            varArray = Split(strRead, globalSeparator, i + 1)
 
                                             Dim phrase, buffer As String
                                             phrase = ""
@@ -1380,7 +1378,7 @@ Partial Public Class FrmPhonebook
 
                                             Do While Not strRead Is Nothing
 
-                                                BufferString = Split(strRead, ",", i + 1)
+                                                BufferString = Split(strRead, globalSeparator, i + 1)
 
                                                 phrase = buffer
 
@@ -1577,7 +1575,7 @@ Partial Public Class FrmPhonebook
 
                                                     If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                        recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                         myWriter.WriteLine(recordfound)
 
@@ -1598,9 +1596,9 @@ Partial Public Class FrmPhonebook
                                                 Dim i As Integer, varArray
                                                 Dim autostring
                                                 'Counts how many fields to parse
-                                                i = CountWordInString(strRead, ",")
-                                                'Split everything just after the comma
-                                                varArray = Split(strRead, ",", i + 1)
+                                                i = CountWordInString(strRead, globalSeparator)
+                                                'Split everything just after the separator
+                                                varArray = Split(strRead, globalSeparator, i + 1)
 
                                                 Dim phrase, buffer As String
                                                 phrase = ""
@@ -1612,7 +1610,7 @@ Partial Public Class FrmPhonebook
 
                                                 Do While Not strRead Is Nothing
 
-                                                    BufferString = Split(strRead, ",", i + 1)
+                                                    BufferString = Split(strRead, globalSeparator, i + 1)
 
                                                     phrase = buffer
 
@@ -1809,7 +1807,7 @@ Partial Public Class FrmPhonebook
 
                                                         If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                            recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                             myWriter.WriteLine(recordfound)
 
@@ -1830,9 +1828,9 @@ Partial Public Class FrmPhonebook
                                                     Dim i As Integer, varArray
                                                     Dim autostring
                                                     'Counts how many fields to parse
-                                                    i = CountWordInString(strRead, ",")
-                                                    'Split everything just after the comma
-                                                    varArray = Split(strRead, ",", i + 1)
+                                                    i = CountWordInString(strRead, globalSeparator)
+                                                    'Split everything just after the separator
+                                                    varArray = Split(strRead, globalSeparator, i + 1)
 
                                                     Dim phrase, buffer As String
                                                     phrase = ""
@@ -1844,7 +1842,7 @@ Partial Public Class FrmPhonebook
 
                                                     Do While Not strRead Is Nothing
 
-                                                        BufferString = Split(strRead, ",", i + 1)
+                                                        BufferString = Split(strRead, globalSeparator, i + 1)
 
                                                         phrase = buffer
 
@@ -2042,7 +2040,7 @@ Partial Public Class FrmPhonebook
 
                                                             If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                                recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                                 myWriter.WriteLine(recordfound)
 
@@ -2063,9 +2061,9 @@ Partial Public Class FrmPhonebook
                                                         Dim i As Integer, varArray
                                                         Dim autostring
                                                         'Counts how many fields to parse
-                                                        i = CountWordInString(strRead, ",")
-                                                        'Split everything just after the comma
-                                                        varArray = Split(strRead, ",", i + 1)
+                                                        i = CountWordInString(strRead, globalSeparator)
+                                                        'Split everything just after the separator
+                                                        varArray = Split(strRead, globalSeparator, i + 1)
 
                                                         Dim phrase, buffer As String
                                                         phrase = ""
@@ -2077,7 +2075,7 @@ Partial Public Class FrmPhonebook
 
                                                         Do While Not strRead Is Nothing
 
-                                                            BufferString = Split(strRead, ",", i + 1)
+                                                            BufferString = Split(strRead, globalSeparator, i + 1)
 
                                                             phrase = buffer
 
@@ -2275,7 +2273,7 @@ Partial Public Class FrmPhonebook
 
                                                                 If Me.DataGridPhonebook.Rows(itemIndex).Selected = False Then
 
-                                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & "," & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & "," + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + "," + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + "," & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
+                                                                    recordfound = DataGridPhonebook.Rows(itemIndex).Cells(0).Text & globalSeparator & Me.DataGridPhonebook.Rows(itemIndex).Cells(1).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(2).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(9).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(7).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(8).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(11).Text & globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(3).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(5).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(6).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(4).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(10).Text + globalSeparator + DataGridPhonebook.Rows(itemIndex).Cells(12).Text + globalSeparator & Trim(DataGridPhonebook.Rows(itemIndex).Cells(13).Text)
 
                                                                     myWriter.WriteLine(recordfound)
 
@@ -2296,9 +2294,9 @@ Partial Public Class FrmPhonebook
                                                             Dim i As Integer, varArray
                                                             Dim autostring
                                                             'Counts how many fields to parse
-                                                            i = CountWordInString(strRead, ",")
-                                                            'Split everything just after the comma
-                                                            varArray = Split(strRead, ",", i + 1)
+                                                            i = CountWordInString(strRead, globalSeparator)
+                                                            'Split everything just after the separator
+                                                            varArray = Split(strRead, globalSeparator, i + 1)
 
                                                             Dim phrase, buffer As String
                                                             phrase = ""
@@ -2310,7 +2308,7 @@ Partial Public Class FrmPhonebook
 
                                                             Do While Not strRead Is Nothing
 
-                                                                BufferString = Split(strRead, ",", i + 1)
+                                                                BufferString = Split(strRead, globalSeparator, i + 1)
 
                                                                 phrase = buffer
 

@@ -333,8 +333,7 @@ Public Class PhonebookTests
         Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
         Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
 
-        ' A comma in a kept contact's address stops the rebuild with an error: the phonebook keeps
-        ' every contact.
+        ' A kept contact with a comma in its address is written back whole.
         Dim hal As XElement = Contact("Hal", "96170000051")
         hal.@Address = "1, Main Street"
         WriteFiles(Enumerable.Range(0, 450).Select(Function(i) Contact("F" & i, (96171000000L + i).ToString())).Concat({hal}).ToArray())
@@ -342,10 +341,11 @@ Public Class PhonebookTests
         grid = Display(pb, True)
         Boxes.Clear()
         DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
-        Assert.Equal(2, Boxes.Count)
-        Assert.Equal(453, Where("NO", "NO").Length)
-        Assert.Equal({"Ann", "Ben"}, Where("Group1", "Friends"))
-        Assert.Equal({"Ann", "Eve"}, Where("Group2", "Work"))
+        Assert.Equal(1, Boxes.Count)
+        Assert.Equal({"Hal", "F449", "F448", "Gus", "Fay"}, Where("NO", "NO"))
+        Assert.Equal("1, Main Street", Phonebook().Descendants("Contact").Single(Function(c) c.@FN = "Hal").@Address)
+        Assert.Equal({"Ben", "Ann"}, Where("Group1", "Friends"))
+        Assert.Equal({"Eve", "Ann"}, Where("Group2", "Work"))
     End Sub
 
     <Fact>
@@ -359,11 +359,25 @@ Public Class PhonebookTests
         book.Save(Path.Combine(Files, "PhoneBook.xml"))
         Dim pb As Form = OpenPhonebook()
         Display(pb, False, Nothing, "Work")
-        DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        ' The rebuild's scratch file can't be written: the subgroup keeps every contact.
+        Dim scratch As String = Path.Combine(Application.StartupPath, "Text.txt")
+        File.Delete(scratch)
+        Directory.CreateDirectory(scratch)
+        Try
+            DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        Finally
+            Directory.Delete(scratch)
+        End Try
         Assert.Equal("Are you sure you want to delete these 448 selected record(s) from the list?", Boxes.First())
-        ' The comma in Hal's address fails the rebuild of the kept rows; the subgroup keeps them all.
         Assert.Equal(2, Boxes.Count)
         Assert.Equal(453, Where("Group2", "Work").Length)
+        ' Once it can, the kept rows come back, Hal with the comma in his address.
+        Display(pb, False, Nothing, "Work")
+        Boxes.Clear()
+        DeleteRange(pb, "3", "450", Function(text) If(text.StartsWith("Are you sure"), "Yes", Nothing))
+        Assert.Equal(1, Boxes.Count)
+        Assert.Equal(5, Where("Group2", "Work").Length)
+        Assert.Equal("1, Main Street", Phonebook().Descendants("Contact").Single(Function(c) c.@FN = "Hal").@Address)
     End Sub
 
     <Fact>
