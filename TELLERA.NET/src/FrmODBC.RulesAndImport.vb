@@ -488,6 +488,9 @@ err_sub:
                 End If
 
             End If
+            ' Until a row is read, ob holds the template, so a query with no rows still picks the
+            ' section below.
+            ob = Split(strNotesMap, globalSeparator)
 
 
             Dim lstdup As New List(Of String)

@@ -212,7 +212,14 @@ Public Class ImportTests
                               Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
                               AddRule(form, "ButtonAdd", "70", "6", "961")
                               Click(form, "ButtonImport")
+                              ' A query that returns no rows imports none.
+                              Using con As New OdbcConnection("DSN=TelleraMariaDB;Uid=tellera;Pwd=tellera")
+                                  con.Open()
+                                  Call New OdbcCommand("DELETE FROM ImportContacts", con).ExecuteNonQuery()
+                              End Using
+                              Click(form, "ButtonImport")
                           End Sub)
+        Assert.Contains("0 contacts have been imported successfully!" & vbCrLf & "0 duplicated contacts skipped!", boxes)
         Assert.Contains("connection succeeded", boxes)
         Assert.Contains("Please link variables list to columns list then press Import!", boxes)
         Assert.Equal("3  Record(s)", records)
