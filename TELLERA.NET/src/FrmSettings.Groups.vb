@@ -30,10 +30,9 @@ Partial Public Class FrmSettings
             Next
         End If
         For i = 0 To ListViewGroups.Items.Count - 1
-            If boolG Then
-                ' While a group rename is pending, an item of six characters beginning with Group,
-                ' such as Group1, is taken even when not selected. The first item in list order
-                ' that is either such a name or selected is the one renamed.
+            If boolG AndAlso ListViewGroups.Items.Item(i).Selected Then
+                ' While a group rename is pending, the selected item is the one renamed, also when
+                ' it has a placeholder name of six characters beginning with Group, such as Group1.
                 If ListViewGroups.Items.Item(i).Text.Length = 6 Then
                     If ListViewGroups.Items.Item(i).Text.Substring(0, 5) = "Group" Then
                         oldGroupText = ListViewGroups.Items.Item(i).Text

@@ -310,13 +310,17 @@ Public Class SettingsTests
         Assert.False(inBoth("Friends"))
         Assert.True(inBoth("Group1"))
 
+        ' Group3 is renamed while Group2, above it, still has its placeholder name.
         Run(Sub()
-                pick(M(Of ListView)(s, "ListViewGroups"), "Group2")
+                M(Of ListView)(s, "ListViewGroups").SelectedItems.Clear()
+                pick(M(Of ListView)(s, "ListViewGroups"), "Group3")
                 Click(M(Of Button)(s, "ButtonRenameGroup"))
                 M(Of TextBox)(s, "TextBoxNewName").Text = "Work"
                 Click(M(Of Button)(s, "ButtonOk"))
             End Sub)
         Assert.True(inBoth("Work"))
+        Assert.True(inBoth("Group2"))
+        Assert.False(inBoth("Group3"))
         Run(Sub() Click(M(Of Button)(s, "ButtonCancel2")))
         Assert.Equal(before, {File.ReadAllText(Path.Combine(Files, "groups.xml")), File.ReadAllText(Path.Combine(Files, "PhoneBook.xml"))})
     End Sub
