@@ -212,7 +212,14 @@ Public Class ImportTests
                               Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
                               AddRule(form, "ButtonAdd", "70", "6", "961")
                               Click(form, "ButtonImport")
+                              ' A query that returns no rows imports none.
+                              Using con As New OdbcConnection("DSN=TelleraMariaDB;Uid=tellera;Pwd=tellera")
+                                  con.Open()
+                                  Call New OdbcCommand("DELETE FROM ImportContacts", con).ExecuteNonQuery()
+                              End Using
+                              Click(form, "ButtonImport")
                           End Sub)
+        Assert.Contains("0 contacts have been imported successfully!" & vbCrLf & "0 duplicated contacts skipped!", boxes)
         Assert.Contains("connection succeeded", boxes)
         Assert.Contains("Please link variables list to columns list then press Import!", boxes)
         Assert.Equal("3  Record(s)", records)
@@ -291,6 +298,16 @@ Public Class ImportTests
         Assert.DoesNotContain("Data Imported Successfully!", boxes)
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
         Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
+        ' The exclude list is kept in QuickExclude.xml with the quick list.
+        File.WriteAllText(Path.Combine(old, "Files", "QuickExclude.xml"), "<QuickExclude><ExcludeList /></QuickExclude>")
+        boxes = RunUi(Sub(shown)
+                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
+                          Part(Of TextBox)(form, "TextBoxFullPath").Text = old
+                          Part(Of CheckBox)(form, "chkExclude").Checked = True
+                          Click(form, "butImportOldData")
+                      End Sub)
+        Assert.Contains("Data Imported Successfully!", boxes)
+        Assert.Equal("<QuickExclude><ExcludeList /></QuickExclude>", File.ReadAllText(Path.Combine(Files, "QuickExclude.xml")))
     End Sub
 
     <Fact>
