@@ -223,6 +223,9 @@ err_Renamed:
                     End If
                 End If
             End If
+            ' Until a contact is read, tblsplit holds the template, so an empty folder still picks
+            ' the section below.
+            tblsplit = Split(strString, globalSeparator)
 
 
             ' Relies on objoutlook created in Load.

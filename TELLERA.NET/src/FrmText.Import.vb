@@ -97,6 +97,9 @@ Partial Public Class FrmText
                 firstline = "First Name#?#Last Name#?#Mobile Number#?#Email#?#Country#?#DoB#?#Gender#?#Title#?#Business Phone#?#Company#?#Address#?#Fax#?#" & LabelGrp8.Text & "#?#" & ComboBox8.Text
 
             End If
+            ' Until a row is read, strImportRule holds the template, so a file with no rows still
+            ' picks the section below.
+            strImportRule = Split(firstline, globalSeparator)
             Dim list1 As New List(Of String)
             Dim list2 As New List(Of String)
             Dim list3 As New List(Of String)

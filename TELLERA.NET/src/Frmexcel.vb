@@ -596,6 +596,7 @@ L0:
                     ImpostedContact = "First Name#?#Last Name#?#Mobile Number#?#Email#?#Country#?#DoB#?#Gender#?#Title#?#Business Phone#?#Company#?#" & "Address#?#Fax#?#" & LabelGrp8.Text & "#?#" & ComboBox8.Text
                 End If
             End If
+            collapsedecryption = Split(ImpostedContact, globalSeparator)
             Dim listofnumber As New List(Of String)
             Dim listofnumberToaddToThePhonebook As New List(Of String)
             Dim listofnumberToaddToThePhonebook1 As New List(Of String)
@@ -632,8 +633,7 @@ L0:
                         Next
                         ' After the loop collapsedecryption holds the last row's fields. Only
                         ' indexes 12 and 13 are read from it below, and those are the same for
-                        ' every row. With no data rows it stays Nothing and the code after the
-                        ' loop fails into the Catch.
+                        ' every row. With no data rows it keeps the template's fields.
                         collapsedecryption = Split(strDesignPath, globalSeparator)
                         listofnumber.Add(strDesignPath.ToString)
                         numberexist = collapsedecryption(2).ToString
