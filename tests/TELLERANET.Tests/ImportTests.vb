@@ -51,6 +51,17 @@ Public Class ImportTests
         Return Application.OpenForms.Cast(Of Form)().Last(Function(f) f.GetType().Name = formName)
     End Function
 
+    ''' <summary>Opens the text-file import on a comma-separated file and maps Name and Phone.</summary>
+    Private Shared Function OpenTextFile(csv As String) As Form
+        Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
+        Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
+        Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
+        Click(form, "ButtonRefresh")
+        Map(form, "First Name", "Name", "ButtonForward")
+        Map(form, "Mobile Number", "Phone", "ButtonForward")
+        Return form
+    End Function
+
     ''' <summary>Runs job on an STA thread of its own and returns the texts of the message boxes it showed.</summary>
     Private Shared Function RunUi(job As Action(Of List(Of String))) As List(Of String)
         Dim shown As New List(Of String)
@@ -157,12 +168,7 @@ Public Class ImportTests
         File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456", "Bob,70654321", "Oldie,70999999"})
         Dim imported As XElement = Nothing
         Dim boxes = RunUi(Sub(shown)
-                              Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
-                              Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
-                              Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
-                              Click(form, "ButtonRefresh")
-                              Map(form, "First Name", "Name", "ButtonForward")
-                              Map(form, "Mobile Number", "Phone", "ButtonForward")
+                              Dim form As Form = OpenTextFile(csv)
                               Part(Of CheckBox)(form, "CheckBox1").Checked = True
                               Part(Of ComboBox)(form, "ComboBox2").SelectedItem = "Work"
                               AddRule(form, "ButtonAddRule", "70", "6", "+961")
@@ -355,12 +361,7 @@ Public Class ImportTests
         File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456"})
         Dim enabled As New List(Of Boolean)
         RunUi(Sub(shown)
-                  Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
-                  Part(Of TextBox)(form, "TextBoxFullPath").Text = csv
-                  Part(Of TextBox)(form, "TextBoxSeparator").Text = ","
-                  Click(form, "ButtonRefresh")
-                  Map(form, "First Name", "Name", "ButtonForward")
-                  Map(form, "Mobile Number", "Phone", "ButtonForward")
+                  Dim form As Form = OpenTextFile(csv)
                   Part(Of ListView)(form, "ListViewVarcol").Items(1).Selected = True
                   Click(form, "ButtonBackward")
                   enabled.Add(Part(Of Button)(form, "ButtonImport").Enabled)
