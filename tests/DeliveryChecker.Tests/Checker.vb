@@ -135,11 +135,17 @@ Public NotInheritable Class Checker
         End Using
     End Function
 
-    ''' <summary>Polls the condition until it holds or the seconds run out; returns its last value.</summary>
+    ''' <summary>
+    ''' Polls the condition until it holds or the seconds run out; returns its last value. A file the
+    ''' program is still writing (empty or cut short) counts as the condition not holding yet.
+    ''' </summary>
     Public Shared Function WaitFor(condition As Func(Of Boolean), seconds As Integer) As Boolean
         Dim until As Date = Date.Now.AddSeconds(seconds)
         Do
-            If condition() Then Return True
+            Try
+                If condition() Then Return True
+            Catch ex As Exception When TypeOf ex Is XmlException OrElse TypeOf ex Is IOException
+            End Try
             If Date.Now > until Then Return False
             Thread.Sleep(250)
         Loop
