@@ -602,14 +602,6 @@ Partial Public Class FrmMain
                                     CLSEVENT.SaveXMLMessage(strALLMESSAGES, strXMLMessagePath)
 
                                     CLSEVENT2.DeleteXMLNode(strXMLMessageOutboxPath, CInt(strAllIDs))
-
-                                    clickoutbox()
-
-                                    FrmProgressBar.ProgressBarBrowser.Value = 6
-
-                                    FrmProgressBar.ButtonClose.Enabled = True
-
-                                    Exit Sub
                                 Else
                                     boolSubmissionFailed = True
 
@@ -971,6 +963,8 @@ Partial Public Class FrmMain
                         strAllport = Nothing
                         strAllGSM = Nothing
                         strsms_type_id = Nothing
+                        strAllCampaign = ""
+                        strAllMobileCount = ""
 
                         intSubmitted = 0
                     Else
@@ -1460,14 +1454,7 @@ Partial Public Class FrmMain
                                 CLSEVENT.SaveXMLMessage(strALLMESSAGES, strXMLMessagePath)
 
                                 CLSEVENT2.DeleteXMLNode(strXMLMessageOutboxPath, CInt(strID))
-
-                                clickoutbox()
-
-                                FrmProgressBar.ProgressBarBrowser.Value = 6
-
-                                FrmProgressBar.ButtonClose.Enabled = True
-
-                                Exit Sub
+                                Continue For
                             Else
                                 boolSubmissionFailed = True
 

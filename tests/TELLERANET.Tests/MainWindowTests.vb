@@ -271,11 +271,12 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SendFromList_SendsEveryKindAndMovesThemToHistory()
-        Save(outbox, {Msg(11, "96171000011"), Msg(12, "96171000012,96171000013"), Msg(13, "96171000014", Date.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm")),
-                      Msg(14, "96171000015", campaign:="C1"), Msg(15, "96171000016")})
+        Save(outbox, {Msg(11, "96171000011"), Msg(16, "96171000017,96171000018", campaign:="C2"), Msg(12, "96171000012,96171000013"),
+                      Msg(13, "96171000014", Date.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm")), Msg(14, "96171000015", campaign:="C1"), Msg(15, "96171000016")})
         Dim before As Long = Units()
-        ' The SOAP kinds in one go, then the campaign row, which goes alone through the REST API.
-        For Each selected As String() In {New String() {"11", "12", "13"}, New String() {"14"}}
+        ' A campaign row goes through the REST API, and the rows selected with it still go out after
+        ' it: a lone campaign row with a scheduled one, then a campaign broadcast ahead of a broadcast.
+        For Each selected As String() In {New String() {"14", "13"}, New String() {"16", "12", "11"}}
             fx.Run(Sub()
                        Item(main.UltraExplorerBar2, "Outbox")
                        For Each i As ListViewItem In C(main, "ListViewMain").Items
@@ -285,10 +286,10 @@ Public Class MainWindowTests
                        D("FrmProgressBar").Close()
                    End Sub)
         Next
-        Assert.Equal(5, before - Units())
+        Assert.Equal(7, before - Units())
         Assert.Equal({"2026000015"}, Ids(outbox, "NotSent"))
         Dim sent = Directory.GetFiles(fx.Files, "SmsHistory*").SelectMany(Function(f) Ids(f)).Concat(Ids(outbox, "Sent"))
-        Assert.Subset(New HashSet(Of String)(sent), New HashSet(Of String)({"2026000011", "2026000012", "2026000013", "2026000014"}))
+        Assert.Subset(New HashSet(Of String)(sent), New HashSet(Of String)({"2026000011", "2026000012", "2026000013", "2026000014", "2026000016"}))
     End Sub
 
     <Fact>
