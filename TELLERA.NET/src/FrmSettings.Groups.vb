@@ -20,8 +20,9 @@ Partial Public Class FrmSettings
         ' Any error is shown, logged through StoreError, and ends the routine.
         On Error GoTo errorHandler
         Dim i As Integer
-        ' The duplicate check runs only when no group rename is pending.
-        If Not boolG Then
+        ' The duplicate check runs while a group rename is pending. On the Rename button's pass the
+        ' new name is still empty and matches no group; on OK's pass a clash leaves newGroupText empty.
+        If boolG Then
             For i = 0 To ListViewGroups.Items.Count - 1
                 If TextBoxNewName.Text = ListViewGroups.Items.Item(i).Text Then
                     MsgBox("This Group already exists, choose a different one!")
@@ -85,8 +86,8 @@ errorHandler:
         ElseIf boolS Then
             Call ButtonRenameS()
         End If
-        ' In VB a String compared with Nothing is compared with "", so an empty new name also
-        ' takes the Else branch, where the blanked list item gets its old name back.
+        ' In VB a String compared with Nothing is compared with "", so an empty new name, as a
+        ' refused one is, takes the Else branch, where the blanked list item gets its old name back.
         If newGroupText <> Nothing Then
             CLSEVENT3.RenameXMLElement(strPhoneBookPath, newGroupText, oldGroupTextbackup)
             CLSEVENT3.RenamegroupXMLElement(strgroupsname, newGroupText, oldGroupTextbackup)
@@ -111,6 +112,8 @@ errorHandler:
             ListViewGroups.Items.Add(xel.LocalName)
         Next
 
+        ' A refused name left newGroupText empty: nothing was renamed, so no contact is changed.
+        If newGroupText = Nothing Then boolG = False : boolS = False
         ' This has to run after RenameXMLElement, because contacts are looked up under the new
         ' group name. Only the subgroups currently listed are visited, and only contacts that
         ' already carry an InGroup value are changed.
@@ -257,9 +260,9 @@ errorHandler:
     Sub ButtonRenameS()
         On Error GoTo errorHandler
         Dim i As Integer
-        ' The duplicate check runs only when no subgroup rename is pending. On a clash, blanked
-        ' items get oldGroupTextbackup back.
-        If Not boolS Then
+        ' The duplicate check runs while a subgroup rename is pending, as for groups. On a clash,
+        ' blanked items get oldGroupTextbackup back.
+        If boolS Then
             For i = 0 To ListViewSubgroups.Items.Count - 1
                 If TextBoxNewName.Text = ListViewSubgroups.Items.Item(i).Text Then
                     MsgBox("This SubGroup already exists, choose a different Name!")

@@ -321,6 +321,16 @@ Public Class SettingsTests
         Assert.True(inBoth("Work"))
         Assert.True(inBoth("Group2"))
         Assert.False(inBoth("Group3"))
+
+        ' A name another group has is refused, and the group keeps its own.
+        Assert.Contains("This Group already exists, choose a different one!", Run(Sub()
+                                                                                       pick(M(Of ListView)(s, "ListViewGroups"), "Group2")
+                                                                                       Click(M(Of Button)(s, "ButtonRenameGroup"))
+                                                                                       M(Of TextBox)(s, "TextBoxNewName").Text = "Work"
+                                                                                       Click(M(Of Button)(s, "ButtonOk"))
+                                                                                   End Sub))
+        Assert.True(inBoth("Group2"))
+        Assert.Equal(1, Doc("groups.xml").Element("Groups").Elements("Work").Count())
         Run(Sub() Click(M(Of Button)(s, "ButtonCancel2")))
         Assert.Equal(before, {File.ReadAllText(Path.Combine(Files, "groups.xml")), File.ReadAllText(Path.Combine(Files, "PhoneBook.xml"))})
     End Sub
@@ -347,6 +357,22 @@ Public Class SettingsTests
                 M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
                 Click(M(Of Button)(s, "ButtonOk"))
             End Sub)
+        For Each f As String In {"groups.xml", "PhoneBook.xml"}
+            Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
+        Next
+
+        ' A name another subgroup of the group has is refused, and the subgroup keeps its own.
+        Assert.Contains("This SubGroup already exists, choose a different Name!", Run(Sub()
+                                                                                          pick("ListViewGroups", "Sports")
+                                                                                          M(Of TextBox)(s, "TextBoxNewSub").Text = "Kids"
+                                                                                          Click(M(Of Button)(s, "ButtonAddSub"))
+                                                                                          pick("ListViewSubgroups", "Kids")
+                                                                                          Click(M(Of Button)(s, "ButtonRenameSub"))
+                                                                                          M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
+                                                                                          Click(M(Of Button)(s, "ButtonOk"))
+                                                                                          pick("ListViewSubgroups", "Kids")
+                                                                                          Click(M(Of Button)(s, "ButtonDeleteSub"))
+                                                                                      End Sub))
         For Each f As String In {"groups.xml", "PhoneBook.xml"}
             Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
         Next
