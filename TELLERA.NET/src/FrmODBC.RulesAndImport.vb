@@ -732,9 +732,9 @@ jumpup:
                 Dim FILE_NAME As IO.StreamReader = IO.File.OpenText(strPhoneBookPathTemp)
 
 
-                ' Append mode adds to any Temp2 left from an earlier run, so Temp2 must not exist
-                ' when this starts.
-                Dim FILE_NAMEW As IO.StreamWriter = New IO.StreamWriter(strPhoneBookPathTemp2, True)
+                ' A new Temp2 is started, so one left from an import that failed midway is overwritten;
+                ' the writer below appends the Groups to it.
+                Dim FILE_NAMEW As IO.StreamWriter = New IO.StreamWriter(strPhoneBookPathTemp2, False)
                 Dim INPUT As String = ""
                 INPUT = FILE_NAME.ReadLine
 

@@ -575,9 +575,9 @@ err_Renamed:
                 inp = Nothing
                 'Re-add the closing root tag so the xml will be valid.
                 instr = File.OpenText(strPhoneBookPathTemp)
-                ' Opened for appending, so strPhoneBookPathTemp2 must not exist beforehand. The
+                ' Started anew, so a strPhoneBookPathTemp2 left from a failed import is overwritten. The
                 ' root is written without its closing tag so the Groups fragment can follow.
-                outstr = New StreamWriter(strPhoneBookPathTemp2, True)
+                outstr = New StreamWriter(strPhoneBookPathTemp2, False)
                 Dim t As String = ""
                 t = (instr.ReadLine)
                 Do Until t Is Nothing

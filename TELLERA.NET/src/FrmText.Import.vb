@@ -349,9 +349,9 @@ Partial Public Class FrmText
                 ' root open so Groups can follow. The match needs the closing root tag alone at
                 ' the start of its line, as XDocument.Save writes it.
                 Dim sr As StreamReader = File.OpenText(strPhoneBookPathTemp)
-                ' This writer and the one below both open Temp2 in append mode, so the Groups
-                ' content lands after the FreeContacts content.
-                Dim sw As StreamWriter = New StreamWriter(strPhoneBookPathTemp2, True)
+                ' This writer starts Temp2 anew, so one left from a failed import is overwritten, and
+                ' the one below appends, so the Groups content lands after the FreeContacts content.
+                Dim sw As StreamWriter = New StreamWriter(strPhoneBookPathTemp2, False)
                 Dim s1 As String = ""
                 s1 = sr.ReadLine()
                 Do While Not (s1 Is Nothing)

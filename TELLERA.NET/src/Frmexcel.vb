@@ -900,9 +900,9 @@ ReleaseSource:
                 ' Groups, then a new closing tag. Only FreeContacts and Groups reach the result;
                 ' any other child of Phonebook is left out.
                 Dim objStreamReader As StreamReader = File.OpenText(strPhoneBookPathTemp)
-                ' The writer opens in append mode, so anything already at strPhoneBookPathTemp2
-                ' stays at the front of the result.
-                Dim objStreamWriter As New StreamWriter(strPhoneBookPathTemp2, True)
+                ' The writer starts the file anew, so nothing left at strPhoneBookPathTemp2 from a
+                ' failed import stays at the front of the result.
+                Dim objStreamWriter As New StreamWriter(strPhoneBookPathTemp2, False)
 
 
                 Dim recordTemp As String = ""

@@ -136,6 +136,8 @@ Public Class ImportTests
         NewFiles()
         Dim csv As String = Path.Combine(Temp, "tellera-import.csv")
         File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456", "Bob,123", "Dan,70-123456", "Oldie,70999999"})
+        ' What an import that failed midway leaves behind.
+        File.WriteAllText(Path.Combine(Files, "PhoneBookTemp2.xml"), "<Phonebook><FreeContacts>")
         Dim boxes = RunUi(Sub(shown)
                               Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
                               Part(Of TextBox)(form, "TextBoxFullPath").Text = Path.Combine(Temp, "missing.csv")
