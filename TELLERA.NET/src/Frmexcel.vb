@@ -417,11 +417,11 @@ L0:
         On Error GoTo L0
         varindex1 = e.Item.Index
         Dim i As Integer
-        ' VarItem1 takes the text of the last checked item after the one that raised the event,
+        ' VarItem1 takes the text of the last checked item up to the one that raised the event,
         ' and keeps its old value when there is none. Only items with that text stay checked.
         For i = 0 To ListViewVariables.Items.Count - 1
             If ListViewVariables.Items(i).Checked = True Then
-                If varindex1 >= ListViewVariables.Items(i).Index Then
+                If varindex1 < ListViewVariables.Items(i).Index Then
                 Else
                     VarItem1 = ListViewVariables.Items(i).Text
                 End If
@@ -449,7 +449,7 @@ L0:
         ' columns.
         For i = 0 To ListViewColumns.Items.Count - 1
             If ListViewColumns.Items(i).Checked = True Then
-                If varindex2 >= ListViewColumns.Items(i).Index Then
+                If varindex2 < ListViewColumns.Items(i).Index Then
                 Else
                     VarItem2 = ListViewColumns.Items(i).Text
                 End If

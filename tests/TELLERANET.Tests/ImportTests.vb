@@ -189,6 +189,19 @@ Public Class ImportTests
         Assert.Equal({"2 contacts have been imported successfully!" & vbNewLine & "1 duplicated contacts skipped!"}, boxes.Where(Function(b) b.Contains("imported successfully")))
     End Sub
 
+    ' The sheet's columns come through OLE DB, which Mono lacks; the variables are the form's own.
+    <Fact>
+    Public Sub ExcelFile_TicksOneVariableAtATime()
+        NewFiles()
+        RunUi(Sub(shown)
+                  Dim variables = Part(Of ListView)(Open("ExcelFileToolStripMenuItem", "Frmexcel"), "ListViewVariables").Items.Cast(Of ListViewItem)()
+                  variables.First(Function(i) i.Text = "Mobile Number").Checked = True
+                  Assert.Equal({"Mobile Number"}, variables.Where(Function(i) i.Checked).Select(Function(i) i.Text))
+                  variables.First(Function(i) i.Text = "First Name").Checked = True
+                  Assert.Equal({"First Name"}, variables.Where(Function(i) i.Checked).Select(Function(i) i.Text))
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub Odbc_ImportsATableIntoTheChosenSubgroup()
         NewFilesWithFamily()
