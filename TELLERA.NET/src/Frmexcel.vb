@@ -1375,7 +1375,7 @@ SubGroupCopied:
                                 ' overwritten.
                                 .ListViewLinkVar.Items(searchindex).SubItems(1).Text = "Excel"
                                 .ListViewLinkVar.Items(searchindex).SubItems(2).Text = ConnectionStringTemplate
-                                .ListViewLinkVar.Items(searchindex).SubItems(3).Text = txtquery.Text
+                                .ListViewLinkVar.Items(searchindex).SubItems(3).Text = ConnectionQueryTemplate
                                 .ListViewLinkVar.Items(searchindex).SubItems(4).Text = ListViewVarcol.Items(searchindex1).SubItems(0).Text
                             End If
                         End If
@@ -1383,7 +1383,7 @@ SubGroupCopied:
                             If booleditTemplate = False Then
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(0).Text = "Excel"
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(1).Text = ConnectionStringTemplate
-                                .ListViewLinkVar.Items(searchindex).SubItems.Add(2).Text = ConnectionQueryTemplate
+                                .ListViewLinkVar.Items(searchindex).SubItems.Add(2).Text = txtquery.Text
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(3).Text = ListViewVarcol.Items(searchindex1).SubItems(0).Text
                             Else
 
