@@ -61,7 +61,8 @@ Partial Public Class FrmMain
 
                         ' The old file is deleted first, and the next two calls rebuild it at the
                         ' same path. The result must have a Messages element under the root, or
-                        ' the AppendChild below fails.
+                        ' the AppendChild below fails. Its messages are kept for their stored text.
+                        Dim oldOutbox As XDocument = XDocument.Load(strXMLMessageOutboxPath)
                         Kill(strXMLMessageOutboxPath)
                         CLSEVENT2.SaveXMLMessage(strmessagesample, strXMLMessageOutboxPath)
                         CLSEVENT2.DeleteXMLNode(strXMLMessageOutboxPath, 1)
@@ -115,9 +116,9 @@ Partial Public Class FrmMain
                             node.SetAttribute("Notify", strMsgDetails(5))
                             node.SetAttribute("SenderID", strMsgDetails(6))
                             node.SetAttribute("SmsType", strMsgDetails(7))
-                            ' The list shows messages with "#@#" removed and trimmed, so rows
-                            ' rebuilt here store that cleaned text.
-                            node.SetAttribute("Message", strMsgDetails(8))
+                            ' The list may show a message with "#@#" removed and trimmed, so the
+                            ' stored text is taken from the old file.
+                            node.SetAttribute("Message", oldOutbox.Descendants("Message").First(Function(m) m.Attribute("ID").Value = strMsgDetails(0)).Attribute("Message").Value)
                             node.SetAttribute("ScheduleDate", strMsgDetails(9))
                             node.SetAttribute("UniCodee", strMsgDetails(10))
                             node.SetAttribute("Personalize", strMsgDetails(11))

@@ -330,16 +330,22 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Delete_Over500Rows_RebuildsTheOutboxWithTheRest()
-        Save(outbox, Enumerable.Range(1, 503).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))))
+        Dim messages = Enumerable.Range(1, 503).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))).ToList()
+        ' The other design's outbox list shows a message without its "#@#" marker; the file keeps it.
+        messages(7).SetAttributeValue("Message", "hello 8#@#")
+        Save(outbox, messages)
         fx.Run(Sub()
-                   Item(main.UltraExplorerBar2, "Outbox")
+                   C(main, "SilverGreyToolStripMenuItem").PerformClick()
+                   Item(main.UltraExplorerBar1, "Outbox")
                    For Each i As ListViewItem In C(main, "ListViewMain").Items
                        i.Selected = i.Text <> "7" AndAlso i.Text <> "8"
                    Next
                    C(main, "ToolStripButtonDelete").PerformClick()
+                   C(main, "OriginalToolStripMenuItem").PerformClick()
                End Sub)
         Dim rest = XDocument.Load(outbox).Descendants("Message").ToList()
-        Assert.Equal({"2026000007|C7|12/15/2026 10:00:00", "2026000008||12/15/2026 10:00:00"}, rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value).OrderBy(Function(x) x))
+        Assert.Equal({"2026000007|C7|12/15/2026 10:00:00|hello 7", "2026000008||12/15/2026 10:00:00|hello 8#@#"},
+                     rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value & "|" & m.Attribute("Message").Value).OrderBy(Function(x) x))
         Assert.Equal(2, C(main, "ListViewMain").Items.Count)
     End Sub
 
