@@ -208,6 +208,7 @@ Public Class FrmDeliveryChecker
                                                     End If
                                                     myreader.Close()
                                                     ReadHistoryCommand.Dispose()
+                                                    ReadHistoryConnection.Close()
                                                 Else
                                                     bNewMobileRecord = False
                                                 End If
@@ -328,6 +329,7 @@ Public Class FrmDeliveryChecker
                                                             End If
                                                             readerhistory.Close()
                                                             UpdateCommand.Dispose()
+                                                            ConnectionHistory.Close()
                                                         End While
                                                     End If
                                                 End Using
