@@ -35,7 +35,7 @@ namespace UpgradeToolBase
 		}
 
 		/// <summary>
-		/// Any failure is swallowed and isOpen stays false, so a later Close does nothing.
+		/// Any failure is swallowed and isOpen stays false, so a later Write or Close does nothing.
 		/// </summary>
 		public void Open()
 		{
@@ -58,9 +58,8 @@ namespace UpgradeToolBase
                 {
                     loggerFile = new FileStream(filename, FileMode.OpenOrCreate, FileAccess.Write);
                 }
-                this.Write("\r\n----------- " + SR.GetString("Logger_DateTime") + " : " + System.DateTime.Now + "-----------\r\n");
-
 				this.isOpen = true;
+                this.Write("\r\n----------- " + SR.GetString("Logger_DateTime") + " : " + System.DateTime.Now + "-----------\r\n");
 			}
 			catch(Exception)
 			{
@@ -79,6 +78,8 @@ namespace UpgradeToolBase
 
 		public void Write(string str)
 		{
+			if(this.isOpen == false)
+				return;
 			// ASCII encoding turns every non-ASCII character into '?'.
 			ASCIIEncoding encoding = new ASCIIEncoding();
 			byte[] buffer = encoding.GetBytes(str);
@@ -88,6 +89,8 @@ namespace UpgradeToolBase
 
 		public void Write(string oldValue, string newValue, bool isAssembly)
 		{
+			if(this.isOpen == false)
+				return;
 			ASCIIEncoding encoding = new ASCIIEncoding();
 			byte[] buffer;
 

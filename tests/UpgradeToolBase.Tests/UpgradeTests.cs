@@ -170,6 +170,18 @@ namespace UpgradeToolBaseTests
 		}
 
 		[Fact]
+		public void ALogFileThatCannotBeOpenedDoesNotStopTheUpgrade()
+		{
+			using (Sample sample = new Sample())
+			{
+				Directory.CreateDirectory(Path.Combine(sample.LogDir, "ProjectUpgradeLog.txt"));
+				Assert.Equal(0, new CommandLine(true, sample.LogDir).processCommandLine(sample.Args()));
+				Assert.Contains(".WebUI.Grid.v9.1, Version=9.1.20091.1,", sample.Read("Web/Web.csproj"));
+				Assert.Contains(".Win.Grid.v9.1\"", sample.Read("Win/Win.vbproj"));
+			}
+		}
+
+		[Fact]
 		public void WebConfigGetsEachPageAssemblyAndKeepsRegistrationsWithNoNewAssembly()
 		{
 			using (Sample sample = new Sample())
