@@ -898,7 +898,14 @@ namespace AlviMex
                 }
                 else
                 {
-                    // item being moved from another task list...
+                    // item being moved from another task list, which first gives up the item,
+                    // its click hook and its gap...
+                    if (_LastItemAffected.Parent != null)
+                    {
+                        aiTaskList source = (aiTaskList)_LastItemAffected.Parent.Parent.Parent.Parent;
+                        _LastItemAffected.TaskItemClick -= new aiTaskItem.TaskItemClickHandler(source.TaskItemClick);
+                        source.RemoveItemFromList(0, _LastItemAffected);
+                    }
                     int pp = taskPanel.Controls.Count;
                     Panel bp = CreateBufferPanel();
                     taskPanel.Controls.Add(_LastItemAffected);

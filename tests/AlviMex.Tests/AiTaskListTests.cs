@@ -123,6 +123,27 @@ namespace AlviMex.Tests
         }
 
         [Fact]
+        public void DropFromAnotherListMovesTheItemOutOfThatList()
+        {
+            aiTaskList from = NewList("a", "b", "c"), to = NewList("x");
+            aiTaskItem b = from.GetTaskItem(1), x = to.GetTaskItem(0);
+            Panel fromPanel = (Panel)b.Parent, toPanel = (Panel)x.Parent;
+            bool clicked = false;
+            from.TaskListClick += (s, e, a) => clicked = true;
+            System.Drawing.Point p = toPanel.PointToScreen(new System.Drawing.Point(1, x.Top - 1));
+
+            Host.Raise(toPanel, "OnDragDrop", new DragEventArgs(new DataObject(b), 0, p.X, p.Y, DragDropEffects.All, DragDropEffects.Move));
+
+            Assert.Equal("b,x", Order(to));
+            Assert.Equal("a,c", Order(from));
+            Assert.Equal(5, fromPanel.Controls.Count);
+            Host.Click(b, MouseButtons.Left);
+            Assert.False(clicked);
+            from.RemoveTaskItem(0);
+            Assert.Equal("c", Order(from));
+        }
+
+        [Fact]
         public void WithReorderOffAnOutsideObjectIsStillDroppedButATaskItemIsNot()
         {
             aiTaskList list = NewList("a", "b", "c");
