@@ -173,10 +173,9 @@ Public Class FrmDeliveryChecker
                                         Connection.Open()
                                         Using Command As New SqlCommand(strQ, Connection)
                                             Command.Parameters.AddWithValue("@MessageId", strMessageId)
-                                            ' The cutoff is passed as text in the current
-                                            ' culture's date format, so the comparison depends
-                                            ' on SQL Server parsing that string.
-                                            Command.Parameters.AddWithValue("@Time", CStr(Date.Now.AddDays(-10)))
+                                            ' The cutoff is passed as a date, so no date text
+                                            ' is parsed in either culture.
+                                            Command.Parameters.AddWithValue("@Time", Date.Now.AddDays(-10))
                                             Using myreaders As SqlDataReader = Command.ExecuteReader
                                                 If (myreaders.Read()) Then
                                                     Dim strReadHistory As String = "Select Messageid from SMS_DeliveryReport where MessageId= @MessageId and Mobile= @Mobile"
@@ -286,7 +285,7 @@ Public Class FrmDeliveryChecker
                                         Using Connection As New SqlConnection(ConnectionString)
                                             Connection.Open()
                                             Using Command As New SqlCommand(strSelect, Connection)
-                                                Command.Parameters.AddWithValue("@Time", CStr(Date.Now.AddDays(-10)))
+                                                Command.Parameters.AddWithValue("@Time", Date.Now.AddDays(-10))
                                                 Using myreader As SqlDataReader = Command.ExecuteReader
                                                     If myreader.HasRows Then
                                                         While myreader.Read()
