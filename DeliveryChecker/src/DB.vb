@@ -323,7 +323,7 @@ Module DB
 
             Return DBcmd.ExecuteReader
 
-        Catch myORAException As OracleClient.OracleException
+        Catch ex As Exception
             FrmDeliveryChecker.StoreError("GetdrORA : While executing Query:" & strQuery & " : " & Err.Description.ToString())
             DBcnn.Close()
             Return Nothing
@@ -348,7 +348,7 @@ Module DB
 
             Return DBcmd.ExecuteReader
 
-        Catch myOLEException As OleDbException
+        Catch ex As Exception
             FrmDeliveryChecker.StoreError("GetdrOleDB : While executing Query:" & strQuery & " : " & Err.Description.ToString())
             DBcnn.Close()
             Return Nothing
