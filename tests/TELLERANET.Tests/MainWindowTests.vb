@@ -330,19 +330,21 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Delete_Over500Rows_RebuildsTheOutboxWithTheRest()
-        Dim messages = Enumerable.Range(1, 503).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))).ToList()
-        ' The other design's outbox list shows a message without its "#@#" marker; the file keeps it.
+        Dim messages = Enumerable.Range(1, 1004).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))).ToList()
         messages(7).SetAttributeValue("Message", "hello 8#@#")
         Save(outbox, messages)
+        Dim deleteRows As Action(Of Func(Of ListViewItem, Boolean)) = Sub(picked)
+                                                                         For Each i As ListViewItem In C(main, "ListViewMain").Items
+                                                                             i.Selected = picked(i)
+                                                                         Next
+                                                                         C(main, "ToolStripButtonDelete").PerformClick()
+                                                                     End Sub
         fx.Run(Sub()
-                   C(main, "SilverGreyToolStripMenuItem").PerformClick()
-                   Item(main.UltraExplorerBar1, "Outbox")
-                   For Each i As ListViewItem In C(main, "ListViewMain").Items
-                       i.Selected = i.Text <> "7" AndAlso i.Text <> "8"
-                   Next
-                   C(main, "ToolStripButtonDelete").PerformClick()
-                   C(main, "OriginalToolStripMenuItem").PerformClick()
+                   Item(main.UltraExplorerBar2, "Outbox")
+                   deleteRows(Function(i) CInt(i.Text) > 503)
                End Sub)
+        ' The list reloaded after that bulk delete shows message 8 without its "#@#" marker; the file keeps it.
+        fx.Run(Sub() deleteRows(Function(i) i.Text <> "7" AndAlso i.Text <> "8"))
         Dim rest = XDocument.Load(outbox).Descendants("Message").ToList()
         Assert.Equal({"2026000007|C7|12/15/2026 10:00:00|hello 7", "2026000008||12/15/2026 10:00:00|hello 8#@#"},
                      rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value & "|" & m.Attribute("Message").Value).OrderBy(Function(x) x))
