@@ -417,11 +417,11 @@ L0:
         On Error GoTo L0
         varindex1 = e.Item.Index
         Dim i As Integer
-        ' VarItem1 takes the text of the last checked item after the one that raised the event,
+        ' VarItem1 takes the text of the last checked item up to the one that raised the event,
         ' and keeps its old value when there is none. Only items with that text stay checked.
         For i = 0 To ListViewVariables.Items.Count - 1
             If ListViewVariables.Items(i).Checked = True Then
-                If varindex1 >= ListViewVariables.Items(i).Index Then
+                If varindex1 < ListViewVariables.Items(i).Index Then
                 Else
                     VarItem1 = ListViewVariables.Items(i).Text
                 End If
@@ -449,7 +449,7 @@ L0:
         ' columns.
         For i = 0 To ListViewColumns.Items.Count - 1
             If ListViewColumns.Items(i).Checked = True Then
-                If varindex2 >= ListViewColumns.Items(i).Index Then
+                If varindex2 < ListViewColumns.Items(i).Index Then
                 Else
                     VarItem2 = ListViewColumns.Items(i).Text
                 End If
@@ -900,9 +900,9 @@ ReleaseSource:
                 ' Groups, then a new closing tag. Only FreeContacts and Groups reach the result;
                 ' any other child of Phonebook is left out.
                 Dim objStreamReader As StreamReader = File.OpenText(strPhoneBookPathTemp)
-                ' The writer opens in append mode, so anything already at strPhoneBookPathTemp2
-                ' stays at the front of the result.
-                Dim objStreamWriter As New StreamWriter(strPhoneBookPathTemp2, True)
+                ' The writer starts the file anew, so nothing left at strPhoneBookPathTemp2 from a
+                ' failed import stays at the front of the result.
+                Dim objStreamWriter As New StreamWriter(strPhoneBookPathTemp2, False)
 
 
                 Dim recordTemp As String = ""
@@ -1375,7 +1375,7 @@ SubGroupCopied:
                                 ' overwritten.
                                 .ListViewLinkVar.Items(searchindex).SubItems(1).Text = "Excel"
                                 .ListViewLinkVar.Items(searchindex).SubItems(2).Text = ConnectionStringTemplate
-                                .ListViewLinkVar.Items(searchindex).SubItems(3).Text = txtquery.Text
+                                .ListViewLinkVar.Items(searchindex).SubItems(3).Text = ConnectionQueryTemplate
                                 .ListViewLinkVar.Items(searchindex).SubItems(4).Text = ListViewVarcol.Items(searchindex1).SubItems(0).Text
                             End If
                         End If
@@ -1383,7 +1383,7 @@ SubGroupCopied:
                             If booleditTemplate = False Then
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(0).Text = "Excel"
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(1).Text = ConnectionStringTemplate
-                                .ListViewLinkVar.Items(searchindex).SubItems.Add(2).Text = ConnectionQueryTemplate
+                                .ListViewLinkVar.Items(searchindex).SubItems.Add(2).Text = txtquery.Text
                                 .ListViewLinkVar.Items(searchindex).SubItems.Add(3).Text = ListViewVarcol.Items(searchindex1).SubItems(0).Text
                             Else
 

@@ -136,6 +136,8 @@ Public Class ImportTests
         NewFiles()
         Dim csv As String = Path.Combine(Temp, "tellera-import.csv")
         File.WriteAllLines(csv, {"Name,Phone", "Ann,70123456", "Bob,123", "Dan,70-123456", "Oldie,70999999"})
+        ' What an import that failed midway leaves behind.
+        File.WriteAllText(Path.Combine(Files, "PhoneBookTemp2.xml"), "<Phonebook><FreeContacts>")
         Dim boxes = RunUi(Sub(shown)
                               Dim form As Form = Open("TextToolStripMenuItem", "FrmText")
                               Part(Of TextBox)(form, "TextBoxFullPath").Text = Path.Combine(Temp, "missing.csv")
@@ -185,6 +187,19 @@ Public Class ImportTests
         Assert.Equal({":96170123456", ":96170654321"}, work("Friends"))
         Assert.Equal({"Kin:96170888888"}, work("Family"))
         Assert.Equal({"2 contacts have been imported successfully!" & vbNewLine & "1 duplicated contacts skipped!"}, boxes.Where(Function(b) b.Contains("imported successfully")))
+    End Sub
+
+    ' The sheet's columns come through OLE DB, which Mono lacks; the variables are the form's own.
+    <Fact>
+    Public Sub ExcelFile_TicksOneVariableAtATime()
+        NewFiles()
+        RunUi(Sub(shown)
+                  Dim variables = Part(Of ListView)(Open("ExcelFileToolStripMenuItem", "Frmexcel"), "ListViewVariables").Items.Cast(Of ListViewItem)()
+                  variables.First(Function(i) i.Text = "Mobile Number").Checked = True
+                  Assert.Equal({"Mobile Number"}, variables.Where(Function(i) i.Checked).Select(Function(i) i.Text))
+                  variables.First(Function(i) i.Text = "First Name").Checked = True
+                  Assert.Equal({"First Name"}, variables.Where(Function(i) i.Checked).Select(Function(i) i.Text))
+              End Sub)
     End Sub
 
     <Fact>

@@ -271,11 +271,12 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SendFromList_SendsEveryKindAndMovesThemToHistory()
-        Save(outbox, {Msg(11, "96171000011"), Msg(12, "96171000012,96171000013"), Msg(13, "96171000014", Date.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm")),
-                      Msg(14, "96171000015", campaign:="C1"), Msg(15, "96171000016")})
+        Save(outbox, {Msg(11, "96171000011"), Msg(16, "96171000017,96171000018", campaign:="C2"), Msg(12, "96171000012,96171000013"),
+                      Msg(13, "96171000014", Date.Now.AddDays(1).ToString("yyyy-MM-dd HH:mm")), Msg(14, "96171000015", campaign:="C1"), Msg(15, "96171000016")})
         Dim before As Long = Units()
-        ' The SOAP kinds in one go, then the campaign row, which goes alone through the REST API.
-        For Each selected As String() In {New String() {"11", "12", "13"}, New String() {"14"}}
+        ' A campaign row goes through the REST API, and the rows selected with it still go out after
+        ' it: a lone campaign row with a scheduled one, then a campaign broadcast ahead of a broadcast.
+        For Each selected As String() In {New String() {"14", "13"}, New String() {"16", "12", "11"}}
             fx.Run(Sub()
                        Item(main.UltraExplorerBar2, "Outbox")
                        For Each i As ListViewItem In C(main, "ListViewMain").Items
@@ -285,10 +286,10 @@ Public Class MainWindowTests
                        D("FrmProgressBar").Close()
                    End Sub)
         Next
-        Assert.Equal(5, before - Units())
+        Assert.Equal(7, before - Units())
         Assert.Equal({"2026000015"}, Ids(outbox, "NotSent"))
         Dim sent = Directory.GetFiles(fx.Files, "SmsHistory*").SelectMany(Function(f) Ids(f)).Concat(Ids(outbox, "Sent"))
-        Assert.Subset(New HashSet(Of String)(sent), New HashSet(Of String)({"2026000011", "2026000012", "2026000013", "2026000014"}))
+        Assert.Subset(New HashSet(Of String)(sent), New HashSet(Of String)({"2026000011", "2026000012", "2026000013", "2026000014", "2026000016"}))
     End Sub
 
     <Fact>
@@ -329,16 +330,24 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Delete_Over500Rows_RebuildsTheOutboxWithTheRest()
-        Save(outbox, Enumerable.Range(1, 503).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))))
+        Dim messages = Enumerable.Range(1, 1004).Select(Function(i) Msg(i, "9617" & i.ToString("D7"), campaign:=If(i = 7, "C7", ""))).ToList()
+        messages(7).SetAttributeValue("Message", "hello 8#@#")
+        Save(outbox, messages)
+        Dim deleteRows As Action(Of Func(Of ListViewItem, Boolean)) = Sub(picked)
+                                                                         For Each i As ListViewItem In C(main, "ListViewMain").Items
+                                                                             i.Selected = picked(i)
+                                                                         Next
+                                                                         C(main, "ToolStripButtonDelete").PerformClick()
+                                                                     End Sub
         fx.Run(Sub()
                    Item(main.UltraExplorerBar2, "Outbox")
-                   For Each i As ListViewItem In C(main, "ListViewMain").Items
-                       i.Selected = i.Text <> "7" AndAlso i.Text <> "8"
-                   Next
-                   C(main, "ToolStripButtonDelete").PerformClick()
+                   deleteRows(Function(i) CInt(i.Text) > 503)
                End Sub)
+        ' The list reloaded after that bulk delete shows message 8 without its "#@#" marker; the file keeps it.
+        fx.Run(Sub() deleteRows(Function(i) i.Text <> "7" AndAlso i.Text <> "8"))
         Dim rest = XDocument.Load(outbox).Descendants("Message").ToList()
-        Assert.Equal({"2026000007|C7|12/15/2026 10:00:00", "2026000008||12/15/2026 10:00:00"}, rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value).OrderBy(Function(x) x))
+        Assert.Equal({"2026000007|C7|12/15/2026 10:00:00|hello 7", "2026000008||12/15/2026 10:00:00|hello 8#@#"},
+                     rest.Select(Function(m) m.Attribute("MessageID").Value & "|" & m.Attribute("CampaignID").Value & "|" & m.Attribute("Time").Value & "|" & m.Attribute("Message").Value).OrderBy(Function(x) x))
         Assert.Equal(2, C(main, "ListViewMain").Items.Count)
     End Sub
 
