@@ -62,6 +62,18 @@ Public Class ImportTests
         Return form
     End Function
 
+    ''' <summary>Runs the OLD EMS import from an old installation's folder with these boxes ticked; returns the boxes shown.</summary>
+    Private Shared Function ImportOld(folder As String, ParamArray ticked As String()) As List(Of String)
+        Return RunUi(Sub(shown)
+                         Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
+                         Part(Of TextBox)(form, "TextBoxFullPath").Text = folder
+                         For Each box As String In ticked
+                             Part(Of CheckBox)(form, box).Checked = True
+                         Next
+                         Click(form, "butImportOldData")
+                     End Sub)
+    End Function
+
     ''' <summary>Runs job on an STA thread of its own and returns the texts of the message boxes it showed.</summary>
     Private Shared Function RunUi(job As Action(Of List(Of String))) As List(Of String)
         Dim shown As New List(Of String)
@@ -302,12 +314,7 @@ Public Class ImportTests
         Directory.CreateDirectory(Path.Combine(old, "Files"))
         XDocument.Parse("<Phonebook><FreeContacts>" & Contact("Former", "96170555555") & "</FreeContacts><Groups/></Phonebook>").Save(Path.Combine(old, "Files", "PhoneBook.xml"))
         File.Copy(Path.Combine(Files, "groups.xml"), Path.Combine(old, "Files", "groups.xml"), True)
-        Dim boxes = RunUi(Sub(shown)
-                              Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
-                              Part(Of TextBox)(form, "TextBoxFullPath").Text = old
-                              Part(Of CheckBox)(form, "chkPhonebook").Checked = True
-                              Click(form, "butImportOldData")
-                          End Sub)
+        Dim boxes = ImportOld(old, "chkPhonebook")
         Assert.Contains("Data Imported Successfully!", boxes)
         Assert.Equal({"PhoneBook.xml"}, Directory.GetFiles(Files).Select(Function(f) Path.GetFileName(f)).Where(Function(n) n.ToLower() = "phonebook.xml"))
         Assert.Equal({"Former:96170555555"}, Mobiles("FreeContacts"))
@@ -316,13 +323,7 @@ Public Class ImportTests
         Directory.CreateDirectory(Path.Combine(bare, "Files"))
         File.Copy(Path.Combine(Files, "groups.xml"), Path.Combine(bare, "Files", "groups.xml"), True)
         File.WriteAllText(Path.Combine(Files, "SmsOutbox.xml"), "<SmsOutbox />")
-        boxes = RunUi(Sub(shown)
-                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
-                          Part(Of TextBox)(form, "TextBoxFullPath").Text = bare
-                          Part(Of CheckBox)(form, "chkPhonebook").Checked = True
-                          Part(Of CheckBox)(form, "chkOutbox").Checked = True
-                          Click(form, "butImportOldData")
-                      End Sub)
+        boxes = ImportOld(bare, "chkPhonebook", "chkOutbox")
         Assert.Contains(boxes, Function(b) b.Contains("PhoneBook.xml"))
         Assert.Contains(boxes, Function(b) b.Contains("SmsOutbox.xml"))
         Assert.DoesNotContain("Data Imported Successfully!", boxes)
@@ -330,12 +331,7 @@ Public Class ImportTests
         Assert.Equal("<SmsOutbox />", File.ReadAllText(Path.Combine(Files, "SmsOutbox.xml")))
         ' The exclude list is kept in QuickExclude.xml with the quick list.
         File.WriteAllText(Path.Combine(old, "Files", "QuickExclude.xml"), "<QuickExclude><ExcludeList /></QuickExclude>")
-        boxes = RunUi(Sub(shown)
-                          Dim form As Form = Open("OLDEMSToolStripMenuItem", "FrmOldTellera")
-                          Part(Of TextBox)(form, "TextBoxFullPath").Text = old
-                          Part(Of CheckBox)(form, "chkExclude").Checked = True
-                          Click(form, "butImportOldData")
-                      End Sub)
+        boxes = ImportOld(old, "chkExclude")
         Assert.Contains("Data Imported Successfully!", boxes)
         Assert.Equal("<QuickExclude><ExcludeList /></QuickExclude>", File.ReadAllText(Path.Combine(Files, "QuickExclude.xml")))
     End Sub

@@ -344,38 +344,37 @@ Public Class SettingsTests
                                                     M(Of ListView)(s, list).Focus()
                                                     M(Of ListView)(s, list).Items.Cast(Of ListViewItem)().Single(Function(i) i.Text = name).Selected = True
                                                 End Sub
+        ' Adds subgroup Kids to Sports and renames it Teens.
+        Dim addKidsAsTeens As Action = Sub()
+                                           pick("ListViewGroups", "Sports")
+                                           M(Of TextBox)(s, "TextBoxNewSub").Text = "Kids"
+                                           Click(M(Of Button)(s, "ButtonAddSub"))
+                                           pick("ListViewSubgroups", "Kids")
+                                           Click(M(Of Button)(s, "ButtonRenameSub"))
+                                           M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
+                                           Click(M(Of Button)(s, "ButtonOk"))
+                                       End Sub
+        Dim onlyTeens As Action = Sub()
+                                      For Each f As String In {"groups.xml", "PhoneBook.xml"}
+                                          Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
+                                      Next
+                                  End Sub
         Run(Sub()
                 pick("ListViewGroups", "Group1")
                 Click(M(Of Button)(s, "ButtonRenameGroup"))
                 M(Of TextBox)(s, "TextBoxNewName").Text = "Sports"
                 Click(M(Of Button)(s, "ButtonOk"))
-                pick("ListViewGroups", "Sports")
-                M(Of TextBox)(s, "TextBoxNewSub").Text = "Kids"
-                Click(M(Of Button)(s, "ButtonAddSub"))
-                pick("ListViewSubgroups", "Kids")
-                Click(M(Of Button)(s, "ButtonRenameSub"))
-                M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
-                Click(M(Of Button)(s, "ButtonOk"))
+                addKidsAsTeens()
             End Sub)
-        For Each f As String In {"groups.xml", "PhoneBook.xml"}
-            Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
-        Next
+        onlyTeens()
 
         ' A name another subgroup of the group has is refused, and the subgroup keeps its own.
         Assert.Contains("This SubGroup already exists, choose a different Name!", Run(Sub()
-                                                                                          pick("ListViewGroups", "Sports")
-                                                                                          M(Of TextBox)(s, "TextBoxNewSub").Text = "Kids"
-                                                                                          Click(M(Of Button)(s, "ButtonAddSub"))
-                                                                                          pick("ListViewSubgroups", "Kids")
-                                                                                          Click(M(Of Button)(s, "ButtonRenameSub"))
-                                                                                          M(Of TextBox)(s, "TextBoxNewName").Text = "Teens"
-                                                                                          Click(M(Of Button)(s, "ButtonOk"))
+                                                                                          addKidsAsTeens()
                                                                                           pick("ListViewSubgroups", "Kids")
                                                                                           Click(M(Of Button)(s, "ButtonDeleteSub"))
                                                                                       End Sub))
-        For Each f As String In {"groups.xml", "PhoneBook.xml"}
-            Assert.Equal({"Teens"}, Doc(f).Element("Groups").Element("Sports").Elements().Select(Function(x) x.Name.LocalName).Where(Function(n) Not n.Contains("Counter")))
-        Next
+        onlyTeens()
 
         ' The group renamed, the subgroup still listed is deleted from the group under its new name.
         Run(Sub()
